@@ -1,0 +1,3 @@
+Public Class frmChildCytaNo
+
+End Class

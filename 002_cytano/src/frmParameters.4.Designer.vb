@@ -1,0 +1,4 @@
+Partial Class frmParameters
+    Inherits ValsaTix.frmAny
+
+End Class

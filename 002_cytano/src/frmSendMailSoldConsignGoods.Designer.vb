@@ -1,0 +1,41 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmSendMailSoldConsignGoods
+    Inherits cytano.frmSendMailCytaNo
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        CType(Me.SplitContainerHorizontal, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SplitContainerHorizontal.Panel1.SuspendLayout()
+        Me.SplitContainerHorizontal.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'frmSendMailSoldConsignGoods
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.ClientSize = New System.Drawing.Size(910, 592)
+        Me.MinimumSize = New System.Drawing.Size(300, 300)
+        Me.Name = "frmSendMailSoldConsignGoods"
+        Me.Text = "frmSendMailSoldConsignGoods"
+        Me.SplitContainerHorizontal.Panel1.ResumeLayout(False)
+        Me.SplitContainerHorizontal.Panel1.PerformLayout()
+        CType(Me.SplitContainerHorizontal, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.SplitContainerHorizontal.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class

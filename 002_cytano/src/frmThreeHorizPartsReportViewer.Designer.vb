@@ -1,0 +1,48 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmThreeHorizPartsReportViewer
+    Inherits cytano.frmThreeHorizParts
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        CType(Me.SplitContainerHorizontalOuter, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SplitContainerHorizontalOuter.Panel2.SuspendLayout()
+        Me.SplitContainerHorizontalOuter.SuspendLayout()
+        CType(Me.SplitContainerHorizontalInner, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SplitContainerHorizontalInner.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'SplitContainerHorizontalInner
+        '
+        Me.SplitContainerHorizontalInner.SplitterDistance = 195
+        '
+        'frmThreeHorizPartsReportViewer
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.ClientSize = New System.Drawing.Size(926, 457)
+        Me.Name = "frmThreeHorizPartsReportViewer"
+        Me.Text = "frmThreeHorizPartsReportViewer"
+        Me.SplitContainerHorizontalOuter.Panel2.ResumeLayout(False)
+        CType(Me.SplitContainerHorizontalOuter, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.SplitContainerHorizontalOuter.ResumeLayout(False)
+        CType(Me.SplitContainerHorizontalInner, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.SplitContainerHorizontalInner.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

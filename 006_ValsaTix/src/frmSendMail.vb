@@ -1,0 +1,6 @@
+''' <summary>
+''' Adds nothing to frmMail beyond the designer size and title.
+''' </summary>
+Public Class frmSendMail
+
+End Class
