@@ -119,7 +119,7 @@ Namespace Controls
             With Printer
                 .Title = sReportTitle
                 .DocName = .Title
-                .TitleFont = New Font("Tahoma", 14, FontStyle.Bold, GraphicsUnit.Point)
+                .TitleFont = New System.Drawing.Font("Tahoma", 14, FontStyle.Bold, GraphicsUnit.Point)
                 .TitlePrint = DGVPrinter.PrintLocation.All
                 .TitleSpacing = 15
 
@@ -127,7 +127,7 @@ Namespace Controls
 
                 .SubTitleFormatFlags = StringFormatFlags.LineLimit Or
                                 StringFormatFlags.NoClip
-                .SubTitleFont = New Font("Tahoma", 8, FontStyle.Bold, GraphicsUnit.Point)
+                .SubTitleFont = New System.Drawing.Font("Tahoma", 8, FontStyle.Bold, GraphicsUnit.Point)
                 .SubTitleAlignment = StringAlignment.Near
                 .SubTitlePrint = DGVPrinter.PrintLocation.All
                 .SubTitleSpacing = 20
@@ -149,7 +149,7 @@ Namespace Controls
                 .Footer = (sPrinted & " " & Now & "          ") + sVelroro
                 .FooterFormat.Alignment = StringAlignment.Near
                 .FooterPrint = DGVPrinter.PrintLocation.All
-                .FooterFont = New Font("Tahoma", 8, FontStyle.Regular, GraphicsUnit.Point)
+                .FooterFont = New System.Drawing.Font("Tahoma", 8, FontStyle.Regular, GraphicsUnit.Point)
                 .FooterSpacing = 15
 
                 .TableAlignment = DGVPrinter.Alignment.Center

@@ -296,6 +296,21 @@ Namespace MySQL
         End Property
 
         ''' <summary>
+        ''' The names the callers use for ActiveConnection
+        ''' </summary>
+        Public ReadOnly Property Connection As MySqlConnection
+            Get
+                Return ActiveConnection
+            End Get
+        End Property
+
+        Public ReadOnly Property Ctx As MySqlConnection
+            Get
+                Return ActiveConnection
+            End Get
+        End Property
+
+        ''' <summary>
         ''' MySQL prisijungimo busenos statusas
         ''' </summary>
         Public ReadOnly Property ConnState As ConnectionState

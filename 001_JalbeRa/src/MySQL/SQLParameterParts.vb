@@ -12,7 +12,7 @@ Namespace MySQL
         Dim size As Integer
         Dim scale As Integer
         Dim precision As Integer
-        Dim type As MySql.Data.MySqlClient.MySqlDbType
+        Dim type As MySqlDbType
         Dim value As Object
     End Structure
 End Namespace
