@@ -97,7 +97,7 @@ Public Class FormAccumulationReport
                                               Nothing, DataGridView1, New Object() {True})
 
         '// Fill comboboxes
-        JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbCustomers, "call prc_get_customers(1,1,1)", 0, 1)
+        JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbCustomers, "call prc_get_customers()", 0, 1)
         JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbProjects, "call prc_get_projects(0,1,'')", 2, 0)
 
         ' The end defaults to one month ahead so the current month falls inside the range.

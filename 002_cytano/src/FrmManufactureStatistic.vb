@@ -107,7 +107,7 @@ Public Class FrmManufactureStatistic
         ' reduces flicker when large result sets redraw.
         Me.DataGridView1.GetType().InvokeMember("DoubleBuffered", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.SetProperty, Nothing, DataGridView1, New Object() {True})
 
-        JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbCustomers, "call prc_get_customers(1,1,1)", 0, 1)
+        JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbCustomers, "call prc_get_customers()", 0, 1)
         JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbProjects, "call prc_get_projects(0,1,'')", 2, 0)
         JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbDarbuotojas, "call prc_get_employees()", 0, 1)
     End Sub

@@ -88,7 +88,7 @@ Public Class frmKonkursBusenos
         ' flicker when many rows repaint.
         DataGridView1.GetType().InvokeMember("DoubleBuffered", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.SetProperty, Nothing, DataGridView1, New Object() {True})
 
-        JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbCustomers, "call prc_get_customers(1,1,1)", 0, 1)
+        JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbCustomers, "call prc_get_customers()", 0, 1)
         JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbProjects, "call prc_get_projects(0,1,'')", 2, 0)
         JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbDarbuotojas, "call prc_get_employees_pr()", 0, 1)
         JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, cbSalis, "call prc_get_countries(0)", 0, 1)
