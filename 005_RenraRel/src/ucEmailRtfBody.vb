@@ -155,7 +155,7 @@ Public Class ucEmailRtfBody
                         ' appears twice the earlier copy is bolded both times.
                         i = .Find(line)
                         .Select(i, sSearchString.Length)
-                        .SelectionFont = New Font(.Font, FontStyle.Bold)
+                        .SelectionFont = New System.Drawing.Font(.Font, FontStyle.Bold)
                     End If
                 Next
             End With
