@@ -77,7 +77,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
 
 
             ' Get auto fill parameter
-            Dim auto_fill = MySQL.VelroroParameter.GetParameter(cnMain.Connection, "cbFillMaterConsumptReportOnFormLoad", MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
+            Dim auto_fill = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "cbFillMaterConsumptReportOnFormLoad", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
             ' The embedded report is set again before any auto preview, so it matches the one
             ' assigned in the designer.
             ReportViewer.LocalReport.ReportEmbeddedResource = "cytano.repMaterConsumptInOrdersProducts.rdlc"
@@ -116,7 +116,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
         Dim report_params As New List(Of Microsoft.Reporting.WinForms.ReportParameter)
         Try
             report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("ReportTitleParameter", ResMan.GetResourceString("tbpMaterConsumpInOrdersProductsReportUC", "MEDŽIAGŲ SUNAUDOJIMO UŽPAJAMUOTIEMS UŽSAKYMŲ GAMINIAMS ATASKAITA")))
-            report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("CompanyDataParameter", MySQL.ConnInfo.GetMainCompNameFromWinReg & "; " & MySQL.ConnInfo.GetMainCompCodeFromWinReg & "; " & MySQL.ConnInfo.GetMainCompAddrFromWinReg))
+            report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("CompanyDataParameter", JalbeRa.MySQL.ConnInfo.GetMainCompNameFromWinReg & "; " & JalbeRa.MySQL.ConnInfo.GetMainCompCodeFromWinReg & "; " & JalbeRa.MySQL.ConnInfo.GetMainCompAddrFromWinReg))
             report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("PrintedLabelParameter", ResMan.GetResourceString("Printed", "Atspausdinta")))
             report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("PageTextParameter", ResMan.GetResourceString("PageText", "Puslapis")))
             report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("PageSeparatorParameter", ResMan.GetResourceString("PageSeparator", "iš")))
@@ -386,7 +386,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
 
     ' Get report' data from db
     Private Sub GetData()
-        Dim mcon As New MySQL.Connection(True, "", "", "", "", "")
+        Dim mcon As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             Dim str_sql As String
             Dim ds As New DataSet
@@ -420,7 +420,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
             ds.Clear()
             ' The command timeout comes from the connection settings, because the procedure may
             ' run long over wide date ranges.
-            da.SelectCommand.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+            da.SelectCommand.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
             da.Fill(ds)
             ' The table name must stay as it is for the report and binding source to resolve the
             ' data.
@@ -497,7 +497,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
     Private Sub SetIntervalsOfDates()
         Try
             '  Get intervals of dates from parameter of user or default
-            Dim value = MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudPostingDatesIntervalMaterConsumptRep", MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
+            Dim value = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudPostingDatesIntervalMaterConsumptRep", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
             ' An empty or "NULL" parameter gives a 30-day window. Otherwise the value counts days
             ' back from today. For example, "45" gives 45 days back, and "7.5" becomes -7.5, which
             ' CInt rounds to -8. A non-numeric value throws here and skips the rest of the method,
@@ -507,7 +507,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
             Else
                 dtpPostDateFrom.Value = Core.DateFunctions.DateByDaysFromNow(CInt(CDbl(value) * -1))
             End If
-            value = MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudOrdersDatesIntervalMaterConsumptRep", MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
+            value = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudOrdersDatesIntervalMaterConsumptRep", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
             If Trim(value) = "" Or Trim(value) = "NULL" Then
                 dtpOrderDateFrom.Value = Core.DateFunctions.DateByDaysFromNow(-30)
             Else
@@ -526,7 +526,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
 #Region " FillCustomersList "
 
     Private Sub FillCustomersList()
-        Dim mCon As New MySQL.Connection(True, "", "", "", "", "")
+        Dim mCon As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             Dim str_sql = "call prc_get_customers()"
 
@@ -535,7 +535,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
             ' The names pass through Charc_swli before display, the same as the report text
             ' columns. The ids become each item's Value, which GetData sends to the procedure.
             Using mycommand_ As New MySql.Data.MySqlClient.MySqlCommand(str_sql, mCon.Connection)
-                mycommand_.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+                mycommand_.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
                 Using reader_ As MySql.Data.MySqlClient.MySqlDataReader = mycommand_.ExecuteReader()
                     While reader_.Read()
                         cmbCustomer.Items.Add(New Core.ValueText(CInt(If(IsDBNull(reader_("adrid")), "", reader_("adrid"))), Core.CharsConversions.Charc_swli(CStr(If(IsDBNull(reader_("username")), "", reader_("username"))))))
@@ -555,14 +555,14 @@ Public Class frmMaterConsumptInOrdersProductsRep
 
     ' Fill warehouses list
     Private Sub FillWarehousesList()
-        Dim mCon As New MySQL.Connection(True, "", "", "", "", "")
+        Dim mCon As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             Dim str_sql = "call prc_get_warehouses(-1)"
 
             cmbWarehouse.Items.Clear()
 
             Using mycommand_ As New MySql.Data.MySqlClient.MySqlCommand(str_sql, mCon.Connection)
-                mycommand_.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+                mycommand_.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
                 Using reader_ As MySql.Data.MySqlClient.MySqlDataReader = mycommand_.ExecuteReader()
                     While reader_.Read()
                         cmbWarehouse.Items.Add(New Core.ValueText(CInt(If(IsDBNull(reader_("paid")), "", reader_("paid"))), Core.CharsConversions.Charc_swli(CStr(If(IsDBNull(reader_("pavad")), "", reader_("pavad"))))))
@@ -581,14 +581,14 @@ Public Class frmMaterConsumptInOrdersProductsRep
 #Region " FillCurrenciesList "
 
     Private Sub FillCurrenciesList()
-        Dim mCon As New MySQL.Connection(True, "", "", "", "", "")
+        Dim mCon As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             Dim str_sql = "call prc_get_currencies()"
 
             cmbCurrency.Items.Clear()
 
             Using mycommand_ As New MySql.Data.MySqlClient.MySqlCommand(str_sql, mCon.Connection)
-                mycommand_.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+                mycommand_.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
                 Using reader_ As MySql.Data.MySqlClient.MySqlDataReader = mycommand_.ExecuteReader()
                     While reader_.Read()
                         cmbCurrency.Items.Add(New Core.ValueText(CInt(If(IsDBNull(reader_("valid")), "", reader_("valid"))), Core.CharsConversions.Charc_swli(CStr(If(IsDBNull(reader_("valiuta")), "", reader_("valiuta"))))))
@@ -609,7 +609,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
 #Region " guides "
 
     Private Sub FillGuides(ByVal attr As String)
-        Dim mCon As New MySQL.Connection(True, "", "", "", "", "")
+        Dim mCon As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
 
             ' Reloading clears all check marks. They are restored only by
@@ -621,7 +621,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
 
             Using mycommand_ As New MySql.Data.MySqlClient.MySqlCommand(str_sql, mCon.Connection)
 
-                mycommand_.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+                mycommand_.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
 
                 Using reader_ As MySql.Data.MySqlClient.MySqlDataReader = mycommand_.ExecuteReader()
 

@@ -48,7 +48,7 @@ Public Class frmProdOperOrders
             ' loaded checkboxes. No CheckedChanged event fires when a loaded value equals the
             ' current one.
             cbProjectDate_CheckedChanged(Nothing, Nothing)
-            Dim VelroroParameterFillProdOperAccFormOnFormLoad As String = MySQL.VelroroParameter.GetParameter(cnMain.Connection, "cbFillProdOperAccFormOnFormLoad", MySQL.ConnInfo.GetConnEmplDaridFromWinReg, "")
+            Dim VelroroParameterFillProdOperAccFormOnFormLoad As String = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "cbFillProdOperAccFormOnFormLoad", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg, "")
             ' The grid fills on opening only when the parameter trims to exactly "1". Otherwise
             ' the user must press Preview.
             If Trim(VelroroParameterFillProdOperAccFormOnFormLoad) = "1" Then
@@ -113,13 +113,13 @@ Public Class frmProdOperOrders
     ''' whether or not the reads fail.
     ''' </summary>
     Private Sub FromRegistry()
-        Dim cn As New MySQL.Connection(True, "", "", "", "", "")
+        Dim cn As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             Dim OVES As String = Core.VelroroRegistry.GetVelroroParameter(Me.Name & ".OVES", "")
             Dim sqlQuery0 As String = "call prc_get_operation_workflow_structure()"
             Dim res As String = ""
             Using prc_get_operation_workflow_structure As New MySqlCommand(sqlQuery0, cn.Connection)
-                prc_get_operation_workflow_structure.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout
+                prc_get_operation_workflow_structure.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout
                 Using dR = prc_get_operation_workflow_structure.ExecuteReader
                     If dR.Read Then
                         res = If(IsDBNull(dR("res")), "", dR("res"))
@@ -188,12 +188,12 @@ Public Class frmProdOperOrders
     End Sub
 
     Private Sub FillCustomersList()
-        Dim cn As New MySQL.Connection(True, "", "", "", "", "")
+        Dim cn As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             cmbCustomer.Items.Clear()
             Dim sqlQuery0 As String = "call prc_get_customers()"
             Using prc_get_customers As New MySqlCommand(sqlQuery0, cn.Connection)
-                prc_get_customers.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout
+                prc_get_customers.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout
                 Using dR = prc_get_customers.ExecuteReader
                     While dR.Read
                         ' Each item keeps adrid as its value and the converted username as its
@@ -235,11 +235,11 @@ Public Class frmProdOperOrders
     End Sub
 
     Private Sub FillucdgvOrdersMaster()
-        Dim cn As New MySQL.Connection(True, "", "", "", "", "")
+        Dim cn As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             ' If the stored procedure is missing, this returns without a message and the grid
             ' keeps whatever it showed before.
-            If Not MySQL.DB.ExistStoredProcedure("prc_orders_operations", cn.Connection) Then
+            If Not JalbeRa.MySQL.DB.ExistStoredProcedure("prc_orders_operations", cn.Connection) Then
                 Exit Sub
             End If
 
@@ -248,7 +248,7 @@ Public Class frmProdOperOrders
                     With cmd
                         .Connection = cn.Connection
                         .CommandText = "call prc_orders_operations(@p_from_begin, @p_exact, @p_code, @p_name, @p_project_order_date_from, @p_project_order_date_to, @p_manager_term_date_from, @p_manager_term_date_to, @p_production_term_date_from, @p_production_term_date_to, @p_filter_by_project_order_dates, @p_filter_by_manager_term_dates, @p_filter_by_production_term_dates, @p_projects_orders_nums, @p_customer_id, @p_order_state_id, @p_delim)"
-                        .CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout
+                        .CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout
                         .Parameters.AddWithValue("@p_from_begin", If(rbFilterFromBegin.Checked, "1", "0"))
                         .Parameters.AddWithValue("@p_exact", If(cbFullExact.Checked, "1", "0"))
                         .Parameters.AddWithValue("@p_code", Trim(tbProductCode.Text))
@@ -276,13 +276,13 @@ Public Class frmProdOperOrders
                         .Parameters.AddWithValue("@p_order_state_id", If(cmbOrderState.SelectedIndex > 0, Trim(TryCast(cmbOrderState.Items(cmbOrderState.SelectedIndex), Core.ValueText).Value.ToString), "-1"))
                         .Parameters.AddWithValue("@p_delim", ";")
                     End With
-                    Dim sqlQuery = MySQL.DB.CommandAsString(cmd)
-                    sqlQuery = MySQL.DB.CommandAsStringApho(cmd)
+                    Dim sqlQuery = JalbeRa.MySQL.DB.CommandAsString(cmd)
+                    sqlQuery = JalbeRa.MySQL.DB.CommandAsStringApho(cmd)
                     With ucdgvOrdersMaster
                         ' The filter panel is passed so the grid control can reach the filter
                         ' inputs.
                         .Initialize(cn, cmd, "prc_orders_operations", "0", 9, resMan.Culture, strResourcesPath, Me.Text, Me.SplitContainerHorizontalOuter.Panel1, "resource", DataGridViewSelectionMode.FullRowSelect)
-                        .ReportSubtitle = MySQL.ConnInfo.GetMainCompNameFromWinReg & "; " & MySQL.ConnInfo.GetMainCompCodeFromWinReg & "; " & MySQL.ConnInfo.GetMainCompAddrFromWinReg
+                        .ReportSubtitle = JalbeRa.MySQL.ConnInfo.GetMainCompNameFromWinReg & "; " & JalbeRa.MySQL.ConnInfo.GetMainCompCodeFromWinReg & "; " & JalbeRa.MySQL.ConnInfo.GetMainCompAddrFromWinReg
                         .DataGridView.SelectionMode = DataGridViewSelectionMode.FullRowSelect
                         ' One selected row at a time, which matches the one order that a
                         ' double-click opens.
@@ -307,7 +307,7 @@ Public Class frmProdOperOrders
 
     Private Sub SetIntervalsOfDates()
         Try
-            Dim VelroroParameterNUDProjectDatesInterval As String = MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudProjDatesIntervalProdOperAccForm", MySQL.ConnInfo.GetConnEmplDaridFromWinReg, "")
+            Dim VelroroParameterNUDProjectDatesInterval As String = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudProjDatesIntervalProdOperAccForm", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg, "")
 
             ' An empty or "NULL" parameter gives a 30-day window. A value of "14" sets From to 14
             ' days before now. A non-numeric value throws, which skips the remaining pickers and
@@ -318,7 +318,7 @@ Public Class frmProdOperOrders
                 dtpProjectDateFrom.Value = Core.DateFunctions.DateByDaysFromNow(CDbl(VelroroParameterNUDProjectDatesInterval) * -1)
             End If
 
-            VelroroParameterNUDProjectDatesInterval = MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudManagerTermIntervalProdOperAccForm", MySQL.ConnInfo.GetConnEmplDaridFromWinReg, "")
+            VelroroParameterNUDProjectDatesInterval = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudManagerTermIntervalProdOperAccForm", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg, "")
 
             If Trim(VelroroParameterNUDProjectDatesInterval) = "" Or Trim(VelroroParameterNUDProjectDatesInterval) = "NULL" Then
                 dtpManagerTermDateFrom.Value = Core.DateFunctions.DateByDaysFromNow(-30)
@@ -326,7 +326,7 @@ Public Class frmProdOperOrders
                 dtpManagerTermDateFrom.Value = Core.DateFunctions.DateByDaysFromNow(CDbl(VelroroParameterNUDProjectDatesInterval) * -1)
             End If
 
-            VelroroParameterNUDProjectDatesInterval = MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudTermIntervalProdOperAccForm", MySQL.ConnInfo.GetConnEmplDaridFromWinReg, "")
+            VelroroParameterNUDProjectDatesInterval = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudTermIntervalProdOperAccForm", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg, "")
 
             If Trim(VelroroParameterNUDProjectDatesInterval) = "" Or Trim(VelroroParameterNUDProjectDatesInterval) = "NULL" Then
                 dtpProductionTermDateFrom.Value = Core.DateFunctions.DateByDaysFromNow(-30)

@@ -70,12 +70,12 @@ Public Class frmResidualsMovementsReport
             UcTreeViewCatalog.FillTreeView()
             ' Only the exact value "1" (after trimming) enables this. Empty or any other value
             ' leaves the tree as restored.
-            Dim res As String = MySQL.VelroroParameter.GetParameter(cnMain.Connection, "cbCheckAllCatalogTreeNodesOnResidualsMovementsReportFormLoad", MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
+            Dim res As String = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "cbCheckAllCatalogTreeNodesOnResidualsMovementsReportFormLoad", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
             If Trim(res) = "1" Then
                 UcTreeViewCatalog.CheckAllTreeNodes()
             End If
             ' When "1", the summary report runs once on opening with the restored filters.
-            res = MySQL.VelroroParameter.GetParameter(cnMain.Connection, "cbFillResidualsMovementsReportOnFormsLoad", MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
+            res = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "cbFillResidualsMovementsReportOnFormsLoad", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
             If Trim(res) = "1" Then
                 btnTotalReport_Click(sender, e)
             End If
@@ -294,10 +294,10 @@ Public Class frmResidualsMovementsReport
 
     Private Sub FillResidualsMovementsReport(rep_type As String)
         ' A separate connection object is used per call and closed in Finally.
-        Dim cn As New MySQL.Connection(True, "", "", "", "", "")
+        Dim cn As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             ' With no such procedure the grid is left as it was and no message is shown.
-            If Not MySQL.DB.ExistStoredProcedure("prc_residuals_movements_report", cn.Connection) Then Exit Sub
+            If Not JalbeRa.MySQL.DB.ExistStoredProcedure("prc_residuals_movements_report", cn.Connection) Then Exit Sub
             ' The placeholders are bound by name, but the CALL passes them by position, so their
             ' order here must match the procedure's parameter list.
             Dim sp As String = "call prc_residuals_movements_report(@p_rep_type,@p_mydarid,@p_code_full,@p_FromBegin,@p_fragment,@p_code,@p_name,@p_ord_col,@p_ord_dir,@p_full_gr_path,@p_group_id_list,@p_bal_begin_date,@p_bal_end_date,@p_cat_type,@p_store,@p_customer,@p_producer,@p_ord_num,@p_lith,@p_which_date,@p_which_rests,@p_delim)"
@@ -306,7 +306,7 @@ Public Class frmResidualsMovementsReport
                     With cmd
                         .Connection = cn.Connection
                         .CommandText = sp
-                        .CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+                        .CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
                         .Parameters.AddWithValue("@p_rep_type", rep_type)
                         .Parameters.AddWithValue("@p_mydarid", "1")
                         .Parameters.AddWithValue("@p_code_full", If(cbFullExact.Checked, "1", "0"))
@@ -340,10 +340,10 @@ Public Class frmResidualsMovementsReport
                         .Parameters.AddWithValue("@p_which_rests", If(Trim(cmbAmount.Text) <> "" And cmbAmount.SelectedIndex >= 0, cmbAmount.SelectedIndex, "0"))
                         .Parameters.AddWithValue("@p_delim", ".")
                     End With
-                    Dim x As String = MySQL.DB.CommandAsStringApho(cmd)
+                    Dim x As String = JalbeRa.MySQL.DB.CommandAsStringApho(cmd)
                     With UcDGV1
                         .Initialize(cn, cmd, "prc_residuals_movements_report", rep_type, 9, ResMan.Culture, strResourcesPath, Me.Text, SplitContainerHorizontal.Panel1, "resource", DataGridViewSelectionMode.FullRowSelect)
-                        .ReportSubtitle = MySQL.ConnInfo.GetMainCompNameFromWinReg() & "; " & MySQL.ConnInfo.GetMainCompCodeFromWinReg() & "; " & MySQL.ConnInfo.GetMainCompAddrFromWinReg() & "; " & dtpDateFrom.Value.ToString("yyyy/MM/dd") & "-" & dtpDateTo.Value.ToString("yyyy/MM/dd")
+                        .ReportSubtitle = JalbeRa.MySQL.ConnInfo.GetMainCompNameFromWinReg() & "; " & JalbeRa.MySQL.ConnInfo.GetMainCompCodeFromWinReg() & "; " & JalbeRa.MySQL.ConnInfo.GetMainCompAddrFromWinReg() & "; " & dtpDateFrom.Value.ToString("yyyy/MM/dd") & "-" & dtpDateTo.Value.ToString("yyyy/MM/dd")
                     End With
                     ' The column must exist in both report layouts, or the lookup throws and is
                     ' reported by the catch. Freezing it also freezes every column to its left
@@ -401,7 +401,7 @@ Public Class frmResidualsMovementsReport
 
     Private Sub SetIntervalsOfDates()
         Try
-            Dim res As String = MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudGetDatesIntervalResidualsMovementsReport", MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
+            Dim res As String = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "nudGetDatesIntervalResidualsMovementsReport", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg(), "")
             ' The parameter is a number of days back from today, and blank or "NULL" means 30. A
             ' value of "7" sets the start date to seven days ago. CDbl reads it with the current
             ' culture's decimal separator and CInt rounds half to even, so "7.5" gives 8 days.
@@ -419,12 +419,12 @@ Public Class frmResidualsMovementsReport
     End Sub
 
     Private Sub FillCustomersList()
-        Dim cn As New MySQL.Connection(True, "", "", "", "", "")
+        Dim cn As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             cmbCustomer.Items.Clear()
             Dim sp As String = "call prc_get_customers()"
             Using cmd As New MySqlCommand(sp, cn.Connection)
-                cmd.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+                cmd.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
                 Using reader As MySqlDataReader = cmd.ExecuteReader()
                     Do While reader.Read()
                         ' Null ids and names become empty strings, so every row yields an item.
@@ -441,7 +441,7 @@ Public Class frmResidualsMovementsReport
     End Sub
 
     Private Sub FillAmountsList()
-        Dim cn As New MySQL.Connection(True, "", "", "", "", "")
+        Dim cn As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             cmbAmount.Items.Clear()
             ' This entry must stay first, because the report passes the selected index and 0
@@ -449,7 +449,7 @@ Public Class frmResidualsMovementsReport
             cmbAmount.Items.Add(New Core.ValueText(0, ResMan.GetResourceString("AllMasculine", "Visi")))
             Dim sp As String = "call prc_shown_in_residues()"
             Using cmd As New MySqlCommand(sp, cn.Connection)
-                cmd.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+                cmd.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
                 Using reader As MySqlDataReader = cmd.ExecuteReader()
                     Do While reader.Read()
                         cmbAmount.Items.Add(New Core.ValueText(If(IsDBNull(reader.Item("kodas")), "", reader.Item("kodas")), Core.CharsConversions.Charc_swli(If(IsDBNull(reader.Item("str")), "", reader.Item("str")))))
@@ -467,12 +467,12 @@ Public Class frmResidualsMovementsReport
     End Sub
 
     Private Sub FillProducersList()
-        Dim cn As New MySQL.Connection(True, "", "", "", "", "")
+        Dim cn As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             cmbProducer.Items.Clear()
             Dim sp As String = "call prc_get_producers()"
             Using cmd As New MySqlCommand(sp, cn.Connection)
-                cmd.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+                cmd.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
                 Using reader As MySqlDataReader = cmd.ExecuteReader()
                     Do While reader.Read()
                         cmbProducer.Items.Add(New Core.ValueText(If(IsDBNull(reader.Item("adrid")), "", reader.Item("adrid")), Core.CharsConversions.Charc_swli(If(IsDBNull(reader.Item("g_pavad")), "", reader.Item("g_pavad")))))
@@ -488,12 +488,12 @@ Public Class frmResidualsMovementsReport
     End Sub
 
     Private Sub FillGuides(attr As String)
-        Dim cn As New MySQL.Connection(True, "", "", "", "", "")
+        Dim cn As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             cklbCatalogTypes.Items.Clear()
             Dim sp As String = "call prc_get_guides(@p_attr)"
             Using cmd As New MySqlCommand(sp, cn.Connection)
-                cmd.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+                cmd.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
                 cmd.Parameters.AddWithValue("@p_attr", attr)
                 Using reader As MySqlDataReader = cmd.ExecuteReader()
                     Do While reader.Read()
@@ -510,12 +510,12 @@ Public Class frmResidualsMovementsReport
     End Sub
 
     Private Sub FillStores(attr As String)
-        Dim cn As New MySQL.Connection(True, "", "", "", "", "")
+        Dim cn As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             cklbStores.Items.Clear()
             Dim sp As String = "call prc_get_warehouses(@p_attr)"
             Using cmd As New MySqlCommand(sp, cn.Connection)
-                cmd.CommandTimeout = MySQL.ConnInfo.GetMySQLDataTimeout()
+                cmd.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout()
                 cmd.Parameters.AddWithValue("@p_attr", attr)
                 Using reader As MySqlDataReader = cmd.ExecuteReader()
                     Do While reader.Read()
