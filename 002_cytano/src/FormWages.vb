@@ -422,7 +422,7 @@ Public Class FormWages
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Try
-            Dim kategorijos As New FormCategories
+            Dim kategorijos As New FormWorkerCategories
             kategorijos.Owner = Me
             kategorijos.ShowDialog()
         Catch ex As Exception

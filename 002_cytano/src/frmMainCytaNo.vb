@@ -204,7 +204,7 @@ Public Class frmMainCytaNo
     End Sub
     Private Sub tsmiAccountStatementReport_Click(sender As Object, e As EventArgs)
         Try
-            Dim frm As New FormProjectReport
+            Dim frm As New FormAccumulationReport
             frm.ShowDialog(Me)
             frm.Dispose()
             frm.WindowState = FormWindowState.Maximized

@@ -2,10 +2,10 @@
 
 Imports MySql.Data.MySqlClient
 Imports MySql.Data.Types
-Imports cytano.JalbeRa.MySQL
-Imports cytano.JalbeRa.MySQL.ConnInfo
-Imports cytano.JalbeRa.Core
-Imports cytano.RenraRel
+Imports JalbeRa.MySQL
+Imports JalbeRa.MySQL.ConnInfo
+Imports JalbeRa.Core
+Imports RenraRel
     
 #End Region
 
@@ -34,11 +34,11 @@ Public Class frmSendMailSoldConsignGoods
 
     Private Sub frmSendMailSoldConsignGoods_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Try
-            Dim consignShowSupplierCodeInEmail As String = cytano.JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "cbConsignShowSupplierCodeInEmail", GetConnEmplDaridFromWinReg, "")
+            Dim consignShowSupplierCodeInEmail As String = JalbeRa.MySQL.VelroroParameter.GetParameter(cnMain.Connection, "cbConsignShowSupplierCodeInEmail", GetConnEmplDaridFromWinReg, "")
             With UcEmailRtfBody1
                 ' The columns are cleared first so that the list below is the full column set.
                 .ClearColumnsInfo()
-                .AddColumnInfo(New ucEmailRtfBody.dgvTableColumn("product_code", "{0,-spacescount}", ucEmailRtfBody.TypeOfBottomCellOfDGVTableColumn.Totals))
+                .AddColumnInfo(New ucEmailRtfBody.dgvTableColumn("product_code", "{0,-spacescount}", ucEmailRtfBody.TypeOfBottomCellOfDGVTableColumn.RecordCount))
                 'consignShowSupplierCodeInEmail = 0 -> dont show supplierproductcode, 1 -> show only supplierproductcode, 2 -> show velroro code, 3 -> show both codes
                 If consignShowSupplierCodeInEmail <> "0" Then '1, 2, 3
                     .AddColumnInfo(New ucEmailRtfBody.dgvTableColumn("add_code", "{0,-spacescount}"))
@@ -48,14 +48,14 @@ Public Class frmSendMailSoldConsignGoods
                 .AddColumnInfo(New ucEmailRtfBody.dgvTableColumn("sold_quantity", "{0,spacescount}"))
                 .AddColumnInfo(New ucEmailRtfBody.dgvTableColumn("currency_code", "{0,-spacescount}"))
                 .AddColumnInfo(New ucEmailRtfBody.dgvTableColumn("cost", "{0,spacescount}"))
-                .AddColumnInfo(New ucEmailRtfBody.dgvTableColumn("cost_sum", "{0,spacescount}", ucEmailRtfBody.TypeOfBottomCellOfDGVTableColumn.SumOfValues))
+                .AddColumnInfo(New ucEmailRtfBody.dgvTableColumn("cost_sum", "{0,spacescount}", ucEmailRtfBody.TypeOfBottomCellOfDGVTableColumn.Sum))
                 .AddColumnInfo(New ucEmailRtfBody.dgvTableColumn("sold_date", "{0:yyyy.MM.dd,-spacescount}"))
                 .AddColumnInfo(New ucEmailRtfBody.dgvTableColumn("get_document_number", "{0,-spacescount}"))
                 ' CInt throws if consignor_adrid or warehouse_paid is Nothing or not numeric, and
                 ' the body is then not built. Only the dates go into quoted literals, so they are
                 ' escaped, with Nothing sent as an empty string.
                 .Initialize(cnMain, CInt(consignor_adrid), CInt(warehouse_paid), "call prc_get_salute_consignation('" & MySqlHelper.EscapeString(If(sold_date_from, "")) & "','" & MySqlHelper.EscapeString(If(sold_date_to, "")) & "')", _
-                            "call prc_get_header_consignation(" & CInt(consignor_adrid) & "," & CInt(warehouse_paid) & ")", dgv, "call prc_get_goodbye_consignation()", "call prc_get_manager_consignation(" & cytano.JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg & ")", ResMan.Culture, strResourcesPath, "resource", True)
+                            "call prc_get_header_consignation(" & CInt(consignor_adrid) & "," & CInt(warehouse_paid) & ")", dgv, "call prc_get_goodbye_consignation()", "call prc_get_manager_consignation(" & JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg & ")", ResMan.Culture, strResourcesPath, "resource", True)
             End With
         Catch ex As Exception
             ExceptionMessage(ex.Message, "frmSendMailSoldConsignGoods.Shown")
@@ -76,7 +76,7 @@ Public Class frmSendMailSoldConsignGoods
             Using commandMySQL As New MySqlCommand(strSelectCommand, cnMain.Connection)
                 ' A missing consignor id is sent as an empty string, not NULL.
                 commandMySQL.Parameters.AddWithValue("@consignor_adrid", If(consignor_adrid, ""))
-                commandMySQL.Parameters.AddWithValue("@empl_darid", CStr(cytano.JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg))
+                commandMySQL.Parameters.AddWithValue("@empl_darid", CStr(JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg))
                 commandMySQL.CommandTimeout = GetMySQLDataTimeout()
                 Using readerMySQL As MySqlDataReader = commandMySQL.ExecuteReader()
                     ' Only the first row is used. With no row, the subject and recipients are left

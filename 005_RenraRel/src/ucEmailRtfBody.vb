@@ -574,7 +574,7 @@ Public Class ucEmailRtfBody
         Private sText As String
 
         '.................. Constructors .....................................
-        Public Sub New(ByVal aColumnName As String, ByVal aColumnFormat As String, ByVal aBottomType As TypeOfBottomCellOfDGVTableColumn)
+        Public Sub New(ByVal aColumnName As String, ByVal aColumnFormat As String, Optional ByVal aBottomType As TypeOfBottomCellOfDGVTableColumn = TypeOfBottomCellOfDGVTableColumn.None)
             sColumnName = aColumnName
             sColumnFormat = aColumnFormat
             iMaxLength = 0
