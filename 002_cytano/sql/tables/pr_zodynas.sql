@@ -1,0 +1,5 @@
+-- Product names.
+CREATE TABLE IF NOT EXISTS pr_zodynas (
+  pr_id INT AUTO_INCREMENT PRIMARY KEY,
+  pr_pavad VARCHAR(255) NOT NULL DEFAULT ''
+) DEFAULT CHARSET=utf8mb4;

@@ -1,0 +1,10 @@
+-- Warehouses and divisions. stipas: kind (3 = workshop), sakt = 1 active, im_id: the company
+-- (imones) the division belongs to, NULL = the main company.
+CREATE TABLE IF NOT EXISTS sandeliai (
+  paid INT AUTO_INCREMENT PRIMARY KEY,
+  pavad VARCHAR(200) NOT NULL DEFAULT '',
+  stipas INT NOT NULL DEFAULT 1,
+  sakt TINYINT NOT NULL DEFAULT 1,
+  im_id INT NULL,
+  del_date DATETIME NULL
+) DEFAULT CHARSET=utf8mb4;

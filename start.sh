@@ -1,0 +1,13 @@
+#!/usr/bin/env bash
+# Builds the program, starts a local MariaDB on 127.0.0.1 if none runs, loads the schema into
+# the database "cytano" and starts the program as its launcher does:
+#   cytano.exe <server> <database> <user> <password> <port> <employee darid> <mission>
+# under the current display, or under Xvfb where there is none.
+set -euo pipefail
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+dotnet build cytano.slnx -c Release -nologo -v q
+.ci/db.sh cytano "$@"
+cd 002_cytano/src/bin/Release
+args=(127.0.0.1 cytano cytano cytano 3306 "${CYTANO_DARID:-1}" cytano)
+if [ -n "${DISPLAY:-}" ]; then mono cytano.exe "${args[@]}"; else xvfb-run -a -s "-screen 0 1600x1000x24" mono cytano.exe "${args[@]}"; fi
