@@ -23,6 +23,9 @@ Public Class frmMainCytaNo
             ' SetResourceManager normally has already run SetUI through the language handler. This
             ' call also covers a stored language that matches none of its branches.
             SetUI()
+            ' The company's configured main menus are shown, and its disabled ones disabled.
+            Info.WinApp.ShowMenus(Me)
+            Info.WinApp.DisableMenus(Me)
 
             Dim Menues As New List(Of ToolStripItem)
 

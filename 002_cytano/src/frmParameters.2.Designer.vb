@@ -1193,7 +1193,7 @@ Partial Class frmParameters
         '
         Me.nudPackagesDates.Location = New System.Drawing.Point(199, 13)
         Me.nudPackagesDates.Maximum = New Decimal(New Integer() {100000, 0, 0, 0})
-        Me.nudPackagesDates.Name = "nudPackagesDates"
+        Me.nudPackagesDates.Name = "nudDatesIntervalPackagesSheet"
         Me.nudPackagesDates.ReadOnly = True
         Me.nudPackagesDates.Size = New System.Drawing.Size(120, 20)
         Me.nudPackagesDates.TabIndex = 3
