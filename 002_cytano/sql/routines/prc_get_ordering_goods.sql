@@ -20,7 +20,7 @@ BEGIN
     SELECT IFNULL(t.prid, 0) AS prid, t.tid,
       COALESCE(k.pr_pavad, z.pr_pavad, '') AS Preke,
       ROUND(t.tkaina + IFNULL((SELECT SUM(c.kaina) FROM turuz_charakt c WHERE c.tid = t.tid), 0), 2) AS kaina,
-      t.tnuol AS nuol, ROUND(t.tkiek, 3) AS kiekis, t.tpvm AS pvm, t.ttipas AS tipas
+      t.tnuol AS nuol, ROUND(t.tkiek, 3) AS kiekis, t.tpvm AS pvm, CAST(t.ttipas AS SIGNED) AS tipas
     FROM turuz t
     LEFT JOIN goods_v g ON g.prid = t.prid
     LEFT JOIN pr_zodynas z ON z.pr_id = g.pr_id

@@ -36,14 +36,14 @@ BEGIN
       SUM(IF(l.laikotarpyje AND l.akt_tipas = 'I', l.kiekis * l.savikaina, 0)) AS qd_savik,
       SUM(IF(l.laikotarpyje AND l.akt_tipas = 'I', l.kiekis * l.svoris, 0)) AS qd_svoris,
       SUM(IF(l.laikotarpyje AND l.akt_tipas = 'I', l.kiekis * l.dienos_nuoma * l.iki_pabaigos, 0)) AS d_nuoma,
-      SUM(IF(l.laikotarpyje AND l.akt_tipas = 'I', l.nemok_dienos, 0)) AS d_nemok,
+      CAST(SUM(IF(l.laikotarpyje AND l.akt_tipas = 'I', l.nemok_dienos, 0)) AS SIGNED) AS d_nemok,
       SUM(IF(l.laikotarpyje AND l.akt_tipas = 'I', l.kiekis * l.dienos_nuoma * LEAST(l.nemok_dienos, l.iki_pabaigos), 0)) AS d_isskaita,
       GROUP_CONCAT(DISTINCT IF(l.laikotarpyje AND l.akt_tipas = 'G', l.akt_nr, NULL) ORDER BY l.akt_data SEPARATOR ', ') AS g_aktai,
       GROUP_CONCAT(DISTINCT IF(l.laikotarpyje AND l.akt_tipas = 'G', DATE_FORMAT(l.akt_data, '%Y-%m-%d'), NULL) ORDER BY l.akt_data SEPARATOR ', ') AS g_datos,
       SUM(IF(l.laikotarpyje AND l.akt_tipas = 'G', l.kiekis, 0)) AS qr,
       SUM(IF(l.laikotarpyje AND l.akt_tipas = 'G', l.kiekis * l.savikaina, 0)) AS qr_savik,
       SUM(IF(l.laikotarpyje AND l.akt_tipas = 'G', l.kiekis * l.svoris, 0)) AS qr_svoris,
-      SUM(IF(l.laikotarpyje AND l.akt_tipas = 'G', l.nemok_dienos, 0)) AS g_nemok,
+      CAST(SUM(IF(l.laikotarpyje AND l.akt_tipas = 'G', l.nemok_dienos, 0)) AS SIGNED) AS g_nemok,
       SUM(IF(l.laikotarpyje AND l.akt_tipas = 'G', l.kiekis * l.dienos_nuoma * LEAST(v_days, l.iki_pabaigos - 1 + l.nemok_dienos), 0)) AS g_isskaita
     FROM tmp_rent_lines l
     GROUP BY l.adrid, IF(p_by_customer = 1, 0, l.uzid), IF(p_by_customer = 1, '', l.objektas), IF(p_by_customer = 1, 0, l.prid)

@@ -1,5 +1,6 @@
 -- Employees. paid: the employee's division (sandeliai.paid); sandeliai: ';'-separated list of
 -- warehouses (sandeliai.paid) the employee works with, 'not' for none.
+-- adminas = 1: administrator (fnc_ar_adminas, prc_get_admins).
 CREATE TABLE IF NOT EXISTS dar (
   darid INT AUTO_INCREMENT PRIMARY KEY,
   useris VARCHAR(50) NULL,

@@ -1,5 +1,7 @@
 -- Order lines: product (goods_v.prid) and quantity tkiek; paj_kiek / paj_dat: quantity posted
 -- (received into the warehouse) and the date it was posted.
+-- Works of an estimate (uz_proj_etap.uzid): section sk_eil_nr / skyrius, unit price tkaina,
+-- price formula gformule.
 CREATE TABLE IF NOT EXISTS turuz (
   tid INT AUTO_INCREMENT PRIMARY KEY,
   uzid INT NOT NULL,

@@ -1,4 +1,5 @@
 -- Work done on an order per day: order (uz.uzid), order line (turuz.tid), day, hours (laikas).
+-- kiekis: quantity of the work done that day.
 CREATE TABLE IF NOT EXISTS turuz_diena (
   id INT AUTO_INCREMENT PRIMARY KEY,
   uzid INT NULL,

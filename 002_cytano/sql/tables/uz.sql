@@ -3,6 +3,9 @@
 -- paid: the workshop / warehouse (sandeliai) that carries it out; terminas: the primary (promised)
 -- term, gam_terminas: the production term; patv: tender submission term; uz_eil: tender state
 -- (1 Naujas … 6 Sustabdytas).
+-- Activity documents are orders with uzpoz 'D': uz_nr number, uz_objektas name, eil_nr order
+-- number within the year, atkrovleid_dat time of the last file upload. No column named adrid:
+-- FrmManufactureStatistic joins refadr ON adrid=u.adrid_g unqualified.
 CREATE TABLE IF NOT EXISTS uz (
   uzid INT AUTO_INCREMENT PRIMARY KEY,
   uznum VARCHAR(50) NULL,

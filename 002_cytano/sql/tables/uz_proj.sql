@@ -1,5 +1,6 @@
 -- Projects (tenders) of an order: name, offer value, seller (p_darid), service, region, market,
 -- probability, link.
+-- spalva: the project's colour in the tools and machines schedule (RGB as an integer).
 CREATE TABLE IF NOT EXISTS uz_proj (
   proj_id INT AUTO_INCREMENT PRIMARY KEY,
   uzid INT NOT NULL,
