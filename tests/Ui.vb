@@ -9,8 +9,10 @@ Public Module Ui
     Public Main As frmMainCytaNo
     Public ReadOnly Dialogs As New List(Of String)
     Private WithEvents Watcher As New Timer With {.Interval = 100}
-    ''' <summary>Button text pressed on the next dialogs; Nothing closes them.</summary>
+    ''' <summary>Button text pressed on the next message boxes; Nothing closes them.</summary>
     Public DialogAnswer As String
+    ''' <summary>Gets each modal window first; True when it dealt with it.</summary>
+    Public OnModal As Func(Of Form, Boolean)
 
     Public ReadOnly Property ConnectionString As String
         Get
@@ -29,6 +31,8 @@ Public Module Ui
     Private Sub Watcher_Tick(sender As Object, e As EventArgs) Handles Watcher.Tick
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             If f.Modal AndAlso f.Visible Then
+                If OnModal IsNot Nothing AndAlso OnModal(f) Then Continue For
+                If f.GetType().Assembly IsNot GetType(Form).Assembly Then Continue For
                 Dim texts = String.Join(" ", Descendants(f).OfType(Of Label).Select(Function(l) l.Text))
                 Dialogs.Add(f.Text & ": " & texts)
                 Dim button = Descendants(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = DialogAnswer)
@@ -69,7 +73,7 @@ Public Module Ui
                     walk(item.DropDownItems)
                 Next
             End Sub
-        walk(Main.MainMenuStrip.Items)
+        walk(Descendants(Main).OfType(Of MenuStrip).First().Items)
         Dim found = all.FirstOrDefault(Function(i) i.Name = name)
         Assert.IsNotNull(found, "no menu item " & name)
         Return found

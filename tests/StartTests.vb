@@ -1,0 +1,92 @@
+Imports NUnit.Framework
+
+''' <summary>Starts the program once for all tests, as its launcher does.</summary>
+<SetUpFixture>
+Public Class ProgramStart
+    <OneTimeSetUp>
+    Public Sub Start()
+        Ui.StartProgram()
+    End Sub
+End Class
+
+''' <summary>The start, the main window and its Special and Windows menus.</summary>
+<TestFixture>
+Public Class StartTests
+    <SetUp>
+    Public Sub ClearDialogs()
+        Dialogs.Clear()
+        DialogAnswer = Nothing
+        OnModal = Nothing
+    End Sub
+
+    <Test>
+    Public Sub StartShowsCompanyEmployeeAndTheCompanysMenus()
+        StringAssert.Contains("(UAB Testas)", Main.Text)
+        Assert.IsTrue(MenuItem("tsmiWarehouse").Available, "configured menu shown")
+        Assert.IsTrue(MenuItem("tsmiPersonnel").Available)
+        StringAssert.Contains("Jonaitis", MenuItem("tsmiEmployee").Text)
+        CollectionAssert.IsEmpty(Dialogs)
+    End Sub
+
+    <Test>
+    Public Sub WindowsMenuArrangesAndClosesChildWindows()
+        MenuItem("tsmiCloseAllWindows").PerformClick()
+        Dim first = OpenFromMenu(Of GarveDex.frmSupplierDeliveryReport)("tsmiSupplierDeliveryReport")
+        Dim second = OpenFromMenu(Of GarveDex.frmMeetingPlanReport)("tsmiMeetingPlanReport")
+        Assert.AreEqual(2, Main.MdiChildren.Length)
+        MenuItem("tsmiCascade").PerformClick()
+        MenuItem("tsmiTileVertical").PerformClick()
+        MenuItem("tsmiTileHorizontal").PerformClick()
+        Pump()
+        Assert.That(first.Top, [Is].Not.EqualTo(second.Top).Or.Not.EqualTo(second.Left - first.Left + second.Left))
+        MenuItem("tsmiCloseLastWindow").PerformClick()
+        Pump()
+        Assert.AreEqual(1, Main.MdiChildren.Length)
+        MenuItem("tsmiCloseAllWindows").PerformClick()
+        Pump()
+        Assert.AreEqual(0, Main.MdiChildren.Length)
+    End Sub
+
+    <Test>
+    Public Sub LanguageChangeRebuildsTextsAndClosesChildren()
+        OpenFromMenu(Of GarveDex.frmSupplierDeliveryReport)("tsmiSupplierDeliveryReport")
+        MenuItem("tsmiEnglish").PerformClick()
+        Pump()
+        Assert.AreEqual("en-US", JalbeRa.MySQL.ConnInfo.GetCompanyLanguageFromWinReg())
+        Assert.IsTrue(MenuItem("tsmiEnglish").Checked)
+        Assert.AreEqual(0, Main.MdiChildren.Length)
+        MenuItem("tsmiLithuanian").PerformClick()
+        Assert.AreEqual("lt-LT", JalbeRa.MySQL.ConnInfo.GetCompanyLanguageFromWinReg())
+    End Sub
+
+    <Test>
+    Public Sub ParametersAreShownAndSaved()
+        Execute("DELETE FROM acc_tbl_parameters WHERE code = 'nudTimeToWaitForDataFromDBRetrieving'")
+        Dim shown As String = Nothing
+        OnModal = Function(f)
+                      If TypeOf f IsNot frmParameters Then Return False
+                      shown = Find(Of TextBox)(f, "tbEmailServer").Text
+                      Find(Of NumericUpDown)(f, "nudTimeToWaitForDataFromDBRetrieving").Value = 45
+                      f.Close()
+                      Return True
+                  End Function
+        MenuItem("tsmiParameters").PerformClick()
+        Assert.AreEqual("127.0.0.1", shown)
+        Assert.AreEqual("45", Query("SELECT par_value FROM acc_tbl_parameters WHERE code = 'nudTimeToWaitForDataFromDBRetrieving'").Rows(0)(0))
+    End Sub
+
+    <Test>
+    Public Sub AboutAndHelpAnswer()
+        Dim about As Form = Nothing
+        OnModal = Function(f)
+                      If TypeOf f IsNot frmAboutCytaNo Then Return False
+                      about = f
+                      f.Close()
+                      Return True
+                  End Function
+        MenuItem("tsmiAbout").PerformClick()
+        Assert.IsNotNull(about)
+        MenuItem("tsmiHelp").PerformClick()
+        Assert.That(Dialogs, Has.Some.Contains("Help"))
+    End Sub
+End Class
