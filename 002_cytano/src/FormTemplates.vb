@@ -379,7 +379,7 @@ Public Class FormTemplates
                     If ss.Contains("<") Then
                         Dim total As Decimal = 0
                         If GetStringsBetween({ss}, "<", ">")(0) = "sum" Then
-                            For Each str In dict2(s2)
+                            For Each str As String In dict2(s2)
                                 ' Non-numeric values are skipped; Convert.ToDecimal parses using
                                 ' the current culture.
                                 If IsNumber({str}) Then
@@ -389,7 +389,7 @@ Public Class FormTemplates
                             table.Cell(row, column).Range.Text = total.ToString
                         End If
                     Else
-                        For Each str In dict2(s2)
+                        For Each str As String In dict2(s2)
                             table.Cell(row, column).Range.Text = str
                             row += 1
                         Next
