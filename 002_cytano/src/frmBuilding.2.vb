@@ -389,4 +389,48 @@ Partial Public Class frmBuilding
 
     End Sub
 
+    ''' <summary>
+    ''' The surcharge (priskaitymų) multiplier of one part of an estimate. etap_f lists the
+    ''' multipliers in MedziagosTipas order, "darbo;mechanizmų;medžiagų", e.g. "1.2;1.1;1.05"
+    ''' gives 1.1 for Mechanizmas. A missing, empty, unreadable or non-positive one is 1, so no
+    ''' surcharge; AdjustDatagridValues divides by these, so 0 must never come back.
+    ''' </summary>
+    Private Function GautiPriskaitymuDaugikli(etapF As String, tipas As MedziagosTipas) As Decimal
+        Dim d As Decimal = FormulesSkaicius(etapF, tipas, 1)
+        Return If(d > 0, d, 1)
+    End Function
+
+    ''' <summary>
+    ''' The estimate sum of a work: the amount split by the work formula (gformule) into the shares
+    ''' of its parts in MedziagosTipas order, "darbo;mechanizmų;medžiagų[;kitos]", e.g.
+    ''' "0.5;0.1;0.4". Each share is raised by the estimate's multiplier for its part (etap_f) and
+    ''' by the coefficient in the same place of koeficientai ("1;1;1;1" leaves it as it is); a
+    ''' fourth share (other costs) has no surcharge. A formula without shares counts the whole
+    ''' amount as material, as GetDgvText does for a work with no parts. Example: 100 with
+    ''' "0.5;0.1;0.4" and "1.2;1.1;1.05" gives 60 + 11 + 42 = 113. salygos is not used.
+    ''' </summary>
+    Private Function QStat_Suma(suma As Decimal, formule As String, etapF As String, koeficientai As String, salygos As String) As Decimal
+        Dim dalys As Integer = If(formule = "", 0, formule.Split(";"c).Length)
+        Dim viso As Decimal = 0
+        Dim dalisViso As Decimal = 0
+        For i As Integer = 0 To Math.Max(dalys, 3) - 1
+            Dim dalis As Decimal = FormulesSkaicius(formule, i, 0)
+            dalisViso += dalis
+            viso += suma * dalis * If(i < 3, GautiPriskaitymuDaugikli(etapF, i), 1) * FormulesSkaicius(koeficientai, i, 1)
+        Next
+        If dalisViso = 0 Then viso = suma * GautiPriskaitymuDaugikli(etapF, MedziagosTipas.Medziaga) * FormulesSkaicius(koeficientai, MedziagosTipas.Medziaga, 1)
+        Return Round(viso, 2)
+    End Function
+
+    ''' <summary>
+    ''' The number in place vieta (from 0) of a "a;b;c" list, read with "." or "," as the decimal
+    ''' sign; numatytasis when the place is missing or not a number.
+    ''' </summary>
+    Private Function FormulesSkaicius(formule As String, vieta As Integer, numatytasis As Decimal) As Decimal
+        Dim dalys() As String = If(formule, "").Split(";"c)
+        Dim d As Decimal
+        If vieta < dalys.Length AndAlso Decimal.TryParse(dalys(vieta).Trim.Replace(",", "."), Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, d) Then Return d
+        Return numatytasis
+    End Function
+
 End Class

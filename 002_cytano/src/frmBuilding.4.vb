@@ -51,7 +51,7 @@ Partial Public Class frmBuilding
                         ' second failure goes to the outer handler.
                         Try
                             wbRepublic = xlcRepublic.Workbooks.Open(lockedFilePath)
-                        Catch ex As Exception
+                        Catch ex As System.Exception
                             Dim f2 As New FileInfo(fileNameLocked)
                             If f2.Exists Then
                                 Dim xlBook = GetObject(lockedFilePath)
@@ -323,10 +323,10 @@ Partial Public Class frmBuilding
                         wbRepublic.Activate()
                         ' Hwnd is a number that has to be parsed before it can be passed to
                         ' SetForegroundWindow.
-                        SetForegroundWindow(CType(Integer.Parse(xlcRepublic.ActiveWindow.Hwnd), IntPtr))
+                        If Environment.OSVersion.Platform = PlatformID.Win32NT Then SetForegroundWindow(CType(Integer.Parse(xlcRepublic.ActiveWindow.Hwnd), IntPtr))
 
                         sheet = Nothing
-                    Catch ex As Exception
+                    Catch ex As System.Exception
                         MessageBox.Show(ex.Message)
                         If Not IsNothing(xlcRepublic) Then
                             xlcRepublic.Visible = True
@@ -421,6 +421,54 @@ Partial Public Class frmBuilding
     ''' </summary>
     Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox2.CheckedChanged, CheckBox1.CheckedChanged
         AdjustDatagridValues()
+    End Sub
+
+    ''' <summary>
+    ''' Expands everything: estimates and sections as Button2 does, then the parts of every shown
+    ''' work that has any.
+    ''' </summary>
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        Button2_Click(sender, e)
+        If IsNothing(cP) Then Exit Sub
+        For Each samata As Samata In cP.Samatos
+            For Each skyrius As Skyrius In samata.skyriai
+                For Each darbas As Darbas In skyrius.darbai
+                    If darbas.medziagos.Count > 0 AndAlso DataGridView1.Rows(darbas.index).Visible Then Expand(darbas.index)
+                Next
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Form settings: the columns to hide (read back by GetDgvText through frmHideColumns.FromReg),
+    ''' filling the form on opening (FillFormAfterOpeningIt) and asking for the template every time
+    ''' (OpenTemplateWindows, read by Button8_Click).
+    ''' </summary>
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
+        Dim frm As New frmFormParameters(If(DataGridView1.ColumnCount > 0, DataGridView1.Columns, Nothing), {0, 1, 2}, Nothing, {True, False, True, False, False, True})
+        frm.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>
+    ''' Exports the grid as shown to an Excel file the user names.
+    ''' </summary>
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        If DataGridView1.RowCount = 0 OrElse IsNothing(cP) Then Exit Sub
+        Using sfd As New SaveFileDialog With {.Filter = "Excel (*.xls)|*.xls", .FileName = "Projektas_" & cP.id & "_" & DateTimePicker1.Value.ToString("yyyy-MM") & ".xls"}
+            If sfd.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            Dim excelDGV As New JalbeRaExcel.Export.ExcelDGV(DataGridView1, Text, cP.pavadinimas, DateTimePicker1.Value.ToString("yyyy-MM"))
+            excelDGV.ToExcel("xls", sfd.FileName, Nothing)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Changes where the "Forma 3" template lies, the key Button8_Click reads.
+    ''' </summary>
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
+        Dim key As String = arguments(6) & "_" & Name & "_" & "Forma3"
+        Dim frm As New frmWriteToRegistry(key, "Formos 3 šablono vieta", "Išsaugoti", VelroroRegistry.GetVelroroParameter(key, fileLoc))
+        frm.Owner = Me
+        frm.ShowDialog()
     End Sub
 
 End Class

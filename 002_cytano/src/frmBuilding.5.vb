@@ -9,7 +9,7 @@ Partial Public Class frmBuilding
     ''' The application name used in the registry path for the width string. It must be set before
     ''' ToReg or FromReg run.
     ''' </summary>
-    Public Reg_AppName As String
+    Public Reg_AppName As String = "VELRORO9001_" & JalbeRa.MySQL.ConnInfo.CustomerCompany
 
     ''' <summary>
     ''' Rewrites the money columns of every estimate, section, work and material row from cP.

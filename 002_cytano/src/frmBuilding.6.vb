@@ -230,7 +230,7 @@ Partial Public Class frmBuilding
             Else
                 DataGridView1.AutoResizeColumns()
             End If
-        Catch ex As Exception
+        Catch ex As System.Exception
             ExceptionMessage(ex.Message, "LoadLangWidth")
         End Try
     End Sub
@@ -240,7 +240,7 @@ Partial Public Class frmBuilding
             Dim conn As MySqlConnection = cnMain.Connection
             If conn.State = ConnectionState.Open Then conn.Close()
             SaveLangWidth()
-        Catch ex As Exception
+        Catch ex As System.Exception
             ExceptionMessage(ex.Message, "Form_Close")
         End Try
     End Sub

@@ -28,8 +28,8 @@ Partial Public Class frmBuilding
     Friend WithEvents CheckBox1 As CheckBox
     Friend WithEvents CheckBox3 As CheckBox
 
-    Dim projektai As List(Of Projektas)
-    Dim arguments() As String
+    Dim projektai As New List(Of Projektas)
+    Dim arguments() As String = Environment.GetCommandLineArgs
     Dim trigger As Boolean
     Dim fileLoc As String
 
@@ -98,10 +98,10 @@ Partial Public Class frmBuilding
             ' If the path cannot be built, fileLoc keeps its previous value and loading continues.
             Try
                 fileLoc = $"{NavigateBackwards(Application.StartupPath, 2)}\Ataskaitos\Projektai"
-            Catch ex As Exception
+            Catch ex As System.Exception
 
             End Try
-        Catch ex As Exception
+        Catch ex As System.Exception
             ExceptionMessage(ex.Message, "FormProjectReport_Load")
         End Try
 
@@ -119,7 +119,7 @@ Partial Public Class frmBuilding
             If ListBox1.Items.Count <> 0 And ListBox1.SelectedIndex <> -1 Then
                 GetDgvText()
             End If
-        Catch ex As Exception
+        Catch ex As System.Exception
             ExceptionMessage(ex.Message, "Perziureti_Click")
             ' Leaves the form enabled after a failed view.
             Me.Enabled = True
