@@ -11,11 +11,13 @@ Public Module Runner
     <STAThread>
     Public Function Main(args As String()) As Integer
         Dim pattern = String.Join("|", args.SkipWhile(Function(a) a <> "--").Skip(1))
-        Dim settings As New Dictionary(Of String, Object) From {{FrameworkPackageSettings.NumberOfTestWorkers, 0}}
+        Dim settings As New Dictionary(Of String, Object) From {{"NumberOfTestWorkers", 0}}
         Dim runner As New NUnitTestAssemblyRunner(New DefaultTestAssemblyBuilder())
         runner.Load(GetType(Runner).Assembly, settings)
         Dim filter = If(pattern = "", TestFilter.Empty, TestFilter.FromXml($"<filter><test re=""1"">{Security.SecurityElement.Escape(pattern)}</test></filter>"))
-        Dim result = runner.Run(New Listener(), filter)
+        Dim out = Console.Out
+        Dim result = runner.Run(New Listener(out), filter)
+        Console.SetOut(out)
         Console.WriteLine()
         Console.WriteLine($"{result.PassCount} passed, {result.FailCount} failed")
         Return If(result.FailCount = 0 AndAlso result.PassCount > 0, 0, 1)
@@ -23,18 +25,23 @@ Public Module Runner
 
     Private Class Listener
         Implements ITestListener
+        Private ReadOnly out As IO.TextWriter
+
+        Public Sub New(aOut As IO.TextWriter)
+            out = aOut
+        End Sub
 
         Public Sub TestStarted(test As ITest) Implements ITestListener.TestStarted
         End Sub
 
         Public Sub TestFinished(result As ITestResult) Implements ITestListener.TestFinished
             If result.Test.IsSuite Then Exit Sub
-            Console.WriteLine($"{result.ResultState.Status.ToString().ToUpper()}: {result.FullName}")
-            If result.ResultState.Status = TestStatus.Failed Then Console.WriteLine(result.Message & vbLf & result.StackTrace)
+            out.WriteLine($"{result.ResultState.Status.ToString().ToUpper()}: {result.FullName}")
+            If result.ResultState.Status = TestStatus.Failed Then out.WriteLine(result.Message & vbLf & result.StackTrace)
         End Sub
 
         Public Sub TestOutput(output As TestOutput) Implements ITestListener.TestOutput
-            Console.Write(output.Text)
+            out.Write(output.Text)
         End Sub
 
         Public Sub SendMessage(message As TestMessage) Implements ITestListener.SendMessage

@@ -21,7 +21,7 @@ Public Class StartTests
 
     <Test>
     Public Sub StartShowsCompanyEmployeeAndTheCompanysMenus()
-        StringAssert.Contains("(UAB Testas)", Main.Text)
+        StringAssert.Contains("(UAB Testas)", MainWindow.Text)
         Assert.IsTrue(MenuItem("tsmiWarehouse").Available, "configured menu shown")
         Assert.IsTrue(MenuItem("tsmiPersonnel").Available)
         StringAssert.Contains("Jonaitis", MenuItem("tsmiEmployee").Text)
@@ -33,7 +33,7 @@ Public Class StartTests
         MenuItem("tsmiCloseAllWindows").PerformClick()
         Dim first = OpenFromMenu(Of GarveDex.frmSupplierDeliveryReport)("tsmiSupplierDeliveryReport")
         Dim second = OpenFromMenu(Of GarveDex.frmMeetingPlanReport)("tsmiMeetingPlanReport")
-        Assert.AreEqual(2, Main.MdiChildren.Length)
+        Assert.AreEqual(2, MainWindow.MdiChildren.Length)
         MenuItem("tsmiCascade").PerformClick()
         MenuItem("tsmiTileVertical").PerformClick()
         MenuItem("tsmiTileHorizontal").PerformClick()
@@ -41,10 +41,10 @@ Public Class StartTests
         Assert.That(first.Top, [Is].Not.EqualTo(second.Top).Or.Not.EqualTo(second.Left - first.Left + second.Left))
         MenuItem("tsmiCloseLastWindow").PerformClick()
         Pump()
-        Assert.AreEqual(1, Main.MdiChildren.Length)
+        Assert.AreEqual(1, MainWindow.MdiChildren.Length)
         MenuItem("tsmiCloseAllWindows").PerformClick()
         Pump()
-        Assert.AreEqual(0, Main.MdiChildren.Length)
+        Assert.AreEqual(0, MainWindow.MdiChildren.Length)
     End Sub
 
     <Test>
@@ -54,7 +54,7 @@ Public Class StartTests
         Pump()
         Assert.AreEqual("en-US", JalbeRa.MySQL.ConnInfo.GetCompanyLanguageFromWinReg())
         Assert.IsTrue(MenuItem("tsmiEnglish").Checked)
-        Assert.AreEqual(0, Main.MdiChildren.Length)
+        Assert.AreEqual(0, MainWindow.MdiChildren.Length)
         MenuItem("tsmiLithuanian").PerformClick()
         Assert.AreEqual("lt-LT", JalbeRa.MySQL.ConnInfo.GetCompanyLanguageFromWinReg())
     End Sub

@@ -6,7 +6,7 @@ Imports NUnit.Framework
 ''' the dialogs that come up (recorded and closed, so a test never hangs on one).
 ''' </summary>
 Public Module Ui
-    Public Main As frmMainCytaNo
+    Public MainWindow As frmMainCytaNo
     Public ReadOnly Dialogs As New List(Of String)
     Private WithEvents Watcher As New Timer With {.Interval = 100}
     ''' <summary>Button text pressed on the next message boxes; Nothing closes them.</summary>
@@ -23,8 +23,8 @@ Public Module Ui
 
     Public Sub StartProgram()
         Watcher.Start()
-        Main = New frmMainCytaNo()
-        Main.Show()
+        MainWindow = New frmMainCytaNo()
+        MainWindow.Show()
         Pump()
     End Sub
 
@@ -33,7 +33,8 @@ Public Module Ui
             If f.Modal AndAlso f.Visible Then
                 If OnModal IsNot Nothing AndAlso OnModal(f) Then Continue For
                 If f.GetType().Assembly IsNot GetType(Form).Assembly Then Continue For
-                Dim texts = String.Join(" ", Descendants(f).OfType(Of Label).Select(Function(l) l.Text))
+                Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Dim texts = If(field IsNot Nothing, CStr(field.GetValue(f)), String.Join(" ", Descendants(f).OfType(Of Label).Select(Function(l) l.Text)))
                 Dialogs.Add(f.Text & ": " & texts)
                 Dim button = Descendants(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = DialogAnswer)
                 If button IsNot Nothing Then button.PerformClick() Else f.Close()
@@ -73,7 +74,7 @@ Public Module Ui
                     walk(item.DropDownItems)
                 Next
             End Sub
-        walk(Descendants(Main).OfType(Of MenuStrip).First().Items)
+        walk(Descendants(MainWindow).OfType(Of MenuStrip).First().Items)
         Dim found = all.FirstOrDefault(Function(i) i.Name = name)
         Assert.IsNotNull(found, "no menu item " & name)
         Return found
