@@ -30,6 +30,14 @@ Namespace Microsoft.Office.Interop.Word
         ''' <summary>Word's old macro language; only FilePrintSetup is called, and there is no printer to set.</summary>
         Public ReadOnly Property WordBasic As Object = New WordBasic
 
+        ''' <summary>The document opened or selected last (FormPrintFromTemplate fills the one FormTemplates hands over).</summary>
+        Public ReadOnly Property ActiveDocument As Document
+            Get
+                If ActiveDoc Is Nothing Then Throw New COMException("This command is not available because no document is open.")
+                Return ActiveDoc
+            End Get
+        End Property
+
         ''' <summary>What Range.Select or Table.Select chose last.</summary>
         Public ReadOnly Property Selection As Selection
             Get
