@@ -29,6 +29,15 @@ Public Class StartTests
     End Sub
 
     <Test>
+    Public Sub StartKeepsConnectionSettingsWithThePasswordEncrypted()
+        Dim stored = Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Software\VB and VBA Program Settings\VELRORO9001_LAST CONNECTED COMPANY\PARAMETRAI", "MySQLPassword", "")
+        Assert.That(stored, [Is].Not.Empty.And.Not.EqualTo("cytano"))
+        Dim later As New JalbeRa.MySQL.Connection()
+        Assert.AreEqual(ConnectionState.Open, later.Connection.State)
+        Assert.AreEqual("TESTCO", JalbeRa.MySQL.ConnInfo.CustomerCompany)
+    End Sub
+
+    <Test>
     Public Sub WindowsMenuArrangesAndClosesChildWindows()
         MenuItem("tsmiCloseAllWindows").PerformClick()
         Dim first = OpenFromMenu(Of GarveDex.frmSupplierDeliveryReport)("tsmiSupplierDeliveryReport")
