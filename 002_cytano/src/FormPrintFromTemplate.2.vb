@@ -80,7 +80,8 @@ Partial Class FormPrintFromTemplate
                 If Not wApp Is Nothing Then wApp.Quit(False)
                 readyBusy = False
             End If
-            If Not onlybar Then EnableForm()
+            ' Also in progress-only mode: Mono ignores Close on a disabled form.
+            EnableForm()
         End Try
         If done And IsNothing(fileObject) And Not onlybar Then ShowButtons()
         If done And Sav Then Save()

@@ -549,9 +549,9 @@ Public Class FormPrintFromTemplate
     End Function
 
     Public Function GetPath(ByVal fn As String) As String
-        ' Everything from the last backslash on is removed, e.g. "C:\T\a.docx" gives "C:\T". The
-        ' path must contain a backslash; with none, InStrRev returns 0 and Remove gets a start
-        ' index of -1 and throws.
+        ' Everything from the last backslash on is removed, e.g. "C:\T\a.docx" gives "C:\T". A path
+        ' without one (Mono's "/tmp/T/a.docx") gives its folder the system's way.
+        If InStrRev(fn, "\") = 0 Then Return IO.Path.GetDirectoryName(fn)
         Return fn.Remove(InStrRev(fn, "\") - 1, fn.Count - InStrRev(fn, "\") + 1)
     End Function
 
