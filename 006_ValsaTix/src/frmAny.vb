@@ -19,6 +19,7 @@ Public Class frmAny
             ' forms.
             SetDBConnection()        'Après L'inneitialisation de l'objet cn
             ResMan = New JalbeRa.Region.ResourceManager(JalbeRa.MySQL.ConnInfo.GetCompanyLanguageFromWinReg(), strResourcesPath, "resource")
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then RaiseTextChangedOnSelection(Me)
 
         Catch ex As Exception
             ExceptionMessage(ex.Message, "frmAny.Load")
@@ -38,6 +39,19 @@ Public Class frmAny
         End Try
     End Sub
 
+
+    ''' <summary>
+    ''' Mono raises no TextChanged when the selection of a DropDownList combo changes (Windows Forms
+    ''' does, and the forms reload on it), so it is raised here on SelectedIndexChanged.
+    ''' </summary>
+    Private Sub RaiseTextChangedOnSelection(parent As Control)
+        For Each c As Control In parent.Controls
+            If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDownList Then
+                AddHandler CType(c, ComboBox).SelectedIndexChanged, Sub(sender, e) GetType(Control).GetMethod("OnTextChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(sender, {e})
+            End If
+            RaiseTextChangedOnSelection(c)
+        Next
+    End Sub
 
     Sub SetDBConnection()
         ' Takes all process arguments, the first being the executable path.
