@@ -25,6 +25,23 @@ Public Class ProductionTests
                End Function
     End Function
 
+    ''' <summary>A double-click on a cell, as the grid raises it.</summary>
+    Private Shared Sub DoubleClick(dgv As DataGridView, column As String, row As Integer)
+        Dim col = dgv.Columns(column).Index
+        dgv.CurrentCell = dgv.Rows(row).Cells(col)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", flags).Invoke(dgv, {New DataGridViewCellEventArgs(col, row)})
+        GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", flags).Invoke(dgv, {New DataGridViewCellMouseEventArgs(col, row, 5, 5, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))})
+    End Sub
+
+    Private Shared Function Cells(dgv As DataGridView, row As Integer, ParamArray columns As String()) As String
+        Return String.Join("|", columns.Select(Function(c) Convert.ToString(dgv.Rows(row).Cells(c).Value, Globalization.CultureInfo.InvariantCulture)))
+    End Function
+
+    Private Shared Function RowOf(dgv As DataGridView, column As String, value As String) As Integer
+        Return dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(column).Value.ToString() = value).Index
+    End Function
+
     <Test>
     Public Sub CapacitiesAreEditedAndSavedBehindPassword8()
         Execute("DELETE FROM gam_pajegumai WHERE pr_id IN (7001, 7002)")
@@ -117,5 +134,140 @@ Public Class ProductionTests
         Using picture = Image.FromFile(file)
             Assert.AreEqual(chart.Width, picture.Width)
         End Using
+    End Sub
+
+    <Test>
+    Public Sub OperationsGateRefusesNoneOrSeveralOvesGroups()
+        Try
+            Execute("UPDATE pg_seima SET del_date = NOW() WHERE pgs_id = 7010")
+            MenuItem("tsmiOperationsWorkflowAccounts").PerformClick()
+            Pump()
+            Execute("UPDATE pg_seima SET del_date = NULL WHERE pgs_id = 7010")
+            Execute("INSERT INTO pg_seima (pgs_id, kodas, pavad) VALUES (7099, 'OVES', 'Antra eiga')")
+            MenuItem("tsmiOperationsWorkflowAccounts").PerformClick()
+            Pump()
+        Finally
+            Execute("UPDATE pg_seima SET del_date = NULL WHERE pgs_id = 7010")
+            Execute("DELETE FROM pg_seima WHERE pgs_id = 7099")
+        End Try
+        Assert.AreEqual(2, Dialogs.Count)
+        StringAssert.Contains("Kataloge nėra grupių su kodu OVES", Dialogs(0))
+        StringAssert.Contains("Kataloge ne viena grupė su kodu OVES, bet 2", Dialogs(1))
+        Assert.AreEqual(0, MainWindow.MdiChildren.Length)
+    End Sub
+
+    <Test>
+    Public Sub OperationsShowDoneOfTotalPerOrderAndDrillDownToOneOperation()
+        Dim form = OpenFromMenu(Of RalviZa.frmProdOperOrders)("tsmiOperationsWorkflowAccounts")
+        Find(Of Button)(form, "btnPreview").PerformClick()
+        Pump()
+        Dim orders = Grid(form, "ucdgvOrdersMaster")
+        Dim row = RowOf(orders, "uzid", "7001")
+        Assert.AreEqual("GAM-7001|14|14 / 14|3 / 14|0 / 14", Cells(orders, row, "project", "total_products", "op_7011", "op_7012", "op_7013"))
+        orders.Refresh()
+        Pump()
+        Assert.AreEqual(ColorTranslator.FromHtml("#008000"), orders.Rows(row).Cells("op_7011").Style.BackColor)
+        Assert.AreEqual(ColorTranslator.FromHtml("#FFFF00"), orders.Rows(row).Cells("op_7012").Style.BackColor)
+        Assert.AreEqual(ColorTranslator.FromHtml("#FF0000"), orders.Rows(row).Cells("op_7013").Style.BackColor)
+
+        Dim positions As String = Nothing, operation As String = Nothing
+        OnModal = Function(f)
+                      If TypeOf f Is RalviZa.frmProdOperOrdersPositionsOperation Then
+                          Dim g = Grid(f, "ucdgvOrderPositionsOperation")
+                          If g.Rows.Count = 0 Then Return True
+                          operation = f.Text & "|" & Cells(g, RowOf(g, "WareName", "Stalas ąžuolinis"), "operation", "done", "remaining", "machines") & "|" & Cells(g, RowOf(g, "WareName", "Kėdė ąžuolinė"), "done")
+                          f.Close()
+                      ElseIf TypeOf f Is RalviZa.frmProdOperOrdersPositions Then
+                          If operation IsNot Nothing Then f.Close()
+                          Dim g = Grid(f, "ucdgvOrderPositions")
+                          If positions IsNot Nothing OrElse g.Rows.Count = 0 Then Return True
+                          Dim table = RowOf(g, "WareName", "Stalas ąžuolinis")
+                          positions = f.Text & "|" & Cells(g, table, "ProductQuantity", "op_7011", "op_7012") & "|" & Cells(g, RowOf(g, "WareName", "Kėdė ąžuolinė"), "op_7012")
+                          f.BeginInvoke(Sub() DoubleClick(g, "op_7012", table))
+                      Else
+                          Return False
+                      End If
+                      Return True
+                  End Function
+        DoubleClick(orders, "project", row)
+        Pump()
+        CollectionAssert.IsEmpty(Dialogs)
+        Assert.AreEqual("Operacijų eiga - Projektas 'GAM-7001'|10|10 / 10|3 / 10|0 / 4", positions)
+        Assert.AreEqual("Operacijų eiga (viena operacija) - Projektas 'GAM-7001'|Dažymas|3|7|Dažymo kamera|0", operation)
+    End Sub
+
+    <Test>
+    Public Sub ProfitabilityByGroupAndDoubleClickPicksTheWarehouse()
+        Dim form = OpenFromMenu(Of frmProductionProfitabilityReport)("tsmiProductionProfitabilityReport")
+        Dim groups = Find(Of CheckedListBox)(form, "cklbCatalogGroupNames")
+        For i = 0 To groups.Items.Count - 1
+            groups.SetItemChecked(i, groups.Items(i).ToString() = "Baldai")
+        Next
+        Pump()
+        Find(Of Button)(form, "btnPreview").PerformClick()
+        Pump()
+        Dim dgv = Grid(form, "ucdgvList")
+        Assert.AreEqual(3, dgv.Rows.Count, "two products and the totals row")
+        Dim table = RowOf(dgv, "ware_name", "Stalas ąžuolinis")
+        ' 10 tables received for 600, catalogue price 121 with 21 % VAT: 1000 without VAT.
+        Assert.AreEqual("Gamybos sandėlis|UAB Medienos tiekimas|600.00|1000.00|400.00|400.00", Cells(dgv, table, "Sandelis", "Adresatas", "cost_sum", "catalog_sum_wo_vat", "profit", "grp_7020"))
+        Assert.IsTrue(dgv.Columns("grp_7020").Visible)
+        Assert.AreEqual("80.00", Cells(dgv, RowOf(dgv, "ware_name", "Kėdė ąžuolinė"), "profit"))
+
+        DoubleClick(dgv, "Sandelis", table)
+        Pump()
+        CollectionAssert.IsEmpty(Dialogs)
+        Assert.AreEqual("Gamybos sandėlis", Find(Of ComboBox)(form, "cbWarehouse").Text)
+        dgv = Grid(form, "ucdgvList")
+        Assert.AreEqual(2, dgv.Rows.Count)
+        Assert.AreEqual("Stalas ąžuolinis", Cells(dgv, 0, "ware_name"))
+    End Sub
+
+    <Test>
+    Public Sub MaterialConsumptionReportShowsTheOrdersMaterialsAndItsParameters()
+        Dim form = OpenFromMenu(Of frmMaterConsumptInOrdersProductsRep)("tsmiMaterConsumptInOrdersProducts")
+        Find(Of ComboBox)(form, "cmbCustomer").SelectedIndex = Find(Of ComboBox)(form, "cmbCustomer").FindStringExact("UAB Baldų namai")
+        Find(Of Button)(form, "btnPreview").PerformClick()
+        Pump()
+        CollectionAssert.IsEmpty(Dialogs)
+        Dim viewer = Descendants(form).OfType(Of Microsoft.Reporting.WinForms.ReportViewer).Single()
+        Dim data = Find(Of DataGridView)(viewer, "Data")
+        Dim rows = data.Rows.Cast(Of DataGridViewRow).Select(Function(r) Cells(data, r.Index, "ord_num", "ware_name", "detail_name", "material_name", "material_cost_sum_for_product")).ToList()
+        ' 10 tables of 1.5 + 4 × 0.25 m² of board at 30 and 0.5 l of oil at 8; chairs have no bill of materials.
+        CollectionAssert.AreEquivalent({"GAM-7001|Stalas ąžuolinis|Stalviršis|Ąžuolo plokštė|450.00", "GAM-7001|Stalas ąžuolinis|Koja|Ąžuolo plokštė|300.00",
+                                        "GAM-7001|Stalas ąžuolinis|Apdaila|Aliejus|40.00", "GAM-7001|Kėdė ąžuolinė|||0.00"}, rows)
+        Dim parameters = Find(Of ListBox)(viewer, "Parameters").Items.Cast(Of String).ToList()
+        CollectionAssert.Contains(parameters, "CustomerValueFilterPar = UAB Baldų namai")
+
+        ' The report the viewer names ships in the program and declares the data set and every parameter set.
+        Dim rdl As XDocument
+        Using stream = GetType(frmMaterConsumptInOrdersProductsRep).Assembly.GetManifestResourceStream(viewer.LocalReport.ReportEmbeddedResource)
+            Assert.IsNotNull(stream, viewer.LocalReport.ReportEmbeddedResource)
+            rdl = XDocument.Load(stream)
+        End Using
+        Dim declared = rdl.Descendants().Where(Function(e) e.Name.LocalName = "ReportParameter").Select(Function(e) e.Attribute("Name").Value).ToList()
+        CollectionAssert.IsSubsetOf(parameters.Select(Function(p) p.Substring(0, p.IndexOf(" = "))).ToList(), declared)
+        Dim fields = rdl.Descendants().Where(Function(e) e.Name.LocalName = "DataField").Select(Function(e) e.Value).ToList()
+        CollectionAssert.AreEquivalent(data.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.DataPropertyName).ToList(), fields)
+        Assert.AreEqual("dsProductMaterials_table", rdl.Descendants().First(Function(e) e.Name.LocalName = "DataSet").Attribute("Name").Value)
+    End Sub
+
+    <Test>
+    Public Sub MachinesReportSumsTheWorkOfEachMachineInThePeriod()
+        Dim form = OpenFromMenu(Of frmGamKriaute)("tsmiGamKriaut")
+        Try
+            Assert.AreEqual("Gamybos staklių ataskaita", form.Text)
+            Dim dgv = Grid(form, "ucdgvList")
+            Assert.AreEqual("Pjovimas|2|14|7.00|Jonaitis Jonas", Cells(dgv, RowOf(dgv, "machine", "Formatinis pjūklas"), "operation", "records", "products", "hours", "workers"))
+            Find(Of DateTimePicker)(form, "dtpDateFrom").Value = Today.AddDays(-2)
+            Find(Of Button)(form, "btnPreview").PerformClick()
+            Pump()
+            dgv = Grid(form, "ucdgvList")
+            Assert.AreEqual("1|4|2.00", Cells(dgv, RowOf(dgv, "machine", "Formatinis pjūklas"), "records", "products", "hours"))
+            Assert.AreEqual("1|3", Cells(dgv, RowOf(dgv, "machine", "Dažymo kamera"), "records", "products"))
+            CollectionAssert.IsEmpty(Dialogs)
+        Finally
+            form.Close()
+        End Try
     End Sub
 End Class
