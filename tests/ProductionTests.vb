@@ -122,13 +122,12 @@ Public Class ProductionTests
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "cytano_t7_chart.png")
         IO.File.Delete(file)
         OnModal = Function(f)
-                      Dim save = Descendants(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
-                      If save Is Nothing Then Return False
+                      If f.Text <> "Save As" Then Return False
                       Descendants(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                      save.PerformClick()
+                      Descendants(f).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
                       Return True
                   End Function
-        Find(Of Button)(form, "btnSave").PerformClick()
+        Find(Of Button)(Find(Of Panel)(form, "paChartButtons"), "btnSave").PerformClick()
         Pump()
         CollectionAssert.IsEmpty(Dialogs)
         Using picture = Image.FromFile(file)
@@ -250,6 +249,40 @@ Public Class ProductionTests
         Dim fields = rdl.Descendants().Where(Function(e) e.Name.LocalName = "DataField").Select(Function(e) e.Value).ToList()
         CollectionAssert.AreEquivalent(data.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.DataPropertyName).ToList(), fields)
         Assert.AreEqual("dsProductMaterials_table", rdl.Descendants().First(Function(e) e.Name.LocalName = "DataSet").Attribute("Name").Value)
+    End Sub
+
+    <Test>
+    Public Sub ChartIsPreviewedAndPrinted()
+        Assume.That(Drawing.Printing.PrinterSettings.InstalledPrinters.Count > 0, "needs a printer (.ci/run sets up CUPS PDF)")
+        Dim form = OpenFromMenu(Of frmProductionPlanReport)("tsmiProductionPlanReport")
+        Find(Of TabControl)(form, "tcReportChart").SelectedTab = Find(Of TabPage)(form, "tpChart")
+        Pump()
+        Dim buttons = Find(Of Panel)(form, "paChartButtons")
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "cytano_t7_chart.ps")
+        IO.File.Delete(file)
+        Dim previewed = False
+        OnModal = Function(f)
+                      If TypeOf f Is PrintPreviewDialog Then
+                          previewed = Descendants(f).OfType(Of PrintPreviewControl).Single().Document IsNot Nothing
+                          f.Close()
+                      ElseIf f.Text = "Print" Then
+                          Descendants(f).OfType(Of CheckBox).First(Function(b) b.Text = "Print to fil&e").Checked = True
+                          Descendants(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                      ElseIf f.Text = "Save As" Then
+                          Descendants(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                          Descendants(f).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                      Else
+                          Return False
+                      End If
+                      Return True
+                  End Function
+        Find(Of Button)(buttons, "btnPreview").PerformClick()
+        Pump()
+        Find(Of Button)(buttons, "btnPrint").PerformClick()
+        Pump()
+        CollectionAssert.IsEmpty(Dialogs)
+        Assert.IsTrue(previewed)
+        StringAssert.Contains("%%Pages: 1", IO.File.ReadAllText(file))
     End Sub
 
     <Test>
