@@ -226,8 +226,16 @@ Public Class ProductionTests
     Public Sub MaterialConsumptionReportShowsTheOrdersMaterialsAndItsParameters()
         Dim form = OpenFromMenu(Of frmMaterConsumptInOrdersProductsRep)("tsmiMaterConsumptInOrdersProducts")
         Find(Of ComboBox)(form, "cmbCustomer").SelectedIndex = Find(Of ComboBox)(form, "cmbCustomer").FindStringExact("UAB Baldų namai")
-        Find(Of Button)(form, "btnPreview").PerformClick()
-        Pump()
+        Dim types = Find(Of CheckedListBox)(form, "cklbOrderTypes")
+        Dim checkTypes = Sub(codes As String())
+                             For i = 0 To types.Items.Count - 1
+                                 types.SetItemChecked(i, codes.Contains(CType(types.Items(i), JalbeRa.Core.ValueText).Value.ToString()))
+                             Next
+                             Pump()
+                             Find(Of Button)(form, "btnPreview").PerformClick()
+                             Pump()
+                         End Sub
+        checkTypes({"2", "11"})
         CollectionAssert.IsEmpty(Dialogs)
         Dim viewer = Descendants(form).OfType(Of Microsoft.Reporting.WinForms.ReportViewer).Single()
         Dim data = Find(Of DataGridView)(viewer, "Data")
@@ -237,6 +245,7 @@ Public Class ProductionTests
                                         "GAM-7001|Stalas ąžuolinis|Apdaila|Aliejus|40.00", "GAM-7001|Kėdė ąžuolinė|||0.00"}, rows)
         Dim parameters = Find(Of ListBox)(viewer, "Parameters").Items.Cast(Of String).ToList()
         CollectionAssert.Contains(parameters, "CustomerValueFilterPar = UAB Baldų namai")
+        CollectionAssert.Contains(parameters, "OrderTypesValueFilterPar = U,T")
 
         ' The report the viewer names ships in the program and declares the data set and every parameter set.
         Dim rdl As XDocument
@@ -249,6 +258,11 @@ Public Class ProductionTests
         Dim fields = rdl.Descendants().Where(Function(e) e.Name.LocalName = "DataField").Select(Function(e) e.Value).ToList()
         CollectionAssert.AreEquivalent(data.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.DataPropertyName).ToList(), fields)
         Assert.AreEqual("dsProductMaterials_table", rdl.Descendants().First(Function(e) e.Name.LocalName = "DataSet").Attribute("Name").Value)
+
+        ' Offers only (code 0, kind P): the customer order is left out.
+        checkTypes({"0"})
+        Assert.AreEqual(0, data.Rows.Count)
+        CollectionAssert.Contains(Find(Of ListBox)(viewer, "Parameters").Items, "OrderTypesValueFilterPar = P")
     End Sub
 
     <Test>
