@@ -143,8 +143,8 @@ Public Class frmKonkursBusenos
         ' day in both turns date filtering off rather than limiting the list to that day.
         If dtpEnd.Value.ToShortDateString <> dtpStart.Value.ToShortDateString Then
             datesFilter = "and (uz.patv >= @dateFrom and uz.patv <= @dateTo) "
-            sqlParams.Add(New MySqlParameter("@dateFrom", dtpStart.Value.ToShortDateString))
-            sqlParams.Add(New MySqlParameter("@dateTo", dtpEnd.Value.ToShortDateString))
+            sqlParams.Add(New MySqlParameter("@dateFrom", dtpStart.Value.Date))
+            sqlParams.Add(New MySqlParameter("@dateTo", dtpEnd.Value.Date))
         Else
             datesFilter = ""
         End If

@@ -491,12 +491,12 @@ Public Class frmOrdersDelaysReport
                 Exit Sub
             End If
 
-            'Nurodo tai eilutės rodyklę, kurioje yra pažymėta ląstelė.
-            iCurRowIndex = UcDGVMaster.DataGridView.SelectedCells(0).RowIndex
+            ' The row entered: Mono moves the selection only after RowEnter, so the selected
+            ' cell still lies in the row left.
+            iCurRowIndex = e.RowIndex
             row = UcDGVMaster.DataGridView.Rows(iCurRowIndex)
 
-            ' The field keeps the order id of the selected row, taken from the selected cell's row
-            ' rather than from e.RowIndex.
+            ' The field keeps the order id of the entered row.
             sMasterId = Convert.ToString(row.Cells("uzid").Value)
 
             ' The last grid row is never treated as an order: entering it clears the details
