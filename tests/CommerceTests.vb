@@ -64,11 +64,17 @@ Public Class CommerceTests
 
         Dim grid = master.DataGridView
         Dim rowOf = Function(number As String) grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("order_number").Value) = number)
-        grid.Refresh()
-        Pump()
-        Assert.AreEqual(ColorTranslator.FromHtml("#FF9999"), rowOf("U-8001").DefaultCellStyle.BackColor, "delayed")
-        Assert.AreEqual(ColorTranslator.FromHtml("#99FF99"), rowOf("U-8002").DefaultCellStyle.BackColor, "primary term")
-        Assert.AreEqual(ColorTranslator.FromHtml("#FFFF99"), rowOf("U-8003").DefaultCellStyle.BackColor, "production term")
+        Dim shown = Function(number As String)
+                        Dim area = grid.GetCellDisplayRectangle(grid.Columns("customer").Index, rowOf(number).Index, False)
+                        Dim at = grid.PointToScreen(New Point(area.Right - 3, area.Bottom - 3))
+                        Using screen As New Bitmap(1, 1), g = Graphics.FromImage(screen)
+                            g.CopyFromScreen(at, Point.Empty, New Size(1, 1))
+                            Return ColorTranslator.ToHtml(screen.GetPixel(0, 0))
+                        End Using
+                    End Function
+        Assert.AreEqual("#FF9999", shown("U-8001"), "delayed")
+        Assert.AreEqual("#99FF99", shown("U-8002"), "primary term")
+        Assert.AreEqual("#FFFF99", shown("U-8003"), "production term")
 
         Dim details = Find(Of RenraRel.ucDGV)(form, "UcDGVDetails")
         CollectionAssert.AreEquivalent({"Spinta ąžuolinė", "Stalas"}, Column(details, "product_name"), "lines of the first order")

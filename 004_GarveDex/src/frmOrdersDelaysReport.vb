@@ -522,7 +522,10 @@ Public Class frmOrdersDelaysReport
                 ' holding an HTML colour string.
                 If e.RowIndex < dgv.RowCount - 1 Then
                     Dim row As DataGridViewRow = dgv.Rows(e.RowIndex)
-                    row.DefaultCellStyle.BackColor = ColorTranslator.FromHtml(Trim(row.Cells("Color").Value.ToString))
+                    Dim rowColor As Color = ColorTranslator.FromHtml(Trim(row.Cells("Color").Value.ToString))
+                    ' Mono does not repaint a row whose style changes, so the row is invalidated to
+                    ' show its new colour.
+                    If row.DefaultCellStyle.BackColor <> rowColor Then row.DefaultCellStyle.BackColor = rowColor : dgv.InvalidateRow(e.RowIndex)
                 End If
             End If
 
