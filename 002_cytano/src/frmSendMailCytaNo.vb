@@ -29,8 +29,12 @@ Public Class frmSendMailCytaNo
         SplitContainerHorizontal.SplitterDistance = 95
     End Sub
 
-    ''' <summary>True when the recipients are given and each of them is a valid address.</summary>
+    ''' <summary>Set when Send did not go out; derived Send handlers run after this one and see it through ValidMail.</summary>
+    Private bSendFailed As Boolean
+
+    ''' <summary>True when the recipients are given and each of them is a valid address, and the send just made did not fail.</summary>
     Protected Function ValidMail() As Boolean
+        If bSendFailed Then Return False
         If Trim(tbEmailTo.Text) <> "" AndAlso Email.ValidateAddressesInTextBox(tbEmailTo) Then Return True
         MessageBox.Show("Neteisingas el. pašto adresas / Invalid e-mail address", Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         tbEmailTo.Focus()
@@ -42,7 +46,11 @@ Public Class frmSendMailCytaNo
     End Function
 
     Private Sub btnSendMail_Click(sender As Object, e As EventArgs) Handles btnSendMail.Click
-        If Not ValidMail() Then Exit Sub
+        bSendFailed = False
+        If Not ValidMail() Then
+            bSendFailed = True
+            Exit Sub
+        End If
         Try
             Using client As New SmtpClient(Parameter("tbEmailServer"), CInt(Val(Parameter("tbEmailPort"))))
                 client.EnableSsl = Parameter("cbEmailUseSSLconnection") = "1"
@@ -59,6 +67,7 @@ Public Class frmSendMailCytaNo
                 End Using
             End Using
         Catch ex As System.Exception
+            bSendFailed = True
             Exception.ExceptionMessage(ex.Message, "frmSendMailCytaNo.btnSendMail_Click")
         End Try
     End Sub

@@ -1,5 +1,6 @@
 -- The sold consigned goods reported in a consignor e-mail (post_id = tbl_posts_sold_cons_goods.id):
--- the sale document line (scnid, scdid) and stock card (sckid) with the values sent.
+-- the sale document line (scnid, scdid) and stock card (sckid) with the values sent. Deleting a mail
+-- deletes its lines (frmConsignation1 deletes the mail only), so its goods can be mailed again.
 CREATE TABLE IF NOT EXISTS tbl_sold_cons_goods (
   id INT AUTO_INCREMENT PRIMARY KEY,
   post_id INT NOT NULL,
@@ -17,5 +18,6 @@ CREATE TABLE IF NOT EXISTS tbl_sold_cons_goods (
   sold_date DATE NULL,
   get_document_number VARCHAR(50) NOT NULL DEFAULT '',
   KEY (post_id),
-  KEY (scdid)
+  KEY (scdid),
+  FOREIGN KEY (post_id) REFERENCES tbl_posts_sold_cons_goods (id) ON DELETE CASCADE
 ) DEFAULT CHARSET=utf8mb4;
