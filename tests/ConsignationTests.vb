@@ -18,11 +18,17 @@ Public Class ConsignationTests
         OnModal = Nothing
         MenuItem("tsmiCloseAllWindows").PerformClick()
         Execute("DELETE FROM tbl_posts_sold_cons_goods WHERE consignor_adrid IN (5001, 5002)")
-        Execute("DELETE FROM acc_tbl_parameters WHERE code IN ('cbConsignCollapseSamePositionsInEmail', 'tbEmailPort') AND darid = '1'")
+        ClearParameters()
         ' The server writes into a Maildir only when its new/cur/tmp folders are there.
         For Each folder In {"new", "cur", "tmp"}
             IO.Directory.CreateDirectory(IO.Path.Combine(MailDir, folder))
         Next
+    End Sub
+
+    ''' <summary>The employee's own values set here, which would outrank the global ones for other tests too.</summary>
+    <TearDown>
+    Public Sub ClearParameters()
+        Execute("DELETE FROM acc_tbl_parameters WHERE code IN ('cbConsignCollapseSamePositionsInEmail', 'tbEmailPort') AND darid = '1'")
     End Sub
 
     ''' <summary>Opens the list from its menu for March 2024 and the given consignor and warehouse, as shown.</summary>
@@ -103,16 +109,19 @@ Public Class ConsignationTests
         Assert.AreEqual("Iš viso: 2", dgv.Rows(dgv.Rows.Count - 1).Cells("product_code").Value, "sold up to 10 March")
         CollectionAssert.IsEmpty(Dialogs)
     End Sub
+
     <Test>
     Public Sub MailReportsTheGoodsGroupedToTheConsignorAndIsRecorded()
         Execute("INSERT INTO acc_tbl_parameters (code, darid, computer, par_value) VALUES ('cbConsignCollapseSamePositionsInEmail', '1', '', '1')")
         Dim frm = OpenGoods("UAB Konsignantas", "Konsignacinis sandėlis")
-        Dim shown As String = Nothing
+        Dim shown As String = Nothing, recipients As String = Nothing, subject As String = Nothing
         Dim mails = SendFromList(frm, {0, 1, 2, 3}, Sub(f, body)
-                                                         Assert.AreEqual("prekes@konsignantas.lt", Find(Of TextBox)(f, "tbEmailTo").Text)
-                                                         Assert.AreEqual("Parduotos konsignacinės prekės - UAB Testas", Find(Of TextBox)(f, "tbEmailSubject").Text)
+                                                         recipients = Find(Of TextBox)(f, "tbEmailTo").Text
+                                                         subject = Find(Of TextBox)(f, "tbEmailSubject").Text
                                                          shown = body
                                                      End Sub)
+        Assert.AreEqual("prekes@konsignantas.lt", recipients)
+        Assert.AreEqual("Parduotos konsignacinės prekės - UAB Testas", subject)
         StringAssert.StartsWith("Laba diena," & vbLf, shown)
         StringAssert.Contains("Konsignantas: UAB Konsignantas", shown)
         StringAssert.IsMatch("K-5001 +T-01 +Varžtas M8 +vnt +10,0000 +EUR +2,5000 +25,00 +PARD-5001, PARD-5002", shown, "one line for both sales of K-5001")
@@ -124,6 +133,7 @@ Public Class ConsignationTests
         StringAssert.Contains("To: prekes@konsignantas.lt", mails(0))
         StringAssert.Contains("Keturiasdešimt septyni EUR 50 ct", mails(0))
         StringAssert.Contains("PARD-5001, PARD-5002", mails(0))
+        Assert.AreEqual("Poveržlė ""Plati""", Query("SELECT product_title FROM tbl_sold_cons_goods WHERE scdid = 5004").Rows(0)(0), "quotes doubled for the fill come back single")
         Dim post = Posts().Rows
         Assert.AreEqual(1, post.Count)
         Assert.AreEqual({47.5D, 5001, 4L, "5001,5002,5003,5004"}, {post(0)("sent_sum"), post(0)("warehouse_paid"), post(0)("n"), post(0)("scdids")})
@@ -131,6 +141,7 @@ Public Class ConsignationTests
         Assert.AreEqual(1, Grid(frm).Rows.Count, "mailed goods leave the list")
         CollectionAssert.IsEmpty(Dialogs)
     End Sub
+
     <Test>
     Public Sub UngroupedMailHasALinePerSelectedSaleAndRecordsOnlyThose()
         Execute("INSERT INTO acc_tbl_parameters (code, darid, computer, par_value) VALUES ('cbConsignCollapseSamePositionsInEmail', '1', '', '0')")
@@ -166,5 +177,82 @@ Public Class ConsignationTests
         CollectionAssert.IsEmpty(SendFromList(frm, {0}))
         Assert.That(Dialogs, Has.One.StartsWith("frmSendMailCytaNo.btnSendMail_Click"))
         Assert.AreEqual(0, Posts().Rows.Count, "a mail that did not go out is not recorded")
+    End Sub
+
+    ''' <summary>
+    ''' Mails 5101 (sent 1 April 2024, two lines, not posted) and 5102 (3 April, one line, posted
+    ''' against SF-1), then the posting window from its menu, all mails shown.
+    ''' </summary>
+    Private Function OpenMails() As frmConsignation1
+        Execute("INSERT INTO tbl_posts_sold_cons_goods (id, consignor_adrid, warehouse_paid, sent_date_time, sent_sum, invoice_number, invoice_date, finally_posted) VALUES " &
+                "(5101, 5001, 5001, '2024-04-01 10:00:00', 22.50, NULL, NULL, 0), (5102, 5001, 5001, '2024-04-03 09:30:00', 15, 'SF-1', '2024-04-02', 1)")
+        Execute("INSERT INTO tbl_sold_cons_goods (id, post_id, scnid, scdid, sckid, product_code, product_title, unit, sold_quantity, currency_code, cost, cost_sum, sold_date, get_document_number) VALUES " &
+                "(5101, 5101, 5001, 5001, 5001, 'K-5001', 'Varžtas M8', 'vnt', 4, 'EUR', 2.5, 10, '2024-03-05', 'PARD-5001'), " &
+                "(5102, 5101, 5001, 5002, 5002, 'K-5002', 'Veržlė M8', 'vnt', 10, 'EUR', 1.25, 12.5, '2024-03-05', 'PARD-5001'), " &
+                "(5103, 5102, 5002, 5003, 5001, 'K-5001', 'Varžtas M8', 'vnt', 6, 'EUR', 2.5, 15, '2024-03-12', 'PARD-5002')")
+        Dim frm = OpenFromMenu(Of frmConsignation1)("tsmiPostingSoldConsignGoods")
+        Find(Of CheckBox)(frm, "cbEmailDate").Checked = False
+        Find(Of Button)(frm, "btnPreview").PerformClick()
+        Return frm
+    End Function
+
+    Private Function Ids(dgv As DataGridView) As Object()
+        Return dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("id").Value).ToArray()
+    End Function
+
+    <Test>
+    Public Sub SentMailsAreShownWithTheirGoodsAndPostedAgainstTheConsignorsInvoice()
+        Dim frm = OpenMails()
+        Dim master = Find(Of DataGridView)(frm, "dgvMaster")
+        Dim details = Find(Of DataGridView)(frm, "dgvDetails")
+        Assert.AreEqual({5102, 5101}, Ids(master))
+        Assert.AreEqual({5103}, Ids(details))
+        master.CurrentCell = master.Rows(1).Cells("consignor")
+        Assert.AreEqual({5101, 5102}, Ids(details))
+        Assert.AreEqual({"2", "14,0000", "22,50"}, {"laTotalValue", "laAmountSumValue", "laCostSumValue"}.Select(Function(n) Find(Of Label)(frm, n).Text).ToArray())
+
+        master.Rows(1).Cells("invoice_number").Value = "SF-77"
+        master.Rows(1).Cells("invoice_date").Value = #4/5/2024#
+        DialogAnswer = "Yes"
+        Find(Of Button)(frm, "btnPosting").PerformClick()
+        Dim row = Query("SELECT invoice_number, invoice_date, finally_posted, posted_darid FROM tbl_posts_sold_cons_goods WHERE id = 5101").Rows(0)
+        Assert.AreEqual(New Object() {"SF-77", #4/5/2024#, 1, 1}, row.ItemArray.Select(Function(v) If(TypeOf v Is SByte, CInt(v), v)).ToArray())
+
+        master.CurrentCell = master.Rows(Array.IndexOf(Ids(master), 5102)).Cells("invoice_number")
+        master.CurrentCell.Value = "SF-2"
+        Find(Of Button)(frm, "btnPosting").PerformClick()
+        Assert.AreEqual("SF-2", Query("SELECT invoice_number FROM tbl_posts_sold_cons_goods WHERE id = 5102 AND finally_posted = 1").Rows(0)(0), "posted mail's invoice changed")
+        Assert.That(Dialogs, Has.Some.Contains("Pakeisti sąskaitos-faktūros numerį"))
+
+        Dim sent = Find(Of ComboBox)(frm, "cmbEmailSentDatetimes")
+        sent.SelectedIndex = sent.Items.Cast(Of Object).ToList().FindIndex(Function(i) i.ToString().StartsWith("2024-04-01 10:00"))
+        Find(Of Button)(frm, "btnPreview").PerformClick() ' Mono's drop-down list raises no TextChanged that would reload
+        Assert.AreEqual({5101}, Ids(master), "mails sent at the time chosen")
+    End Sub
+
+    <Test>
+    Public Sub PostedMailIsNotDeletedAnUnpostedOneLosesALineOrIsDeletedWithItsGoods()
+        Dim frm = OpenMails()
+        Dim master = Find(Of DataGridView)(frm, "dgvMaster")
+        Dim details = Find(Of DataGridView)(frm, "dgvDetails")
+        DialogAnswer = "Yes"
+        Find(Of Button)(frm, "btnDelete").PerformClick()
+        Assert.That(Dialogs, Has.One.Contains("laiško šalinti negalima"))
+        Assert.AreEqual({5102, 5101}, Ids(master))
+
+        ' The Delete key in the goods: .NET's grid raises UserDeletingRow for the selected row (Mono's never does).
+        Dim pressDelete = Sub()
+                              details.Rows(0).Selected = True
+                              GetType(DataGridView).GetMethod("OnUserDeletingRow", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(details, {New DataGridViewRowCancelEventArgs(details.Rows(0))})
+                          End Sub
+        pressDelete()
+        Assert.That(Dialogs, Has.One.Contains("prekių iš laiško šalinti negalima"))
+        master.CurrentCell = master.Rows(1).Cells("consignor")
+        pressDelete()
+        Assert.AreEqual("5102", Query("SELECT GROUP_CONCAT(id) FROM tbl_sold_cons_goods WHERE post_id = 5101").Rows(0)(0), "line deleted")
+
+        Find(Of Button)(frm, "btnDelete").PerformClick()
+        Assert.AreEqual({5102}, Ids(master))
+        Assert.AreEqual(0, Query("SELECT * FROM tbl_sold_cons_goods WHERE post_id = 5101").Rows.Count, "its goods can be mailed again")
     End Sub
 End Class
