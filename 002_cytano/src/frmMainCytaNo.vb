@@ -585,6 +585,16 @@ Public Class frmMainCytaNo
         frm.WindowState = FormWindowState.Maximized
         frm.ShowDialog()
     End Sub
+    ''' <summary>
+    ''' The same form in its dated mode (any mode but "full"): the stock of each bunker on the date
+    ''' picked, under the form's own title "Bunkerių judėjimų ataskaita".
+    ''' </summary>
+    Private Sub TsmiWarehouseMovement_Click(sender As Object, e As EventArgs) Handles tsmiWarehouseMovement.Click
+        Dim frm As New FormWarehouseRemainder("date")
+        frm.ShowIcon = True
+        frm.WindowState = FormWindowState.Maximized
+        frm.ShowDialog()
+    End Sub
     Private Sub tsmiActivityDocuments_Click(sender As Object, e As EventArgs) Handles tsmiActivityDocuments.Click
         Try
             FormDocuments.ShowDialog()

@@ -377,7 +377,8 @@ Public Class frmPackagesReport
         Try
             If TypeOf sender Is DataGridView Then
                 If Not UcDGVMaster.DataGridView.CurrentCell Is Nothing AndAlso UcDGVMaster.DataGridView.SelectedCells.Count > 0 Then
-                    iRow = UcDGVMaster.DataGridView.SelectedCells(0).RowIndex
+                    ' The entered cell is the current one; Mono moves the selection to it only after CellEnter.
+                    iRow = UcDGVMaster.DataGridView.CurrentCell.RowIndex
                     Dim dgvrHelp As DataGridViewRow = UcDGVMaster.DataGridView.Rows(iRow)
 
                     sMasterId = Convert.ToString(dgvrHelp.Cells("prid").Value)
@@ -386,14 +387,14 @@ Public Class frmPackagesReport
                     ' The column name decides which documents are listed. The lt, eu and other
                     ' columns become country codes 0, 1 and 2. Any other column leaves sCountry
                     ' empty, and the details grid is then cleared.
-                    If LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "lt_received" OrElse _
-                       LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "lt_dispatched" Then
+                    If LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "lt_received" OrElse _
+                       LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "lt_dispatched" Then
                         sCountry = "0"
-                    ElseIf LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "eu_received" OrElse _
-                           LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "eu_dispatched" Then
+                    ElseIf LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "eu_received" OrElse _
+                           LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "eu_dispatched" Then
                         sCountry = "1"
-                    ElseIf LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "other_received" OrElse _
-                           LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "other_dispatched" Then
+                    ElseIf LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "other_received" OrElse _
+                           LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "other_dispatched" Then
                         sCountry = "2"
                     End If
 
@@ -401,14 +402,14 @@ Public Class frmPackagesReport
                     sDispatched = ""
                     ' Exactly one of sReceived and sDispatched is "1" for the six weight columns.
                     ' Both stay empty for any other column.
-                    If LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "lt_received" OrElse _
-                       LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "eu_received" OrElse _
-                       LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "other_received" Then
+                    If LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "lt_received" OrElse _
+                       LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "eu_received" OrElse _
+                       LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "other_received" Then
                         sReceived = "1"
                         sDispatched = "0"
-                    ElseIf LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "lt_dispatched" OrElse _
-                           LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "eu_dispatched" OrElse _
-                           LCase(Trim(UcDGVMaster.DataGridView.SelectedCells(0).OwningColumn.Name)) = "other_dispatched" Then
+                    ElseIf LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "lt_dispatched" OrElse _
+                           LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "eu_dispatched" OrElse _
+                           LCase(Trim(UcDGVMaster.DataGridView.CurrentCell.OwningColumn.Name)) = "other_dispatched" Then
                         sReceived = "0"
                         sDispatched = "1"
                     End If

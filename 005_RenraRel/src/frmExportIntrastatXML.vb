@@ -357,7 +357,9 @@ Public Class frmExportIntrastatXML
     Private Sub btnForm_Click(sender As Object, e As EventArgs) Handles btnForm.Click
         Try
             Me.DialogResult = DialogResult.OK
-            Me.Close()
+            ' Mono runs the FormClosing checks as soon as DialogResult is set and clears it when they
+            ' refuse; closing again then would close the form without the checks.
+            If Me.DialogResult = DialogResult.OK Then Me.Close()
 
             FormIntrastatXMLFile(IntrastatXMLFile)
         Catch ex As Exception
@@ -416,6 +418,7 @@ Public Class frmExportIntrastatXML
         Try
             ' File.CreateText overwrites an existing file and writes UTF-8 without a byte order
             ' mark, which matches the default first intro row.
+            Directory.CreateDirectory(strExportPath)
             Dim sw As StreamWriter = File.CreateText(IntrastatXMLFile)
             Dim strLine As String = ""
             Me.Cursor = Cursors.WaitCursor

@@ -3,10 +3,11 @@
 -- by document date (p_sign '1') or operation date (p_sign '0', scnopdat, else scndat). Filters
 -- (each empty or -1: none): warehouse p_warehouse_id, catalogue groups p_group_id_list (goods_v.pgs_id,
 -- ',' or p_delim separated), partner countries p_countries_codes_list and product types
--- p_product_type_list (goods_v.tipas), both p_delim separated, partner company or VAT code
--- p_company_code, partner p_adrid, document number fragment p_doc_no. p_round '1': values in whole
+-- p_product_type_list (goods_v.tipas), both p_delim separated, the reporting company's code or VAT
+-- code p_company_code (the company of the document's warehouse, sandeliai.im_id, else the main
+-- company), partner p_adrid, document number fragment p_doc_no. p_round '1': values in whole
 -- units. Net mass = quantity * goods_v.neto; the supplementary quantity is the quantity where the
--- product has a supplementary unit. 23 columns (field list below; the invoiced value is column 21).
+-- product has a supplementary unit. 23 columns, the line id first (field list below; the invoiced value is column 21).
 DELIMITER //
 DROP PROCEDURE IF EXISTS prc_intrastat_export //
 CREATE PROCEDURE prc_intrastat_export(IN p_sign VARCHAR(5), IN p_date_from VARCHAR(30), IN p_date_to VARCHAR(30),
@@ -21,12 +22,14 @@ BEGIN
   DECLARE v_countries TEXT DEFAULT UPPER(REPLACE(REPLACE(TRIM(IFNULL(p_countries_codes_list, '')), v_delim, ','), ' ', ''));
   DECLARE v_types TEXT DEFAULT REPLACE(REPLACE(TRIM(IFNULL(p_product_type_list, '')), v_delim, ','), ' ', '');
   DECLARE v_round INT DEFAULT IF(TRIM(IFNULL(p_round, '')) = '1', 0, 2);
+  DECLARE v_main INT DEFAULT NULL;
+  SELECT im_id INTO v_main FROM imones ORDER BY pagr DESC, im_id LIMIT 1;
 
-  SELECT n.scndat AS dok_data,
+  SELECT d.scdid AS id,
+         n.scndat AS dok_data,
          IFNULL(n.scnnr, '') AS dok_nr,
          IFNULL(r.adrorg, '') AS kontrahentas,
          IFNULL(r.adrpvmk, '') AS kontrahento_pvm_kodas,
-         IFNULL(s.pavad, '') AS sandelis,
          IFNULL(NULLIF(TRIM(g.g_kodas), ''), CAST(k.prid AS CHAR)) AS prekes_kodas,
          COALESCE(NULLIF(TRIM(d.pr_pvd), ''), z.pr_pavad, '') AS `Prekes pavadinimas`,
          IFNULL(g.kpn_kodas, '') AS `Prekes KPN kodas`,
@@ -54,6 +57,7 @@ BEGIN
   LEFT JOIN refadr r ON r.adrid = n.adrid
   LEFT JOIN sandeliai s ON s.paid = n.paid
   LEFT JOIN val v ON v.valid = n.valid
+  LEFT JOIN imones c ON c.im_id = COALESCE(s.im_id, v_main)
   WHERE n.del_date IS NULL
     AND ((TRIM(IFNULL(p_sale, '')) = '1' AND n.scntip = 'S') OR (TRIM(IFNULL(p_return, '')) = '1' AND n.scntip = 'GT'))
     AND (v_from IS NULL OR IF(TRIM(IFNULL(p_sign, '')) = '0', COALESCE(n.scnopdat, n.scndat), n.scndat) >= v_from)
@@ -62,7 +66,7 @@ BEGIN
     AND (v_groups = '' OR FIND_IN_SET(CAST(g.pgs_id AS CHAR), v_groups) > 0)
     AND (v_countries = '' OR FIND_IN_SET(UPPER(TRIM(r.sal_kodas)), v_countries) > 0)
     AND (v_types = '' OR FIND_IN_SET(TRIM(g.tipas), v_types) > 0)
-    AND (IFNULL(TRIM(p_company_code), '') = '' OR TRIM(r.adrimk) = TRIM(p_company_code) OR TRIM(r.adrpvmk) = TRIM(p_company_code))
+    AND (IFNULL(TRIM(p_company_code), '') = '' OR TRIM(p_company_code) IN (TRIM(c.pimkod_c), TRIM(c.pvmkod_c)))
     AND (IFNULL(TRIM(p_adrid), '') IN ('', '-1') OR n.adrid = TRIM(p_adrid))
     AND (IFNULL(TRIM(p_doc_no), '') = '' OR n.scnnr LIKE CONCAT('%', TRIM(p_doc_no), '%'))
   ORDER BY n.scndat, n.scnnr, d.scdid;
@@ -70,11 +74,11 @@ END //
 DELIMITER ;
 DELETE FROM tbl_fields_in_datasets_from_sp WHERE sp_name = 'prc_intrastat_export';
 INSERT INTO tbl_fields_in_datasets_from_sp (sp_name, ds_id, col_name, col_caption, hide, display_index, num_format, bold, sortable, `readonly`, totaltype, dyn_col) VALUES
-  ('prc_intrastat_export', '0', 'dok_data', 'Dokumento data', 0, 0, '#', 0, 1, 1, 1, 0),
-  ('prc_intrastat_export', '0', 'dok_nr', 'Dokumento Nr.', 0, 1, '', 0, 1, 1, 0, 0),
-  ('prc_intrastat_export', '0', 'kontrahentas', 'Kontrahentas', 0, 2, '', 0, 1, 1, 0, 0),
-  ('prc_intrastat_export', '0', 'kontrahento_pvm_kodas', 'Kontrahento PVM kodas', 0, 3, '', 0, 1, 1, 0, 0),
-  ('prc_intrastat_export', '0', 'sandelis', 'Sandėlis', 0, 4, '', 0, 1, 1, 0, 0),
+  ('prc_intrastat_export', '0', 'id', 'Eilutės id', 1, 0, '0', 0, 1, 1, 0, 0),
+  ('prc_intrastat_export', '0', 'dok_data', 'Dokumento data', 0, 1, '#', 0, 1, 1, 1, 0),
+  ('prc_intrastat_export', '0', 'dok_nr', 'Dokumento Nr.', 0, 2, '', 0, 1, 1, 0, 0),
+  ('prc_intrastat_export', '0', 'kontrahentas', 'Kontrahentas', 0, 3, '', 0, 1, 1, 0, 0),
+  ('prc_intrastat_export', '0', 'kontrahento_pvm_kodas', 'Kontrahento PVM kodas', 0, 4, '', 0, 1, 1, 0, 0),
   ('prc_intrastat_export', '0', 'prekes_kodas', 'Prekės kodas', 0, 5, '', 0, 1, 1, 0, 0),
   ('prc_intrastat_export', '0', 'Prekes pavadinimas', 'Prekės pavadinimas', 0, 6, '', 0, 1, 1, 0, 0),
   ('prc_intrastat_export', '0', 'Prekes KPN kodas', 'KN kodas', 0, 7, '', 0, 1, 1, 0, 0),

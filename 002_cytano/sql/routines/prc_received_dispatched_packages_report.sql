@@ -4,15 +4,15 @@
 -- packaging weight of a line = quantity * (goods_v.bruto - neto), split by the partner's country:
 -- Lithuania (lt_*, also a partner without a country), other European Union countries (eu_*,
 -- salis.unions = 'eu') and the rest (other_*). p_show_zero_weight '1': products with zero packaging
--- weight are shown too. Columns 2-3 describe the package, 4-7 received, 8-11 dispatched (the form
--- draws group captions over them); prid is read by name.
+-- weight are shown too. Column 0 is the product id (read by name), 1 the product, 2-3 describe the
+-- package, 4-7 received, 8-11 dispatched (the form draws group captions over them).
 DELIMITER //
 DROP PROCEDURE IF EXISTS prc_received_dispatched_packages_report //
 CREATE PROCEDURE prc_received_dispatched_packages_report(IN p_date_from VARCHAR(30), IN p_date_to VARCHAR(30), IN p_show_zero_weight VARCHAR(5))
 BEGIN
   DECLARE v_from DATE DEFAULT fnc_parse_date(p_date_from);
   DECLARE v_to DATE DEFAULT fnc_parse_date(p_date_to);
-  SELECT x.product_code, x.product_name, x.pakavimas, x.package_weight,
+  SELECT x.prid, CONCAT_WS(' ', x.product_code, NULLIF(x.product_name, '')) AS product, x.pakavimas, x.package_weight,
          ROUND(SUM(IF(x.dir = 'R' AND x.area = 0, x.w, 0)), 3) AS lt_received,
          ROUND(SUM(IF(x.dir = 'R' AND x.area = 1, x.w, 0)), 3) AS eu_received,
          ROUND(SUM(IF(x.dir = 'R' AND x.area = 2, x.w, 0)), 3) AS other_received,
@@ -20,8 +20,7 @@ BEGIN
          ROUND(SUM(IF(x.dir = 'D' AND x.area = 0, x.w, 0)), 3) AS lt_dispatched,
          ROUND(SUM(IF(x.dir = 'D' AND x.area = 1, x.w, 0)), 3) AS eu_dispatched,
          ROUND(SUM(IF(x.dir = 'D' AND x.area = 2, x.w, 0)), 3) AS other_dispatched,
-         ROUND(SUM(IF(x.dir = 'D', x.w, 0)), 3) AS total_dispatched,
-         x.prid
+         ROUND(SUM(IF(x.dir = 'D', x.w, 0)), 3) AS total_dispatched
   FROM (
     SELECT g.prid,
            IFNULL(NULLIF(TRIM(g.g_kodas), ''), CAST(g.prid AS CHAR)) AS product_code,
@@ -51,8 +50,8 @@ END //
 DELIMITER ;
 DELETE FROM tbl_fields_in_datasets_from_sp WHERE sp_name = 'prc_received_dispatched_packages_report';
 INSERT INTO tbl_fields_in_datasets_from_sp (sp_name, ds_id, col_name, col_caption, hide, display_index, num_format, bold, sortable, `readonly`, totaltype, dyn_col) VALUES
-  ('prc_received_dispatched_packages_report', '0', 'product_code', 'Prekės kodas', 0, 0, '', 0, 1, 1, 1, 0),
-  ('prc_received_dispatched_packages_report', '0', 'product_name', 'Prekės pavadinimas', 0, 1, '', 0, 1, 1, 0, 0),
+  ('prc_received_dispatched_packages_report', '0', 'prid', 'Prekės id', 1, 0, '0', 0, 1, 1, 0, 0),
+  ('prc_received_dispatched_packages_report', '0', 'product', 'Prekė', 0, 1, '', 0, 1, 1, 1, 0),
   ('prc_received_dispatched_packages_report', '0', 'pakavimas', 'Pakuotė', 0, 2, '', 0, 1, 1, 0, 0),
   ('prc_received_dispatched_packages_report', '0', 'package_weight', 'Vieneto pakuotės svoris, kg', 0, 3, '0.0000', 0, 1, 1, 0, 0),
   ('prc_received_dispatched_packages_report', '0', 'lt_received', 'Lietuvos', 0, 4, '0.000', 0, 1, 1, 2, 0),
@@ -62,5 +61,4 @@ INSERT INTO tbl_fields_in_datasets_from_sp (sp_name, ds_id, col_name, col_captio
   ('prc_received_dispatched_packages_report', '0', 'lt_dispatched', 'Lietuvą', 0, 8, '0.000', 0, 1, 1, 2, 0),
   ('prc_received_dispatched_packages_report', '0', 'eu_dispatched', 'ES šalis', 0, 9, '0.000', 0, 1, 1, 2, 0),
   ('prc_received_dispatched_packages_report', '0', 'other_dispatched', 'Kitas šalis', 0, 10, '0.000', 0, 1, 1, 2, 0),
-  ('prc_received_dispatched_packages_report', '0', 'total_dispatched', 'Iš viso', 0, 11, '0.000', 1, 1, 1, 2, 0),
-  ('prc_received_dispatched_packages_report', '0', 'prid', 'Prekės id', 1, 12, '0', 0, 1, 1, 0, 0);
+  ('prc_received_dispatched_packages_report', '0', 'total_dispatched', 'Iš viso', 0, 11, '0.000', 1, 1, 1, 2, 0);
