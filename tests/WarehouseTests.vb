@@ -52,7 +52,7 @@ Public Class WarehouseTests
         CollectionAssert.AreEqual({"DE", "DE", "LV"}, Column(Grid(f), "Salis gaveja"))
 
         Dim file = IO.Path.Combine(Application.StartupPath, "Export", "ucDGVintrastatXML.txt")
-        IO.File.Delete(file)
+        If IO.Directory.Exists(IO.Path.GetDirectoryName(file)) Then IO.Directory.Delete(IO.Path.GetDirectoryName(file), True)
         Dim shown As String = Nothing, clicked, refusedWithoutFile As Boolean
         OnModal = Function(m)
                       If TypeOf m IsNot RenraRel.frmExportIntrastatXML Then Return False
@@ -99,6 +99,7 @@ Public Class WarehouseTests
         Run(f, "T6 sandėlis", "btnPreview")
         CollectionAssert.AreEqual({"T6-P2", "T6-GP1"}, Column(Grid(f), "dok_nr"))
         CollectionAssert.AreEqual({"LV", "DE"}, Column(Grid(f), "Salis siunteja"))
+        CollectionAssert.IsEmpty(Dialogs, "the grid re-finds its rows by the id in its first column")
         Dim tables = Function(form As Form) Descendants(form).OfType(Of TreeView).First().Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "T6 Baldai").Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "T6 Stalai")
         tables(f).Checked = True
         Find(Of Button)(f, "btnPreview").PerformClick()
@@ -158,6 +159,7 @@ Public Class WarehouseTests
         Next
         Pump()
         CollectionAssert.AreEqual({"T6-S1", "T6-GT1"}, Column(details, "document_number"))
+        CollectionAssert.IsEmpty(Dialogs)
         f.Close()
     End Sub
 
