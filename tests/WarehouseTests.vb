@@ -257,6 +257,11 @@ Public Class WarehouseTests
         Pump()
         Assert.IsTrue(IO.File.Exists(IO.Path.Combine(documents, "PrekiuVietos.xls")), "the list")
         Assert.IsTrue(IO.File.Exists(layoutFile), "the layout")
+        Dim place = Find(Of ComboBox)(f, "cbVieta")
+        place.SelectedIndex = place.FindStringExact("C")
+        Find(Of Button)(f, "btnPreview").PerformClick()
+        Pump()
+        CollectionAssert.AreEquivalent({"C-2-3", "C-3-1"}, list.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Vieta").Value)))
         f.Close()
     End Sub
 End Class
