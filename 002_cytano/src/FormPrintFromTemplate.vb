@@ -613,7 +613,7 @@ Public Class FormPrintFromTemplate
                         wApp.Visible = True
                         wApp.WindowState = Word.WdWindowState.wdWindowStateMaximize
                         wApp.Activate()
-                        SetForegroundWindow(wDoc.ActiveWindow.Hwnd)
+                        If Environment.OSVersion.Platform = PlatformID.Win32NT Then SetForegroundWindow(wDoc.ActiveWindow.Hwnd)
                         Dim wddlgPrint As Word.Dialog = wApp.Dialogs(Word.WdWordDialog.wdDialogFilePrint)
                         wddlgPrint.NumCopies = copyCount
                         wddlgPrint.Show()
@@ -672,7 +672,7 @@ Public Class FormPrintFromTemplate
                     xlBook.Visible = True
                     xlBook.WindowState = Word.WdWindowState.wdWindowStateMaximize
                     xlSheet.Activate()
-                    SetForegroundWindow(xlBook.ActiveWindow.Hwnd)
+                    If Environment.OSVersion.Platform = PlatformID.Win32NT Then SetForegroundWindow(xlBook.ActiveWindow.Hwnd)
                     Dim xlApp_dialog_print = xlApp.Dialogs(Excel.XlBuiltInDialog.xlDialogPrint)
                     xlApp_dialog_print.NumCopies = copyCount
                     xlApp_dialog_print.Show()

@@ -370,11 +370,11 @@ Public Class FormTemplates
                     ss = ss.Split("_")(1)
                     Dim s2 As String = ss
                     If ss.Contains("<") Then s2 = ss.Split("<")(0)
-                    ' Example: 5 values starting at row 2 in a 2-row table. 2 < 5, so 5 rows are
-                    ' inserted, giving 7 rows.
-                    If table.Rows.Count < (dict2(s2).Count - row + 2) Then
+                    ' Rows are added when the values from this row on need more than the table has.
+                    ' Example: 5 values starting at row 2 need 6 rows; a 2-row table gets 4 more.
+                    If table.Rows.Count < (dict2(s2).Count + row - 1) Then
                         table.Select()
-                        wordApp.Selection.InsertRowsBelow(dict2(s2).Count - row + 2)
+                        wordApp.Selection.InsertRowsBelow(dict2(s2).Count + row - 1 - table.Rows.Count)
                     End If
                     If ss.Contains("<") Then
                         Dim total As Decimal = 0
@@ -415,7 +415,7 @@ Public Class FormTemplates
             ' Word is shown and progress reaches 100 even after an error.
             If Not IsNothing(wordApp) Then
                 wordApp.Visible = True
-                SetForegroundWindow(wordDoc.ActiveWindow.Hwnd)
+                If Environment.OSVersion.Platform = PlatformID.Win32NT Then SetForegroundWindow(wordDoc.ActiveWindow.Hwnd)
             End If
             SetProgressBarValue(100)
         End Try
@@ -717,7 +717,7 @@ Public Class FormTemplates
             rownr += 1
             ResMan.CompanyLanguage = ss
             wordApp.Visible = True
-            SetForegroundWindow(wordDoc.ActiveWindow.Hwnd)
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then SetForegroundWindow(wordDoc.ActiveWindow.Hwnd)
             Dim strPath As String = Application.StartupPath & Path.DirectorySeparatorChar & "Export"
             If Not Directory.Exists(strPath) Then CreateFullControlDirectory(strPath)
             strPath = strPath & Path.DirectorySeparatorChar & "Dokumentas"

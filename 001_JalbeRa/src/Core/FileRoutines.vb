@@ -178,6 +178,9 @@ Public Class FileRoutines
             Dim req As Net.WebClient = New Net.WebClient
 
             req.Credentials = New System.Net.NetworkCredential(ftpusername, ftppassword)
+            ' Callers join the parts with Path.AltDirectorySeparatorChar, "\" under Mono's MONO_IOMAP;
+            ' Windows' Uri reads "\" as "/" in an ftp address, Mono's does not.
+            ftpuri = ftpuri.Replace("\"c, "/"c)
             If ftpuri Like "ftp://*" = False Then
                 ftpuri = "ftp://" + ftpuri
             ElseIf ftpuri Like "ftp://*ftp://*" Then
