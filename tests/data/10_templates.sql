@@ -1,7 +1,5 @@
 -- Templates and documents (ids 10000-10999): an order with two lines and characteristics for the
--- offer, an invoice with two lines, the order's template file, and the mission "sablonai" a
--- launcher starts the program with to make a document (only the Templates menu).
-INSERT INTO catalogue_cytano (company_cd, mission, visible_menus, disabled_menus) VALUES ('TESTCO', 'sablonai', 'tsmiTemplates', '');
+-- offer, its template file on the FTP server, and an invoice with two lines.
 INSERT INTO dar (darid, useris, d_var, d_pav, paid, sandeliai, adminas) VALUES (10001, 'ona', 'Ona', 'Onaitė', 1, '1', 0);
 INSERT INTO refadr (adrid, adrorg, adrimk, adrpvmk, adradr, adrasm) VALUES
  (10001, 'UAB Pirkėjas', '300010001', 'LT100010001', 'Kauno g. 5, Kaunas', 'Petras Petraitis');
