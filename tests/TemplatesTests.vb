@@ -5,8 +5,8 @@ Imports W = DocumentFormat.OpenXml.Wordprocessing
 
 ''' <summary>
 ''' Documents from templates: the Templates window (an order offer from the order's template on
-''' the FTP server, an invoice from the kept template, as a launcher starts the program for them)
-''' and FormPrintFromTemplate's generate, save and preview.
+''' the FTP server and an invoice from a picked template, each in a program started for that
+''' document as a launcher does) and FormPrintFromTemplate's generate, save and preview.
 ''' </summary>
 <TestFixture>
 Public Class TemplatesTests
