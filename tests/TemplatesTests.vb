@@ -21,6 +21,11 @@ Public Class TemplatesTests
         Directory.CreateDirectory(work)
     End Sub
 
+    <TearDown>
+    Public Sub Clean()
+        Directory.Delete(work, True)
+    End Sub
+
     <Test>
     Public Sub OrderOfferIsMadeFromTheOrdersTemplateOnTheFtpServer()
         Dim remote = Path.Combine(Environment.GetEnvironmentVariable("CYTANO_FTP_DIR"), "docs", "charak_iv", "k")
