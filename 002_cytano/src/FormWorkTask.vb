@@ -434,7 +434,8 @@ Public Class FormWorkTask
                 g_index = DataGridView1.Rows.Count - 1
 
 
-                DataGridView1.Rows(g_index).ReadOnly = True
+                ' Cell by cell: under Mono a cell of a read-only row stays read-only.
+                For Each c As DataGridViewCell In DataGridView1.Rows(g_index).Cells : c.ReadOnly = True : Next
                 DataGridView1("pav", g_index).Value = "    " & m.pavadinimas
                 DataGridView1("vnt", g_index).Value = m.vnt
                 DataGridView1("kiekis", g_index).Value = RemoveZeroes(m.kiekis.ToString)

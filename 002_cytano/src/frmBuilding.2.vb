@@ -210,7 +210,8 @@ Partial Public Class frmBuilding
                 For Each darb As Darbas In sku.darbai
                     darb.index = DataGridView1.Rows.Count
                     DataGridView1.Rows.Add()
-                    DataGridView1.Rows(DataGridView1.RowCount - 1).ReadOnly = True
+                    ' Cell by cell: under Mono a cell of a read-only row stays read-only.
+                    For Each c As DataGridViewCell In DataGridView1.Rows(DataGridView1.RowCount - 1).Cells : c.ReadOnly = True : Next
 
                     DataGridView1.Item("+", DataGridView1.Rows.Count - 1).Value = "+"
                     DataGridView1.Item("tipas", DataGridView1.Rows.Count - 1).Value = "darbas"

@@ -88,7 +88,8 @@ Partial Public Class frmBuilding
                         darbas.index = DataGridView1.Rows.Count
 
                         DataGridView1.Rows.Add()
-                        DataGridView1.Rows.Item(DataGridView1.RowCount - 1).ReadOnly = True
+                        ' Cell by cell: under Mono a cell of a read-only row stays read-only.
+                        For Each c As DataGridViewCell In DataGridView1.Rows.Item(DataGridView1.RowCount - 1).Cells : c.ReadOnly = True : Next
 
                         ' Work items start marked "+" because the expand pass at the end hides
                         ' their resource rows; estimates and sections start as "-".

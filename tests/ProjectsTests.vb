@@ -1,0 +1,185 @@
+Imports JalbeRa.Core
+Imports NUnit.Framework
+
+''' <summary>The Projects menu: project management, reports, machines, worked time, work tasks, activity documents.</summary>
+<TestFixture>
+Public Class ProjectsTests
+    <SetUp>
+    Public Sub ClearDialogs()
+        Dialogs.Clear()
+        DialogAnswer = Nothing
+        OnModal = Nothing
+    End Sub
+
+    ''' <summary>Opens "Projektų vykdymo valdymas" and shows project 9001 for March 2024.</summary>
+    Private Function OpenBuilding() As frmBuilding
+        Dim f = OpenFromMenu(Of frmBuilding)("tsmiProjectManagement")
+        Dim list = Find(Of ListBox)(f, "ListBox1")
+        list.SelectedIndex = list.Items.Cast(Of DictionaryEntry).ToList().FindIndex(Function(d) CInt(d.Key) = 9001)
+        Find(Of DateTimePicker)(f, "DateTimePicker1").Value = #3/15/2024#
+        For Each name In {"CheckBox1", "CheckBox2", "CheckBox3"}
+            Find(Of CheckBox)(f, name).Checked = False
+        Next
+        Find(Of Button)(f, "Button1").PerformClick()
+        Pump()
+        Return f
+    End Function
+
+    Private Shared Function Row(grid As DataGridView, name As String) As DataGridViewRow
+        Return grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("pav").Value) = name)
+    End Function
+
+    Private Shared Function Num(value As Object) As Decimal
+        Return CDec(value)
+    End Function
+
+    Private Shared Sub ClickCell(grid As DataGridView, column As String, r As DataGridViewRow, Optional method As String = "OnCellClick")
+        GetType(DataGridView).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns(column).Index, r.Index)})
+    End Sub
+
+    Private Shared Sub EditCell(grid As DataGridView, cell As DataGridViewCell, text As String)
+        grid.CurrentCell = cell
+        Assert.IsTrue(grid.BeginEdit(True), "the cell opens for editing")
+        grid.EditingControl.Text = text
+        grid.EndEdit()
+    End Sub
+
+    Private Shared Function Visible(grid As DataGridView) As Integer
+        Return grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Visible)
+    End Function
+
+    <Test>
+    Public Sub BuildingShowsTheMonthsAccumulationOfAProject()
+        Dim f = OpenBuilding()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Assert.AreEqual(13, grid.RowCount, "2 estimates, 2 sections, 3 works, 6 components")
+        Dim work = Row(grid, "Stogo dengimas")
+        Assert.AreEqual({100D, 40D, 35D, 30D}, {"kiekis", "planas", "faktas", "atlikta"}.Select(Function(c) Num(work.Cells(c).Value)).ToArray())
+        Assert.AreEqual(570D, Num(work.Cells("men_kaina").Value), "month price without markups: 30 × 19")
+        Assert.AreEqual(570D, Num(Row(grid, "Stogas").Cells("men_kaina").Value))
+        Assert.AreEqual(250D, Num(Row(grid, "Fasadas").Cells("men_kaina").Value), "not accepted: the done 50 × 5")
+        Assert.AreEqual(600D, Num(Row(grid, "Stogdengio darbas").Cells("darbas").Value), "labour without markup")
+        CollectionAssert.IsEmpty(Dialogs)
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub BuildingMarkupVatAndNonInvoicedToggles()
+        Dim f = OpenBuilding()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Find(Of CheckBox)(f, "CheckBox1").Checked = True
+        Assert.AreEqual(600D, Num(Row(grid, "Stogo dengimas").Cells("men_kaina").Value), "with markups: 30 × 20")
+        Assert.AreEqual(720D, Num(Row(grid, "Stogdengio darbas").Cells("darbas").Value), "labour 600 × markup 1.2")
+        Find(Of CheckBox)(f, "CheckBox2").Checked = True
+        Assert.AreEqual(726D, Num(Row(grid, "Stogo dengimas").Cells("men_kaina").Value), "and VAT 21 %")
+        Assert.IsTrue(Row(grid, "Langų keitimas").Visible)
+        Find(Of CheckBox)(f, "CheckBox3").Checked = True
+        Assert.IsFalse(Row(grid, "Langų keitimas").Visible, "nothing done in March")
+        Assert.IsTrue(Row(grid, "Fasado dažymas").Visible)
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub BuildingCompletedQuantityEditKeepsToTheDoneAndSumsAgain()
+        Dim f = OpenBuilding()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        EditCell(grid, Row(grid, "Stogo dengimas").Cells("atlikta"), "50")
+        Assert.AreEqual(35D, Num(Row(grid, "Stogo dengimas").Cells("atlikta").Value), "no more than done (35)")
+        Assert.AreEqual(665D, Num(Row(grid, "Stogas").Cells("men_kaina").Value), "35 × 19")
+        EditCell(grid, Row(grid, "Stogo dengimas").Cells("atlikta"), "-3")
+        Assert.AreEqual(0D, Num(Row(grid, "Stogas").Cells("men_kaina").Value))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub BuildingExpandsAndCollapses()
+        Dim f = OpenBuilding()
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Assert.AreEqual(7, Visible(grid), "estimates, sections and works")
+        Find(Of Button)(f, "Button3").PerformClick()
+        Assert.AreEqual(2, Visible(grid))
+        Find(Of Button)(f, "Button2").PerformClick()
+        ClickCell(grid, "+", Row(grid, "Stogo dengimas"))
+        Assert.AreEqual(10, Visible(grid), "and the work's 3 components")
+        Find(Of Button)(f, "Button4").PerformClick()
+        Assert.AreEqual(13, Visible(grid))
+        ClickCell(grid, "+", Row(grid, "Fasado dažymas"))
+        Assert.AreEqual(11, Visible(grid))
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub BuildingFillsTheForma3Template()
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "t9_forma3")
+        IO.Directory.CreateDirectory(dir)
+        Dim template = IO.Path.Combine(dir, "Forma3_projektai.xlsx")
+        Dim shown = IO.Path.Combine(IO.Path.GetTempPath(), "Forma3_projektai.xlsx")
+        IO.File.Delete(shown)
+        Dim app As New Microsoft.Office.Interop.Excel.Application
+        Dim ws = app.Workbooks.Add().Sheets(1)
+        Dim cells = {"A1", "[client]", "B1", "[project_name]", "A3", "[start][estimate_name]", "B3", "[chapter_name]",
+                     "A4", "[job_name]", "B4", "[amount]", "D4", "[cost][next_job]", "A5", "[total]", "B5", "[total_with_vat]", "D5", "[end][next_estimate]"}
+        For i = 0 To cells.Length - 1 Step 2
+            ws.Range(cells(i)).Value = cells(i + 1)
+        Next
+        ws.SaveAs(template)
+        VelroroRegistry.SetVelroroParameter("1_frmBuilding_OpenTemplateWindows", "0")
+        Dim f = OpenBuilding()
+        OnModal = Function(m)
+                      If TypeOf m IsNot frmWriteToRegistry Then Return False
+                      Descendants(m).OfType(Of TextBox).First().Text = template
+                      Descendants(m).OfType(Of Button).First().PerformClick()
+                      Return True
+                  End Function
+        Find(Of Button)(f, "Button7").PerformClick()
+        Assert.AreEqual(template, VelroroRegistry.GetVelroroParameter("1_frmBuilding_Forma3", ""))
+        Find(Of Button)(f, "Button8").PerformClick()
+        Assert.IsTrue(IO.File.Exists(shown), "the filled workbook is saved")
+        Dim filled = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(shown).Sheets(1)
+        Dim v = Function(a As String) Convert.ToString(filled.Range(a).Value, Globalization.CultureInfo.InvariantCulture)
+        Assert.AreEqual({"UAB Statyba", "Mokyklos renovacija", "Stogas", "Stogo darbai", "Stogo dengimas", "30", "600", "600", "726", "Fasadas", "180"},
+                        {v("A1"), v("B1"), v("A3"), v("B3"), v("A4"), v("B4"), v("D4"), v("A5"), v("B5"), v("A6"), v("A8")})
+        CollectionAssert.IsEmpty(Dialogs)
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub BuildingAsksForTheTemplateWhenSetSo()
+        Dim f = OpenBuilding()
+        Dim asked As String = Nothing
+        OnModal = Function(m)
+                      If TypeOf m Is frmFormParameters Then
+                          Find(Of CheckBox)(m, "CbOpenTemplateWindows").Checked = True
+                      ElseIf TypeOf m Is frmWriteToRegistry Then
+                          asked = m.Text
+                      Else
+                          Return False
+                      End If
+                      m.Close()
+                      Return True
+                  End Function
+        Find(Of Button)(f, "Button5").PerformClick()
+        Assert.AreEqual("1", VelroroRegistry.GetVelroroParameter("1_frmBuilding_OpenTemplateWindows", ""))
+        Find(Of Button)(f, "Button8").PerformClick()
+        Assert.AreEqual("Formos 3 šablono vieta", asked)
+        VelroroRegistry.SetVelroroParameter("1_frmBuilding_OpenTemplateWindows", "0")
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub BuildingCarriesTheUnfinishedPlanOver()
+        Try
+            Dim f = OpenBuilding()
+            Find(Of Button)(f, "Button9").PerformClick()
+            Assert.That(Dialogs, Has.Some.Contains("Kiekiai sėkmingai perkelti"))
+            Dim plan = Query("SELECT tid, DATE_FORMAT(men, '%m') m, p_kiekis FROM turuz_menuo WHERE tid IN (9001, 9002) ORDER BY tid, men")
+            Assert.AreEqual({"9001 03 30", "9001 04 10", "9002 03 50", "9002 04 50"},
+                            plan.Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)} {r(1)} {CDec(r(2)):0}").ToArray(), "accepted 30 of 40; done 50 of 100")
+            Assert.AreEqual(13, Find(Of DataGridView)(f, "DataGridView1").RowCount)
+            f.Close()
+        Finally
+            Execute("DELETE FROM turuz_menuo WHERE tid IN (9001, 9002) AND men = '2024-04-01'")
+            Execute("UPDATE turuz_menuo SET p_kiekis = IF(tid = 9001, 40, 100) WHERE tid IN (9001, 9002)")
+        End Try
+    End Sub
+End Class
