@@ -182,4 +182,78 @@ Public Class ProjectsTests
             Execute("UPDATE turuz_menuo SET p_kiekis = IF(tid = 9001, 40, 100) WHERE tid IN (9001, 9002)")
         End Try
     End Sub
+    <Test>
+    Public Sub AccumulationReportShowsProjectCostsAndTheirMonths()
+        Dim grid As String() = Nothing, months As String() = Nothing, settings As Boolean, handled As Boolean
+        OnModal = Function(m)
+                      If TypeOf m Is frmFormParameters Then
+                          settings = True
+                      ElseIf TypeOf m Is FormAccumulationReport AndAlso Not handled Then
+                          handled = True
+                          Find(Of ComboBox)(m, "cbProjects").SelectedValue = 9001
+                          Find(Of DateTimePicker)(m, "dtpStart").Value = #2/1/2024#
+                          Find(Of DateTimePicker)(m, "dtpEnd").Value = #3/31/2024#
+                          Find(Of Button)(m, "btnPreview").PerformClick()
+                          Dim dgv = Find(Of DataGridView)(m, "DataGridView1")
+                          grid = dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", {1, 2, 3, 4, 7, 10, 11, 14}.Select(Function(c) $"{r.Cells(c).Value:0.##}"))).ToArray()
+                          Find(Of Button)(m, "btnMoreInfo").PerformClick()
+                          Dim popup = Application.OpenForms.OfType(Of ValsaTix.frmDgv).Last()
+                          months = Descendants(popup).OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(0).Value} {r.Cells(1).Value:0.##} {r.Cells(4).Value:0.##}").ToArray()
+                          popup.Close()
+                          m.BeginInvoke(Sub() Find(Of Button)(m, "btnSettings").PerformClick())
+                          Return True
+                      ElseIf TypeOf m IsNot FormAccumulationReport Then
+                          Return False
+                      ElseIf Not settings Then
+                          Return True
+                      End If
+                      m.Close()
+                      Return True
+                  End Function
+        MenuItem("tsmiSankaupine").PerformClick()
+        Assert.AreEqual({"Statyba|Mokyklos renovacija|3520|1080|330|2710|180|2980"}, grid, "planned, done, accepted")
+        StringAssert.EndsWith("(2024-02) 0 0", months(0))
+        StringAssert.EndsWith("(2024-03) 480 330", months(1))
+        Assert.IsTrue(settings)
+        CollectionAssert.IsEmpty(Dialogs)
+    End Sub
+
+    <Test>
+    Public Sub DailyReportShowsTheDaysWork()
+        Dim f = OpenFromMenu(Of frmDienosAtaskaita)("tsmiDienosAtaskaita")
+        Find(Of DateTimePicker)(f, "dtpDate").Value = #3/5/2024#
+        Find(Of Button)(f, "btnPreview").PerformClick()
+        Dim rows = Find(Of DataGridView)(f, "dgvVelroroDGV").Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(1).Value) = "Mokyklos renovacija")
+        Assert.AreEqual({"Fasadas Fasado dažymas 50 Onaitė Ona 6", "Stogas Stogo dengimas 20 Onaitė Ona, Petraitis Petras 16"},
+                        rows.Select(Function(r) $"{r.Cells(2).Value} {r.Cells(3).Value} {r.Cells(5).Value:0.##} {r.Cells(7).Value} {r.Cells(10).Value:0.##}").ToArray())
+        CollectionAssert.IsEmpty(Dialogs)
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub ManufactureStatisticFiltersAndExports()
+        Dim f = OpenFromMenu(Of FrmManufactureStatistic)("tsmiGamybStatist")
+        Find(Of ComboBox)(f, "cbProjects").SelectedValue = 9001
+        Find(Of DateTimePicker)(f, "dtpStart").Value = #3/1/2024#
+        Find(Of DateTimePicker)(f, "dtpEnd").Value = #3/31/2024#
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Dim preview = Function() As String()
+                          Find(Of Button)(f, "btnPreview").PerformClick()
+                          Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(1).Value} {r.Cells(4).Value:0.##}").ToArray()
+                      End Function
+        Assert.AreEqual({"9001 Stogo dengimas 50", "9002 Fasado dažymas 40"}, preview(), "labour of the works")
+        Find(Of CheckBox)(f, "ChkMedziagos").Checked = True
+        Assert.AreEqual(5, preview().Length, "and their materials and machines")
+        Find(Of ComboBox)(f, "cbDarbuotojas").SelectedValue = 9001
+        CollectionAssert.AreEquivalent({"9001 Stogo dengimas 50", "9001 Čerpės 1000", "9001 Kranas 10"}, preview(), "works Petras worked on")
+        Dim docs = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        IO.File.Delete(IO.Path.Combine(docs, "GamybStatistika.xls"))
+        Find(Of Button)(f, "btnPrint").PerformClick()
+        Assert.That(Dialogs, Has.Some.Contains("GamybStatistika.xls"))
+        Dim sheet = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(IO.Path.Combine(docs, "GamybStatistika.xls")).Sheets("GamybStatistik")
+        Assert.AreEqual({"C1 Objektas", "9001 Stogo dengimas"}, {CStr(sheet.Range("A1").Value), CStr(sheet.Range("B2").Value)})
+        Find(Of Button)(f, "btnXML").PerformClick()
+        StringAssert.Contains("<C2_x0020_Darbas>9001 Kranas</C2_x0020_Darbas>", IO.File.ReadAllText(IO.Path.Combine(docs, "GamybStatistika2.xml")))
+        f.Close()
+    End Sub
 End Class

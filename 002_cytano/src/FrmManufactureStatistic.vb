@@ -349,7 +349,7 @@ Public Class FrmManufactureStatistic
             strDarb = " and t.tid in (select ta1.tid from turuz_diena ta1 join turuz_diena_darb ta2 on ta1.id=ta2.td_id and ta2.darid = @darid )"
             sqlParams.Add(New MySqlParameter("@darid", cbDarbuotojas.SelectedValue.ToString))
         End If
-        sql1 = sql1 & sql2 & strDarb
+        sql1 = sql1 & strDarb & sql2 & If(sql2 = "", "", Replace(strDarb, " t.tid", " t2.tid"))
         ' The connection opens here and closes only after the grid is bound, further down.
         conn.Open()
         Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(sql1, conn)
