@@ -256,4 +256,70 @@ Public Class ProjectsTests
         StringAssert.Contains("<C2_x0020_Darbas>9001 Kranas</C2_x0020_Darbas>", IO.File.ReadAllText(IO.Path.Combine(docs, "GamybStatistika2.xml")))
         f.Close()
     End Sub
+    ''' <summary>Opens the machine schedule for 7-20 January 2030 and gives the grid row of the crane (prid 9005).</summary>
+    Private Function OpenMechGraph(ByRef crane As DataGridViewRow) As FormMechGraph
+        Dim f = OpenFromMenu(Of FormMechGraph)("tsmiMechGraf")
+        Find(Of DateTimePicker)(f, "DateTimePickerNuo").Value = #1/7/2030#
+        Find(Of DateTimePicker)(f, "DateTimePickerIki").Value = #1/20/2030#
+        Pump()
+        crane = Find(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("cprid").Value) = 9005)
+        Return f
+    End Function
+
+    ''' <summary>Selects days of a machine row as the user does: double click on the last day, click on the first.</summary>
+    Private Shared Sub SelectDays(f As Form, r As DataGridViewRow, firstDay As Integer, Optional lastDay As Integer = 0)
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        If lastDay > 0 Then ClickCell(grid, $"cb{lastDay - 6}", r, "OnCellDoubleClick")
+        ClickCell(grid, $"cb{firstDay - 6}", r)
+    End Sub
+
+    Private Shared Function Reservation() As String
+        Dim t = Query("SELECT uzid, darid, DATE_FORMAT(nuo_dat, '%d'), DATE_FORMAT(iki_dat, '%d'), nuoma, del_date IS NOT NULL FROM turuz_nuom WHERE prid = 9005 ORDER BY tnid DESC LIMIT 1")
+        Return String.Join(" ", t.Rows(0).ItemArray)
+    End Function
+
+    <Test>
+    Public Sub MechGraphAddsFlagsShortensAndDeletesReservations()
+        Execute("DELETE FROM turuz_nuom WHERE prid = 9005")
+        Dim crane As DataGridViewRow = Nothing
+        Dim f = OpenMechGraph(crane)
+        Find(Of Button)(f, "BAddF").PerformClick()
+        SelectDays(f, crane, 8, 10)
+        Find(Of ComboBox)(f, "ComboBoxProjPrideti").SelectedValue = 9001
+        Find(Of Button)(f, "BPrideti").PerformClick()
+        Assert.AreEqual("9001 1 08 10 0 0", Reservation())
+        Assert.AreEqual({"1", "1", "1", ""}, {3, 4, 5, 6}.Select(Function(c) Convert.ToString(crane.Cells(c).Value)).ToArray(), "8-10 January drawn")
+        SelectDays(f, crane, 9)
+        Find(Of CheckBox)(f, "cbNuoma").Checked = True
+        Find(Of Button)(f, "bSave").PerformClick()
+        Assert.AreEqual("9001 1 08 10 1 0", Reservation(), "rented")
+        SelectDays(f, crane, 9, 10)
+        Find(Of Button)(f, "BDelete").PerformClick()
+        Assert.AreEqual("9001 1 08 09 1 0", Reservation(), "shortened to the 9th")
+        SelectDays(f, crane, 8, 10)
+        Find(Of Button)(f, "BDelete").PerformClick()
+        Assert.AreEqual("9001 1 08 09 1 1", Reservation())
+        Assert.AreEqual({": Pridėta.", ": Išsaugota.", ": Ištrinta dalinai.", ": Ištrinta."}, Dialogs.ToArray())
+        f.Close()
+    End Sub
+
+    <Test>
+    Public Sub MechGraphLeavesOthersReservationsToTheirOwnersAndAdmins()
+        Execute("DELETE FROM turuz_nuom WHERE prid = 9005")
+        Execute("INSERT INTO turuz_nuom (uzid, prid, darid, nuo_dat, iki_dat) VALUES (9001, 9005, 9002, '2030-01-08', '2030-01-10')")
+        Execute("UPDATE dar SET adminas = 0 WHERE darid = 1")
+        Try
+            Dim crane As DataGridViewRow = Nothing
+            Dim f = OpenMechGraph(crane)
+            SelectDays(f, crane, 8, 10)
+            Find(Of Button)(f, "BDelete").PerformClick()
+            Find(Of CheckBox)(f, "cbNuoma").Checked = True
+            Find(Of Button)(f, "bSave").PerformClick()
+            Assert.AreEqual("9001 9002 08 10 0 0", Reservation())
+            Assert.AreEqual({": Galima ištrinti tik sau priklausančius įrašus.", ": Galima išsaugoti tik sau priklausančius įrašus."}, Dialogs.ToArray())
+            f.Close()
+        Finally
+            Execute("UPDATE dar SET adminas = 1 WHERE darid = 1")
+        End Try
+    End Sub
 End Class

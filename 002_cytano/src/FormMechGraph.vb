@@ -515,6 +515,8 @@ Public Class FormMechGraph
             cd = cd.AddDays(1)
 
             Dim newColumn As DataGridViewColumn = DataGridView1.Columns("cb1").Clone()
+            ' Mono's Clone shares the cell style with cb1; each day keeps its own, as under .NET.
+            newColumn.DefaultCellStyle = New DataGridViewCellStyle(newColumn.DefaultCellStyle)
             newColumn.Name = String.Format("cb{0}", counter + 1)
             newColumn.HeaderText = String.Format("{0} -{1}", dateString(cd.Month), dateString(cd.Day))
 
