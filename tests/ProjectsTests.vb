@@ -322,4 +322,31 @@ Public Class ProjectsTests
             Execute("UPDATE dar SET adminas = 1 WHERE darid = 1")
         End Try
     End Sub
+    <Test>
+    Public Sub WagesShowWorkedHoursAndEarningsAgainstThePrice()
+        Dim f = OpenFromMenu(Of FormWages)("tsmiDirbtasLaikas")
+        Find(Of DateTimePicker)(f, "DateTimePicker1").Value = #3/1/2024#
+        Find(Of DateTimePicker)(f, "DateTimePicker2").Value = #3/31/2024#
+        Find(Of ComboBox)(f, "ComboBox2").SelectedValue = 9001
+        Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+        Dim rows = Function() grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) String.Join("|", {"darbas", "data", "darbuotojas", "valandos", "uzdarbis", "pagal_valandas", "atlikimas", "balansas"}.Select(Function(c) $"{r.Cells(c).Value:0.##}"))).ToArray()
+        Assert.AreEqual({"Mokyklos renovacija||||335|24||-311", "Stogas||||260|19||-241", "Stogo dengimas||||260|19|35%|-241",
+                         "|2024-03-05|Petraitis Petras|8|80|||", "|2024-03-05|Onaitė Ona|8|100|||", "|2024-03-06|Petraitis Petras|8|80|||",
+                         "Fasadas||||75|5||-70", "Fasado dažymas||||75|5|25%|-70", "|2024-03-05|Onaitė Ona|6|75|||"}, rows())
+        Find(Of ComboBox)(f, "ComboBox1").Text = "Onaitė Ona"
+        Find(Of CheckBox)(f, "CheckBox1").Checked = True
+        Assert.AreEqual(7, rows().Length, "Petras' days hidden")
+        Assert.AreEqual(175D, CDec(grid(grid.Columns("uzdarbis").Index, 0).Value), "totals of the shown workers")
+        Dim categories As Form = Nothing
+        OnModal = Function(m)
+                      If TypeOf m IsNot FormWorkerCategories Then Return False
+                      categories = m
+                      m.Close()
+                      Return True
+                  End Function
+        Find(Of Button)(f, "Button1").PerformClick()
+        Assert.IsNotNull(categories, "administrators open the worker categories")
+        CollectionAssert.IsEmpty(Dialogs)
+        f.Close()
+    End Sub
 End Class

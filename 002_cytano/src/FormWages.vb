@@ -188,7 +188,6 @@ Public Class FormWages
         ' adds a header when samatos_id or tid changes from the previous record. darbas_index
         ' holds each job header's grid row and samatos_index holds section header rows.
         ' Suskaiciuoti_sumas finds its row ranges from both, so rows must be added in this order.
-        projektai.samatos_index.Add(i)
         projektai.darbas_index.Add(2)
 
         For y = 0 To projektai.darid.Count - 1
@@ -560,6 +559,8 @@ Public Class FormWages
                     ' At the last job of a section or of the whole list, the accumulated totals
                     ' are written to row j and added to the grand total, then reset.
                     If treciasuma Then
+                        ' The section's own row, where its totals go.
+                        j = projektai.samatos_index(darb_index)
                         DataGridView1("uzdarbis", j).Value = suma_proj(0)
                         DataGridView1("pagal_valandas", j).Value = suma_proj(1)
                         DataGridView1("balansas", j).Value = suma_proj(2)
