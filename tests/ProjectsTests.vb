@@ -349,4 +349,101 @@ Public Class ProjectsTests
         CollectionAssert.IsEmpty(Dialogs)
         f.Close()
     End Sub
+    <Test>
+    Public Sub WorkTaskShowsTheMonthsMaterialsAndSavesWhatWasDone()
+        Execute("DELETE FROM WorkTask_atl_k WHERE proj_id = 9001")
+        Dim shown As String() = Nothing, again As String = Nothing, saved As DataTable = Nothing
+        OnModal = Function(m)
+                      If TypeOf m IsNot FormWorkTask Then Return False
+                      Dim list = Find(Of ListBox)(m, "ListBox1")
+                      list.SelectedIndex = list.Items.Cast(Of DictionaryEntry).ToList().FindIndex(Function(d) CInt(d.Key) = 9001)
+                      Find(Of MonthCalendar)(m, "MonthCalendar1").SetDate(#3/15/2024#)
+                      Dim grid = Find(Of DataGridView)(m, "DataGridView1")
+                      Dim view = Sub() Find(Of Button)(m, "Button1").PerformClick()
+                      Dim tiles = Function() grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) $"{CStr(r.Cells("pav").Value).Trim()} {r.Cells("vnt").Value} {r.Cells("kiekis").Value}".Trim()).ToArray()
+                      view()
+                      shown = tiles()
+                      Dim tiles3 = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("pav").Value).Trim() = "Čerpės")
+                      EditCell(grid, tiles3.Cells("atlikta"), "100")
+                      Find(Of Button)(m, "Button2").PerformClick()
+                      EditCell(grid, tiles3.Cells("atlikta"), "120")
+                      Find(Of Button)(m, "Button2").PerformClick()
+                      saved = Query("SELECT eil_nr, kiekis FROM WorkTask_atl_k WHERE proj_id = 9001 AND dat = '2024-03-01'")
+                      view()
+                      Dim r3 = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("pav").Value).Trim() = "Čerpės")
+                      again = $"{r3.Cells("atlikta").Value} {r3.Cells("visas").Value} {r3.Cells("proc").Value}"
+                      m.Close()
+                      Return True
+                  End Function
+        MenuItem("tsmiDarbuUzduotys").PerformClick()
+        Assert.AreEqual({"Stogas", "Darbo jėga žm.val. 20", "Čerpės vnt 400", "Mechanizmai maš.val. 4", "Fasadas", "Darbo jėga žm.val. 20", "Dažai l 30"}, shown)
+        Assert.AreEqual(1, saved.Rows.Count, "one row a material and month")
+        Assert.AreEqual(120D, CDec(saved.Rows(0)("kiekis")))
+        Assert.AreEqual("120 120 30", again, "done this month, in all, per cent of the plan")
+        CollectionAssert.IsEmpty(Dialogs)
+    End Sub
+    <Test>
+    Public Sub DocumentsAreAddedEditedGivenWorkersAndFilesExportedAndDeleted()
+        Dim upload = IO.Path.Combine(IO.Path.GetTempPath(), "t9_leidimas.pdf")
+        IO.File.WriteAllText(upload, "leidimas")
+        Dim sep = IO.Path.DirectorySeparatorChar
+        Dim export = $"C:{sep}VelroroFailaiDarbiniai{sep}_WorkingFiles{sep}Exported{sep}DokumentuEksportas.xlsx"
+        IO.File.Delete(export)
+        Dim uzid As Integer, workers As String = Nothing, file As String = Nothing, stored As DataTable = Nothing, failed As String = Nothing
+        Dim run = Sub(docs As Form)
+                      Try
+                          Dim grid = Find(Of DataGridView)(docs, "DataGridView1")
+                          Find(Of Button)(docs, "btnNewDocument").PerformClick()
+                          Dim r = grid.Rows(grid.RowCount - 1)
+                          uzid = CInt(r.Cells("uzid").Value)
+                          EditCell(grid, r.Cells("docNr"), "V-7")
+                          EditCell(grid, r.Cells("docName"), "Statybos leidimas")
+                          EditCell(grid, r.Cells("notes"), "Skubu")
+                          ClickCell(grid, "workers", r)
+                          Dim all = Find(Of ComboBox)(docs, "cmbWorkers").Items.Cast(Of DataRowView).ToList()
+                          Find(Of ComboBox)(docs, "cmbAddWorkers1").SelectedIndex = all.FindIndex(Function(d) CInt(d.Row(0)) = 9001)
+                          Find(Of Button)(docs, "btnPlus1").PerformClick()
+                          Find(Of ComboBox)(docs, "cmbAddWorkers2").SelectedIndex = all.FindIndex(Function(d) CInt(d.Row(0)) = 9002)
+                          Find(Of Button)(docs, "btnDone").PerformClick()
+                          workers = CStr(r.Cells("workers").Value)
+                          Find(Of Button)(docs, "btnAddFile").PerformClick()
+                          file = CStr(r.Cells("filePath").Value)
+                          ClickCell(grid, "file", r)
+                          stored = Query("SELECT u.uz_nr, u.uz_objektas, u.pastaba, a.papild_darid, l.pavad, l.failas FROM uz u JOIN uz_add a ON a.uzid = u.uzid JOIN dok_list l ON l.uzid = u.uzid WHERE u.uzid = @p0", uzid)
+                          Find(Of Button)(docs, "btnPrint").PerformClick()
+                          grid.CurrentCell = r.Cells("docName")
+                          Find(Of Button)(docs, "btnRemDoc").PerformClick()
+                          Find(Of Button)(docs, "btnClose").PerformClick()
+                      Catch ex As System.Exception
+                          failed = ex.ToString()
+                      Finally
+                          If docs.Visible Then docs.Close()
+                      End Try
+                  End Sub
+        Dim started As Boolean
+        OnModal = Function(m)
+                      If TypeOf m Is FormDocuments Then
+                          If Not started Then m.BeginInvoke(run, m)
+                          started = True
+                      ElseIf m.Text = "Open" Then
+                          Descendants(m).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = upload
+                          Descendants(m).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                      Else
+                          Return False
+                      End If
+                      Return True
+                  End Function
+        MenuItem("tsmiActivityDocuments").PerformClick()
+        Assert.IsNull(failed)
+        Assert.AreEqual("Petras Petraitis, Ona Onaitė", workers)
+        Assert.AreEqual({"V-7", "Statybos leidimas", "Skubu", "9001;9002;", "t9_leidimas.pdf", file}, stored.Rows(0).ItemArray)
+        Assert.AreEqual("leidimas", IO.File.ReadAllText(IO.Path.Combine(Environment.GetEnvironmentVariable("CYTANO_FTP_DIR"), "docs", "docs", file)), "uploaded by FTP")
+        Assert.IsTrue(IO.File.Exists($"C:{sep}VelroroFailaiDarbiniai{sep}_WorkingFiles{sep}AtsiuntimaiFtp{sep}{file}"), "and downloaded again")
+        Dim sheet = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(export).Sheets(1)
+        Assert.AreEqual("VEIKLOS DOKUMENTAI", CStr(sheet.Range("A1").Value))
+        Assert.IsTrue(Enumerable.Range(6, 20).Any(Function(r) Enumerable.Range(1, 12).Any(Function(c) CStr(sheet.Cells(r, c).Value) = "Statybos leidimas")), "the document's row")
+        Assert.AreEqual(1, Query("SELECT 1 FROM uz WHERE uzid = @p0 AND del_date IS NOT NULL AND NOT EXISTS (SELECT 1 FROM uz_add WHERE uzid = @p0)", uzid).Rows.Count, "deleted")
+        ' Opening the downloaded file needs a program that opens it (xdg-open); there is none here.
+        Assert.That(Dialogs, [Is].Empty.Or.EqualTo({"pgWorkPlace.ShowDrawing: Cannot find the specified file"}))
+    End Sub
 End Class

@@ -22,8 +22,7 @@ Public Class FormDocuments
     Dim workeriddict As New Dictionary(Of Integer, Integer)
 
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
-        ' Application.Exit ends the whole application, not only this form.
-        Application.Exit()
+        Close()
     End Sub
 
     Private Sub btnNewDocument_Click(sender As Object, e As EventArgs) Handles btnNewDocument.Click
