@@ -289,6 +289,8 @@ Public Class ProjectsTests
         Find(Of Button)(f, "BPrideti").PerformClick()
         Assert.AreEqual("9001 1 08 10 0 0", Reservation())
         Assert.AreEqual({"1", "1", "1", ""}, {3, 4, 5, 6}.Select(Function(c) Convert.ToString(crane.Cells(c).Value)).ToArray(), "8-10 January drawn")
+        Dim day = crane.DataGridView.Columns("cb2")
+        Assert.AreEqual("01 -08 3", $"{day.HeaderText} {day.DisplayIndex}", "a day column in its place")
         SelectDays(f, crane, 9)
         Find(Of CheckBox)(f, "cbNuoma").Checked = True
         Find(Of Button)(f, "bSave").PerformClick()

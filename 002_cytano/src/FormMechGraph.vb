@@ -514,9 +514,9 @@ Public Class FormMechGraph
 
             cd = cd.AddDays(1)
 
-            Dim newColumn As DataGridViewColumn = DataGridView1.Columns("cb1").Clone()
-            ' Mono's Clone shares the cell style with cb1; each day keeps its own, as under .NET.
-            newColumn.DefaultCellStyle = New DataGridViewCellStyle(newColumn.DefaultCellStyle)
+            ' A new column like cb1: Mono's Clone of cb1 is shallow (one header cell, cell style and
+            ' display place for every day), so the days came out jumbled, under one heading, as weekends.
+            Dim newColumn As DataGridViewColumn = New DataGridViewTextBoxColumn With {.Width = DataGridView1.Columns("cb1").Width}
             newColumn.Name = String.Format("cb{0}", counter + 1)
             newColumn.HeaderText = String.Format("{0} -{1}", dateString(cd.Month), dateString(cd.Day))
 

@@ -33,8 +33,8 @@ INSERT INTO turuz_menuo (id, tid, men, p_kiekis, atl_kiekis) VALUES
 INSERT INTO turuz_diena (id, uzid, tid, diena, laikas, kiekis) VALUES
  (9001, 9011, 9001, '2024-03-05', 8, 20), (9002, 9011, 9001, '2024-03-06', 8, 15), (9003, 9012, 9002, '2024-03-05', 6, 50);
 INSERT INTO turuz_diena_darb (id, td_id, darid, d_val, n_val) VALUES
- (9001, 9001, 9001, '08:00', NULL), (9002, 9001, 9002, '06:00', '02:00'), (9003, 9003, 9002, '06:00', NULL),
- (9004, 9002, 9001, '08:00', NULL);
+ (9001, 9001, 9001, '08:00', '00:00'), (9002, 9001, 9002, '06:00', '02:00'), (9003, 9003, 9002, '06:00', '00:00'),
+ (9004, 9002, 9001, '08:00', '00:00');
 INSERT INTO turuz_savaite (id, tid, pirmad, plan, fakt) VALUES (9001, 9001, '2024-03-04', 40, 35), (9002, 9002, '2024-03-04', 100, 50);
 INSERT INTO atl_norm (id, p_pav, tip) VALUES (9001, 'III kategorija', 'K');
 INSERT INTO atl_norm_gal (id, nid, data_nuo, ga_no, darid) VALUES
