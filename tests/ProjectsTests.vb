@@ -144,6 +144,23 @@ Public Class ProjectsTests
     End Sub
 
     <Test>
+    Public Sub BuildingExportsTheGridToExcel()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "t9_projektas.xls")
+        IO.File.Delete(file)
+        Dim f = OpenBuilding()
+        OnModal = Function(m)
+                      If m.GetType().Name <> "DialogForm" Then Return False
+                      Descendants(m).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                      Descendants(m).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                      Return True
+                  End Function
+        Find(Of Button)(f, "Button6").PerformClick()
+        Dim sheet = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(file).Sheets(1)
+        Assert.AreEqual({"Projektų vykdymo valdymas", "Mokyklos renovacija", "2024-03"}, {1, 2, 3}.Select(Function(r) CStr(sheet.Cells(r, 1).Value)).ToArray())
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub BuildingAsksForTheTemplateWhenSetSo()
         Dim f = OpenBuilding()
         Dim asked As String = Nothing
@@ -391,10 +408,18 @@ Public Class ProjectsTests
         Dim sep = IO.Path.DirectorySeparatorChar
         Dim export = $"C:{sep}VelroroFailaiDarbiniai{sep}_WorkingFiles{sep}Exported{sep}DokumentuEksportas.xlsx"
         IO.File.Delete(export)
-        Dim uzid As Integer, workers As String = Nothing, file As String = Nothing, stored As DataTable = Nothing, failed As String = Nothing
+        For Each table In {"dok_list", "uz_add", "uz"}
+            Execute($"DELETE FROM {table} WHERE uzid = 9101")
+        Next
+        Execute("INSERT INTO uz (uzid, uzpoz, uzdat, eil_nr, uz_nr, uz_objektas) VALUES (9101, 'D', NOW(), 900, 'S-1', 'Rangos sutartis')")
+        Execute("INSERT INTO dok_list (did, uzid, dtip, pavad, failas, pdata) VALUES (9101, 9101, 1, 'sutartis.pdf', 'sutartis1.pdf', NOW())")
+        Execute("INSERT INTO uz_add (uzid, papild_darid) VALUES (9101, '9002;')")
+        Dim uzid As Integer, listed As String = Nothing, workers As String = Nothing, file As String = Nothing, stored As DataTable = Nothing, failed As String = Nothing
         Dim run = Sub(docs As Form)
                       Try
                           Dim grid = Find(Of DataGridView)(docs, "DataGridView1")
+                          Dim old = grid.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells("uzid").Value) = 9101)
+                          listed = String.Join("|", {"id", "docNr", "docCat", "docName", "workers", "file"}.Select(Function(c) old.Cells(c).Value))
                           Find(Of Button)(docs, "btnNewDocument").PerformClick()
                           Dim r = grid.Rows(grid.RowCount - 1)
                           uzid = CInt(r.Cells("uzid").Value)
@@ -427,7 +452,7 @@ Public Class ProjectsTests
                       If TypeOf m Is FormDocuments Then
                           If Not started Then m.BeginInvoke(run, m)
                           started = True
-                      ElseIf m.Text = "Open" Then
+                      ElseIf m.GetType().Name = "DialogForm" Then
                           Descendants(m).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = upload
                           Descendants(m).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
                       Else
@@ -437,6 +462,7 @@ Public Class ProjectsTests
                   End Function
         MenuItem("tsmiActivityDocuments").PerformClick()
         Assert.IsNull(failed)
+        Assert.AreEqual("900|S-1|1|Rangos sutartis|Ona Onaitė|sutartis.pdf", listed)
         Assert.AreEqual("Petras Petraitis, Ona Onaitė", workers)
         Assert.AreEqual({"V-7", "Statybos leidimas", "Skubu", "9001;9002;", "t9_leidimas.pdf", file}, stored.Rows(0).ItemArray)
         Assert.AreEqual("leidimas", IO.File.ReadAllText(IO.Path.Combine(Environment.GetEnvironmentVariable("CYTANO_FTP_DIR"), "docs", "docs", file)), "uploaded by FTP")
