@@ -48,6 +48,31 @@ Public Class ProjectsTests
         Return grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Visible)
     End Function
 
+    ''' <summary>
+    ''' Opens a window that its menu item shows modally and runs the steps in it from its message
+    ''' loop, so the dialogs they bring up reach OnModal (other, then the usual closing); gives the
+    ''' error the steps ended with.
+    ''' </summary>
+    Private Shared Function RunModal(Of T As Form)(menu As String, steps As Action(Of Form), Optional other As Func(Of Form, Boolean) = Nothing) As String
+        Dim failed As String = Nothing, started As Boolean
+        OnModal = Function(m)
+                      If TypeOf m IsNot T Then Return other IsNot Nothing AndAlso other(m)
+                      If Not started Then m.BeginInvoke(Sub()
+                                                            Try
+                                                                steps(m)
+                                                            Catch ex As System.Exception
+                                                                failed = ex.ToString()
+                                                            Finally
+                                                                If m.Visible Then m.Close()
+                                                            End Try
+                                                        End Sub)
+                      started = True
+                      Return True
+                  End Function
+        MenuItem(menu).PerformClick()
+        Return failed
+    End Function
+
     <Test>
     Public Sub BuildingShowsTheMonthsAccumulationOfAProject()
         Dim f = OpenBuilding()
@@ -201,33 +226,28 @@ Public Class ProjectsTests
     End Sub
     <Test>
     Public Sub AccumulationReportShowsProjectCostsAndTheirMonths()
-        Dim grid As String() = Nothing, months As String() = Nothing, settings As Boolean, handled As Boolean
-        OnModal = Function(m)
-                      If TypeOf m Is frmFormParameters Then
-                          settings = True
-                      ElseIf TypeOf m Is FormAccumulationReport AndAlso Not handled Then
-                          handled = True
-                          Find(Of ComboBox)(m, "cbProjects").SelectedValue = 9001
-                          Find(Of DateTimePicker)(m, "dtpStart").Value = #2/1/2024#
-                          Find(Of DateTimePicker)(m, "dtpEnd").Value = #3/31/2024#
-                          Find(Of Button)(m, "btnPreview").PerformClick()
-                          Dim dgv = Find(Of DataGridView)(m, "DataGridView1")
-                          grid = dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", {1, 2, 3, 4, 7, 10, 11, 14}.Select(Function(c) $"{r.Cells(c).Value:0.##}"))).ToArray()
-                          Find(Of Button)(m, "btnMoreInfo").PerformClick()
-                          Dim popup = Application.OpenForms.OfType(Of ValsaTix.frmDgv).Last()
-                          months = Descendants(popup).OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(0).Value} {r.Cells(1).Value:0.##} {r.Cells(4).Value:0.##}").ToArray()
-                          popup.Close()
-                          m.BeginInvoke(Sub() Find(Of Button)(m, "btnSettings").PerformClick())
-                          Return True
-                      ElseIf TypeOf m IsNot FormAccumulationReport Then
-                          Return False
-                      ElseIf Not settings Then
-                          Return True
-                      End If
-                      m.Close()
-                      Return True
-                  End Function
-        MenuItem("tsmiSankaupine").PerformClick()
+        Dim grid As String() = Nothing, months As String() = Nothing, settings As Boolean
+        Dim failed = RunModal(Of FormAccumulationReport)("tsmiSankaupine",
+            Sub(m)
+                Find(Of ComboBox)(m, "cbProjects").SelectedValue = 9001
+                Find(Of DateTimePicker)(m, "dtpStart").Value = #2/1/2024#
+                Find(Of DateTimePicker)(m, "dtpEnd").Value = #3/31/2024#
+                Find(Of Button)(m, "btnPreview").PerformClick()
+                Dim dgv = Find(Of DataGridView)(m, "DataGridView1")
+                grid = dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", {1, 2, 3, 4, 7, 10, 11, 14}.Select(Function(c) $"{r.Cells(c).Value:0.##}"))).ToArray()
+                Find(Of Button)(m, "btnMoreInfo").PerformClick()
+                Dim popup = Application.OpenForms.OfType(Of ValsaTix.frmDgv).Last()
+                months = Descendants(popup).OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(0).Value} {r.Cells(1).Value:0.##} {r.Cells(4).Value:0.##}").ToArray()
+                popup.Close()
+                Find(Of Button)(m, "btnSettings").PerformClick()
+            End Sub,
+            Function(d)
+                If TypeOf d IsNot frmFormParameters Then Return False
+                settings = True
+                d.Close()
+                Return True
+            End Function)
+        Assert.IsNull(failed)
         Assert.AreEqual({"Statyba|Mokyklos renovacija|3520|1080|330|2710|180|2980"}, grid, "planned, done, accepted")
         StringAssert.EndsWith("(2024-02) 0 0", months(0))
         StringAssert.EndsWith("(2024-03) 480 330", months(1))
@@ -372,29 +392,27 @@ Public Class ProjectsTests
     Public Sub WorkTaskShowsTheMonthsMaterialsAndSavesWhatWasDone()
         Execute("DELETE FROM WorkTask_atl_k WHERE proj_id = 9001")
         Dim shown As String() = Nothing, again As String = Nothing, saved As DataTable = Nothing
-        OnModal = Function(m)
-                      If TypeOf m IsNot FormWorkTask Then Return False
-                      Dim list = Find(Of ListBox)(m, "ListBox1")
-                      list.SelectedIndex = list.Items.Cast(Of DictionaryEntry).ToList().FindIndex(Function(d) CInt(d.Key) = 9001)
-                      Find(Of MonthCalendar)(m, "MonthCalendar1").SetDate(#3/15/2024#)
-                      Dim grid = Find(Of DataGridView)(m, "DataGridView1")
-                      Dim view = Sub() Find(Of Button)(m, "Button1").PerformClick()
-                      Dim tiles = Function() grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) $"{CStr(r.Cells("pav").Value).Trim()} {r.Cells("vnt").Value} {r.Cells("kiekis").Value}".Trim()).ToArray()
-                      view()
-                      shown = tiles()
-                      Dim tiles3 = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("pav").Value).Trim() = "Čerpės")
-                      EditCell(grid, tiles3.Cells("atlikta"), "100")
-                      Find(Of Button)(m, "Button2").PerformClick()
-                      EditCell(grid, tiles3.Cells("atlikta"), "120")
-                      Find(Of Button)(m, "Button2").PerformClick()
-                      saved = Query("SELECT eil_nr, kiekis FROM WorkTask_atl_k WHERE proj_id = 9001 AND dat = '2024-03-01'")
-                      view()
-                      Dim r3 = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("pav").Value).Trim() = "Čerpės")
-                      again = $"{r3.Cells("atlikta").Value} {r3.Cells("visas").Value} {r3.Cells("proc").Value}"
-                      m.Close()
-                      Return True
-                  End Function
-        MenuItem("tsmiDarbuUzduotys").PerformClick()
+        Dim failed = RunModal(Of FormWorkTask)("tsmiDarbuUzduotys",
+            Sub(m)
+                Dim list = Find(Of ListBox)(m, "ListBox1")
+                list.SelectedIndex = list.Items.Cast(Of DictionaryEntry).ToList().FindIndex(Function(d) CInt(d.Key) = 9001)
+                Find(Of MonthCalendar)(m, "MonthCalendar1").SetDate(#3/15/2024#)
+                Dim grid = Find(Of DataGridView)(m, "DataGridView1")
+                Dim view = Sub() Find(Of Button)(m, "Button1").PerformClick()
+                Dim visibleRows = Function() grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) $"{CStr(r.Cells("pav").Value).Trim()} {r.Cells("vnt").Value} {r.Cells("kiekis").Value}".Trim()).ToArray()
+                view()
+                shown = visibleRows()
+                Dim cerpes = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("pav").Value).Trim() = "Čerpės")
+                EditCell(grid, cerpes.Cells("atlikta"), "100")
+                Find(Of Button)(m, "Button2").PerformClick()
+                EditCell(grid, cerpes.Cells("atlikta"), "120")
+                Find(Of Button)(m, "Button2").PerformClick()
+                saved = Query("SELECT eil_nr, kiekis FROM WorkTask_atl_k WHERE proj_id = 9001 AND dat = '2024-03-01'")
+                view()
+                Dim r3 = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("pav").Value).Trim() = "Čerpės")
+                again = $"{r3.Cells("atlikta").Value} {r3.Cells("visas").Value} {r3.Cells("proc").Value}"
+            End Sub)
+        Assert.IsNull(failed)
         Assert.AreEqual({"Stogas", "Darbo jėga žm.val. 20", "Čerpės vnt 400", "Mechanizmai maš.val. 4", "Fasadas", "Darbo jėga žm.val. 20", "Dažai l 30"}, shown)
         Assert.AreEqual(1, saved.Rows.Count, "one row a material and month")
         Assert.AreEqual(120D, CDec(saved.Rows(0)("kiekis")))
@@ -414,53 +432,40 @@ Public Class ProjectsTests
         Execute("INSERT INTO uz (uzid, uzpoz, uzdat, eil_nr, uz_nr, uz_objektas) VALUES (9101, 'D', NOW(), 900, 'S-1', 'Rangos sutartis')")
         Execute("INSERT INTO dok_list (did, uzid, dtip, pavad, failas, pdata) VALUES (9101, 9101, 1, 'sutartis.pdf', 'sutartis1.pdf', NOW())")
         Execute("INSERT INTO uz_add (uzid, papild_darid) VALUES (9101, '9002;')")
-        Dim uzid As Integer, listed As String = Nothing, workers As String = Nothing, file As String = Nothing, stored As DataTable = Nothing, failed As String = Nothing
-        Dim run = Sub(docs As Form)
-                      Try
-                          Dim grid = Find(Of DataGridView)(docs, "DataGridView1")
-                          Dim old = grid.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells("uzid").Value) = 9101)
-                          listed = String.Join("|", {"id", "docNr", "docCat", "docName", "workers", "file"}.Select(Function(c) old.Cells(c).Value))
-                          Find(Of Button)(docs, "btnNewDocument").PerformClick()
-                          Dim r = grid.Rows(grid.RowCount - 1)
-                          uzid = CInt(r.Cells("uzid").Value)
-                          EditCell(grid, r.Cells("docNr"), "V-7")
-                          EditCell(grid, r.Cells("docName"), "Statybos leidimas")
-                          EditCell(grid, r.Cells("notes"), "Skubu")
-                          ClickCell(grid, "workers", r)
-                          Dim all = Find(Of ComboBox)(docs, "cmbWorkers").Items.Cast(Of DataRowView).ToList()
-                          Find(Of ComboBox)(docs, "cmbAddWorkers1").SelectedIndex = all.FindIndex(Function(d) CInt(d.Row(0)) = 9001)
-                          Find(Of Button)(docs, "btnPlus1").PerformClick()
-                          Find(Of ComboBox)(docs, "cmbAddWorkers2").SelectedIndex = all.FindIndex(Function(d) CInt(d.Row(0)) = 9002)
-                          Find(Of Button)(docs, "btnDone").PerformClick()
-                          workers = CStr(r.Cells("workers").Value)
-                          Find(Of Button)(docs, "btnAddFile").PerformClick()
-                          file = CStr(r.Cells("filePath").Value)
-                          ClickCell(grid, "file", r)
-                          stored = Query("SELECT u.uz_nr, u.uz_objektas, u.pastaba, a.papild_darid, l.pavad, l.failas FROM uz u JOIN uz_add a ON a.uzid = u.uzid JOIN dok_list l ON l.uzid = u.uzid WHERE u.uzid = @p0", uzid)
-                          Find(Of Button)(docs, "btnPrint").PerformClick()
-                          grid.CurrentCell = r.Cells("docName")
-                          Find(Of Button)(docs, "btnRemDoc").PerformClick()
-                          Find(Of Button)(docs, "btnClose").PerformClick()
-                      Catch ex As System.Exception
-                          failed = ex.ToString()
-                      Finally
-                          If docs.Visible Then docs.Close()
-                      End Try
-                  End Sub
-        Dim started As Boolean
-        OnModal = Function(m)
-                      If TypeOf m Is FormDocuments Then
-                          If Not started Then m.BeginInvoke(run, m)
-                          started = True
-                      ElseIf m.GetType().Name = "DialogForm" Then
-                          Descendants(m).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = upload
-                          Descendants(m).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
-                      Else
-                          Return False
-                      End If
-                      Return True
-                  End Function
-        MenuItem("tsmiActivityDocuments").PerformClick()
+        Dim uzid As Integer, listed As String = Nothing, workers As String = Nothing, file As String = Nothing, stored As DataTable = Nothing
+        Dim failed = RunModal(Of FormDocuments)("tsmiActivityDocuments",
+            Sub(docs)
+                Dim grid = Find(Of DataGridView)(docs, "DataGridView1")
+                Dim old = grid.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells("uzid").Value) = 9101)
+                listed = String.Join("|", {"id", "docNr", "docCat", "docName", "workers", "file"}.Select(Function(c) old.Cells(c).Value))
+                Find(Of Button)(docs, "btnNewDocument").PerformClick()
+                Dim r = grid.Rows(grid.RowCount - 1)
+                uzid = CInt(r.Cells("uzid").Value)
+                EditCell(grid, r.Cells("docNr"), "V-7")
+                EditCell(grid, r.Cells("docName"), "Statybos leidimas")
+                EditCell(grid, r.Cells("notes"), "Skubu")
+                ClickCell(grid, "workers", r)
+                Dim all = Find(Of ComboBox)(docs, "cmbWorkers").Items.Cast(Of DataRowView).ToList()
+                Find(Of ComboBox)(docs, "cmbAddWorkers1").SelectedIndex = all.FindIndex(Function(d) CInt(d.Row(0)) = 9001)
+                Find(Of Button)(docs, "btnPlus1").PerformClick()
+                Find(Of ComboBox)(docs, "cmbAddWorkers2").SelectedIndex = all.FindIndex(Function(d) CInt(d.Row(0)) = 9002)
+                Find(Of Button)(docs, "btnDone").PerformClick()
+                workers = CStr(r.Cells("workers").Value)
+                Find(Of Button)(docs, "btnAddFile").PerformClick()
+                file = CStr(r.Cells("filePath").Value)
+                ClickCell(grid, "file", r)
+                stored = Query("SELECT u.uz_nr, u.uz_objektas, u.pastaba, a.papild_darid, l.pavad, l.failas FROM uz u JOIN uz_add a ON a.uzid = u.uzid JOIN dok_list l ON l.uzid = u.uzid WHERE u.uzid = @p0", uzid)
+                Find(Of Button)(docs, "btnPrint").PerformClick()
+                grid.CurrentCell = r.Cells("docName")
+                Find(Of Button)(docs, "btnRemDoc").PerformClick()
+                Find(Of Button)(docs, "btnClose").PerformClick()
+            End Sub,
+            Function(m)
+                If m.GetType().Name <> "DialogForm" Then Return False
+                Descendants(m).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = upload
+                Descendants(m).OfType(Of Button).First(Function(x) x.Text = "Open").PerformClick()
+                Return True
+            End Function)
         Assert.IsNull(failed)
         Assert.AreEqual("900|S-1|1|Rangos sutartis|Ona Onaitė|sutartis.pdf", listed)
         Assert.AreEqual("Petras Petraitis, Ona Onaitė", workers)
