@@ -8,6 +8,11 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build cytano.slnx -c Release -nologo -v q
 .ci/db.sh cytano "$@"
+# The FTP server that catalogue_login (xftpserv 127.0.0.1:2121) names, for the activity documents'
+# files; it ends with the program.
+ftp="${CYTANO_FTP_DIR:-$HOME/.cytano/ftp}"; mkdir -p "$ftp"
+/usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -w -d "$ftp" -u cytano -P cytano >/dev/null 2>&1 &
+trap "kill $! 2>/dev/null || true" EXIT
 cd 002_cytano/src/bin/Release
 args=(127.0.0.1 cytano cytano cytano 3306 "${CYTANO_DARID:-1}" cytano)
 if [ -n "${DISPLAY:-}" ]; then mono cytano.exe "${args[@]}"; else xvfb-run -a -s "-screen 0 1600x1000x24" mono cytano.exe "${args[@]}"; fi
