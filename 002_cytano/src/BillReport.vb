@@ -265,13 +265,13 @@ Public Class BillReport
                     ' text.
                     DataGridView1.Item("Rental fee", i4).Value = String.Format("{0:#,##0.0000}", DataGridView1.Item("Rental fee", i4).Value)
                     DataGridView1.Item("Amount excluding VAT", i4).Value = String.Format("{0:#,##0.00}", DataGridView1.Item("Amount excluding VAT", i4).Value)
-                    DataGridView1.Item("Vat amount", i4).Value = String.Format("{0:#,##0.00}", DataGridView1.Item("Vat amount", i4).Value)
+                    DataGridView1.Item("VAT amount", i4).Value = String.Format("{0:#,##0.00}", DataGridView1.Item("VAT amount", i4).Value)
                     DataGridView1.Item("Amount with VAT", i4).Value = String.Format("{0:#,##0.00}", DataGridView1.Item("Amount with VAT", i4).Value)
                 Next
             End If
 
             DataGridView1.Columns.Item("Customer").DefaultCellStyle.BackColor = Color.Yellow
-            DataGridView1.Columns.Item("Rental Fee").DefaultCellStyle.BackColor = Color.Yellow
+            DataGridView1.Columns.Item("Rental fee").DefaultCellStyle.BackColor = Color.Yellow
 
 
             DataGridView1.Rows(DataGridView1.RowCount - 1).DefaultCellStyle.BackColor = Color.White ' Light spalva naudojama eilutei su suma
@@ -442,7 +442,7 @@ Public Class BillReport
     ''' <summary>
     ''' Widths are saved on close only if a report was loaded.
     ''' </summary>
-    Private Sub Form_Closing(ByVal sender As BillReport, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.Closing
+    Private Sub Form_Closing(ByVal sender As BillReport, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If DataGridView1.ColumnCount <> 0 Then ToReg()
 
     End Sub

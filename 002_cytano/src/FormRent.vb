@@ -234,7 +234,7 @@ Public Class FormRent
 
                     ' Names must match the result-set column names exactly; columns in neither
                     ' list keep the default alignment.
-                    Dim street_array() As String = {"Unit_Prime Cost", "Unit_% of prime cost", "Unit_Month rent", "Unit_Day rent", "Unit_Weight", "Starting balanceg_Quantity", "Starting balance_Prime Cost", "Starting balance_Weight", "Starting balance_Total rent", "Delivery_Quantity", "Delivery_Prime Cost", "Delivery_Weight", "Delivery_Total rent", "Delivery_Number of fee-free days", "Delivery_Total deductible", "Return_Quantity", "Return_Prime cost", "Return_Weight", "Return_Number of fee-free days", "Return_Total deductible", "End balance_Quantity", "End balance_Prime Cost", "End balance_Weight", "Total over the period_Amount rent", "Total over the period_Amount deductible", "Total over the period_Rental fee"}
+                    Dim street_array() As String = {"Unit_Prime Cost", "Unit_% of prime cost", "Unit_Month rent", "Unit_Day rent", "Unit_Weight", "Starting balance_Quantity", "Starting balance_Prime Cost", "Starting balance_Weight", "Starting balance_Total rent", "Delivery_Quantity", "Delivery_Prime Cost", "Delivery_Weight", "Delivery_Total rent", "Delivery_Number of fee-free days", "Delivery_Total deductible", "Return_Quantity", "Return_Prime cost", "Return_Weight", "Return_Number of fee-free days", "Return_Total deductible", "End balance_Quantity", "End balance_Prime Cost", "End balance_Weight", "Total over the period_Amount rent", "Total over the period_Amount deductible", "Total over the period_Rental fee"}
                     Dim center_array() As String = {"Order Data", "Start date", "Form_Rent_Unit", "Delivery_Date", "Retur_Date"}
 
                     'aligning to right cells from street_array
@@ -531,7 +531,7 @@ Public Class FormRent
         End Try
     End Function
 
-    Private Sub Me_Closing(sender As FormRent, e As FormClosingEventArgs) Handles Me.Closing
+    Private Sub Me_Closing(sender As FormRent, e As FormClosingEventArgs) Handles Me.FormClosing
         If DataGridView1.ColumnCount <> 0 Then
             ToReg()
         End If
@@ -624,7 +624,7 @@ Public Class FormRent
                 ReportPeriod = False
             End If
             If CbRemainderEnd.Checked Then
-                vText = $"{CbRemainderEnd.Text} {Core.Month.GetLastDayOfMonth(New Date(Convert.ToInt32(ComboBox1.Text), ComboBox2.SelectedIndex + 1, 1).ToShortDateString)}"
+                vText = $"{CbRemainderEnd.Text} {Core.Month.GetLastDayOfMonth(New Date(Convert.ToInt32(ComboBox1.Text), ComboBox2.SelectedIndex + 1, 1)).ToShortDateString}"
                 ReportPeriod = False
             End If
 
