@@ -402,7 +402,7 @@ Public Class FormCirculationReport
         Return r
     End Function
 
-    Private Sub BtnExport_Click(sender As Object, e As EventArgs)
+    Private Sub BtnExport_Click(sender As Object, e As EventArgs) Handles btnExport.Click
         If DataGridView1.RowCount = 0 Then Exit Sub
         For Each c As Control In Me.Controls : c.Enabled = False : Next
         Dim cl As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture

@@ -27,9 +27,10 @@ Public Class FormPrint
         rtbReport.Text = HtmlToText(aHtml)
     End Sub
 
-    ''' <summary>Rows on lines, cells separated by tabs, tags dropped.</summary>
+    ''' <summary>Rows on lines, cells separated by tabs, tags and the head (its style sheet) dropped.</summary>
     Private Shared Function HtmlToText(aHtml As String) As String
-        Dim text = Regex.Replace(aHtml, "</tr>|<br\s*/?>|</h\d>|</p>", vbCrLf, RegexOptions.IgnoreCase)
+        Dim text = Regex.Replace(aHtml, "<head>.*?</head>", "", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+        text = Regex.Replace(text, "</tr>|<br\s*/?>|</h\d>|</p>", vbCrLf, RegexOptions.IgnoreCase)
         text = Regex.Replace(text, "</t[dh]>", vbTab, RegexOptions.IgnoreCase)
         text = Regex.Replace(text, "<[^>]*>", "")
         Return Net.WebUtility.HtmlDecode(text)
