@@ -33,7 +33,7 @@ Public Class FormPrint
         text = Regex.Replace(text, "</tr>|<br\s*/?>|</h\d>|</p>", vbCrLf, RegexOptions.IgnoreCase)
         text = Regex.Replace(text, "</t[dh]>", vbTab, RegexOptions.IgnoreCase)
         text = Regex.Replace(text, "<[^>]*>", "")
-        Return Net.WebUtility.HtmlDecode(text)
+        Return Net.WebUtility.HtmlDecode(text).Trim()
     End Function
 
     Private Sub btnPrint_Click(sender As Object, e As EventArgs)
