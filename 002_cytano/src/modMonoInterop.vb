@@ -1,15 +1,16 @@
 ''' <summary>
-''' Stand-in for Microsoft.VisualBasic's AppActivate(title), which under Mono throws "Process ...
-''' was not found" (it looks for another program's window by its title). Here Excel and Word are
-''' stand-ins without a window, so only a window of this program with that title is brought to the
-''' front; otherwise nothing happens. Being a module of the program's own namespace, it binds
-''' before Microsoft.VisualBasic's for the callers (FormDocuments, FormRent, BillReport).
+''' Stand-ins for Visual Basic run-time members that the jobs need and that fail under Mono.
 ''' </summary>
 Module modMonoInterop
+    ''' <summary>
+    ''' Mono's Interaction.AppActivate looks for another process by its window title and throws
+    ''' "Process … not found". This activates the program's own open window with that text, if
+    ''' any, and otherwise does nothing.
+    ''' </summary>
     Public Sub AppActivate(title As String)
-        For Each f As Form In Application.OpenForms
-            If f.Text = title Then
-                f.Activate()
+        For Each form As Form In Application.OpenForms
+            If form.Text = title Then
+                form.Activate()
                 Exit Sub
             End If
         Next
