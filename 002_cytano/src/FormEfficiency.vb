@@ -158,9 +158,13 @@ Public Class FormEfficiency
         Timer1.Start()
 
         Dim psi As New ProcessStartInfo()
-        psi.FileName = "C:\Users\analyst\AppData\Local\Programs\Python\Python313\python.exe"
-        psi.Arguments = """C:\Users\analyst\OneDrive\Desktop\Atskiros programos\VELRORO-AI-main\WorkEfficiencyAssessment - Copy\main.py"""
-        psi.WorkingDirectory = "C:\Users\analyst\OneDrive\Desktop\Atskiros programos\VELRORO-AI-main\WorkEfficiencyAssessment - Copy"
+        ' The parameters PythonPath and EfficiencyProgram (the program's main.py) name the python
+        ' executable and the program; without them the paths of the original installation apply.
+        Dim python As String = JalbeRa.MySQL.VelroroParameter.GetParameter(conn, "PythonPath", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg)
+        Dim program As String = JalbeRa.MySQL.VelroroParameter.GetParameter(conn, "EfficiencyProgram", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg)
+        psi.FileName = If(python <> "", python, "C:\Users\analyst\AppData\Local\Programs\Python\Python313\python.exe")
+        psi.Arguments = """" & If(program <> "", program, "C:\Users\analyst\OneDrive\Desktop\Atskiros programos\VELRORO-AI-main\WorkEfficiencyAssessment - Copy\main.py") & """"
+        psi.WorkingDirectory = If(program <> "", Path.GetDirectoryName(program), "C:\Users\analyst\OneDrive\Desktop\Atskiros programos\VELRORO-AI-main\WorkEfficiencyAssessment - Copy")
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
         psi.RedirectStandardError = True
@@ -227,7 +231,7 @@ Public Class FormEfficiency
     End Sub
 
     Private Function TableExists(table As String) As Boolean
-        Dim r = "select 1 from INFORMATION_SCHEMA.TABLES where TABLE_NAME = @table"
+        Dim r = "select 1 from INFORMATION_SCHEMA.TABLES where TABLE_NAME = @table AND TABLE_SCHEMA = DATABASE()"
         Dim cmd As New MySqlCommand(r, conn)
         cmd.Parameters.AddWithValue("@table", table)
         Dim result As String = "0"

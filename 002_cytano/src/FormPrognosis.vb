@@ -94,12 +94,15 @@ Public Class FormPrognosis
 
         Dim psi As New ProcessStartInfo()
 
-        ' Path to python executable (adjust as necessary)
-        psi.FileName = "C:\Users\demouser\AppData\Local\Programs\Python\Python313\python.exe"
-        psi.Arguments = """C:\Users\demouser\OneDrive\Desktop\Atskiros programos\VELRORO-AI-main\TimeSeriesAnalysis - Copy\main.py"""
+        ' The parameters PythonPath and PrognosisProgram (the program's main.py) name the python
+        ' executable and the program; without them the paths of the original installation apply.
+        Dim python As String = JalbeRa.MySQL.VelroroParameter.GetParameter(conn, "PythonPath", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg)
+        Dim program As String = JalbeRa.MySQL.VelroroParameter.GetParameter(conn, "PrognosisProgram", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg)
+        psi.FileName = If(python <> "", python, "C:\Users\demouser\AppData\Local\Programs\Python\Python313\python.exe")
+        psi.Arguments = """" & If(program <> "", program, "C:\Users\demouser\OneDrive\Desktop\Atskiros programos\VELRORO-AI-main\TimeSeriesAnalysis - Copy\main.py") & """"
 
         ' Working directory where main.py resides
-        psi.WorkingDirectory = "C:\Users\demouser\OneDrive\Desktop\Atskiros programos\VELRORO-AI-main\TimeSeriesAnalysis - Copy"
+        psi.WorkingDirectory = If(program <> "", Path.GetDirectoryName(program), "C:\Users\demouser\OneDrive\Desktop\Atskiros programos\VELRORO-AI-main\TimeSeriesAnalysis - Copy")
 
         ' Redirect output (optional)
         psi.UseShellExecute = False
@@ -155,7 +158,7 @@ Public Class FormPrognosis
         End If
     End Sub
     Private Function TableExists(table As String) As Boolean
-        Dim sql = "select 1 from INFORMATION_SCHEMA.TABLES where TABLE_NAME = @table"
+        Dim sql = "select 1 from INFORMATION_SCHEMA.TABLES where TABLE_NAME = @table AND TABLE_SCHEMA = DATABASE()"
         Dim cmd = New MySqlCommand(sql, conn)
         cmd.Parameters.AddWithValue("@table", table)
         Dim res As String = "0"

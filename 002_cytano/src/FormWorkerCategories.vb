@@ -20,7 +20,7 @@ Public Class FormWorkerCategories
         dgv.GetType().InvokeMember("DoubleBuffered", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.SetProperty, Nothing, dgv, New Object() {True})
         ' New grid rows take their ids from maxId, which is seeded from the next AUTO_INCREMENT
         ' value of atl_norm; it stays 1 when the query gives an empty string.
-        Dim s As String = "SELECT AUTO_INCREMENT FROM INFORMATION_SCHEMA.TABLES where TABLE_NAME = 'atl_norm';"
+        Dim s As String = "SELECT AUTO_INCREMENT FROM INFORMATION_SCHEMA.TABLES where TABLE_NAME = 'atl_norm' AND TABLE_SCHEMA = DATABASE();"
         Dim name As String = ""
         Using cmd As MySqlCommand = New MySqlCommand(s, Me.conn)
             name = CStr(cmd.ExecuteScalar())
@@ -38,8 +38,7 @@ Public Class FormWorkerCategories
         newRows = New List(Of Integer)
         dict = New Dictionary(Of Integer, Integer)
         ' For each nid this takes the rate row with the latest data_nuo where darid is null, for
-        ' 'K' categories only. Two rows sharing that date would both match, and dict.Add would
-        ' then throw on the duplicate nid.
+        ' 'K' categories only; of two rows sharing that date (two saves in one second) the later.
         Dim sql As String = "SELECT o.*, a.p_pav
                                 FROM atl_norm_gal o
                                 INNER JOIN ( 
@@ -49,7 +48,7 @@ Public Class FormWorkerCategories
                                 GROUP BY nid
                                 ) t ON o.nid = t.nid AND t.d = o.data_nuo
                                 JOIN atl_norm  a ON a.id = o.nid AND a.tip = 'K'
-                                WHERE darid IS null;"
+                                WHERE darid IS null AND o.id = (SELECT MAX(g.id) FROM atl_norm_gal g WHERE g.nid = o.nid AND g.data_nuo = o.data_nuo AND g.darid IS NULL);"
         Dim da As New MySqlDataAdapter(
                 sql, conn)
 

@@ -58,6 +58,8 @@ Public Class frmDUTabelis
         If chkAll.Checked Then
             If dtStart.Value.ToShortDateString <> dtEnd.Value.ToShortDateString Then
                 pirmas = " WHERE l.data >= @nuo and l.data <= @iki"
+            Else
+                pirmas = " WHERE l.data >= @nuo"
             End If
         End If
         ' valandu rounds each start and end time to the nearest hour (add 30 minutes, keep the

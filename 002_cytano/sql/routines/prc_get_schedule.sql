@@ -2,7 +2,8 @@
 -- (text dates; today when empty; at most 366 days) and employee p_darid (-1 / 0 / '' = all):
 -- CRM meetings (crm_susitikimai), machine reservations they carry out (turuz_nuom), projects
 -- they are planned for (proj_darbuotojai) and work recorded for them (turuz_diena_darb), one row
--- per day and item.
+-- per day and item, numbered by id first (ucDGV finds a row again by a number in its first
+-- column).
 DELIMITER //
 DROP PROCEDURE IF EXISTS prc_get_schedule //
 CREATE PROCEDURE prc_get_schedule(IN p_date_from VARCHAR(40), IN p_date_to VARCHAR(40), IN p_darid VARCHAR(20))
@@ -15,7 +16,8 @@ BEGIN
   WITH RECURSIVE dienos (diena) AS (
     SELECT v_from UNION ALL SELECT diena + INTERVAL 1 DAY FROM dienos WHERE diena < v_to
   )
-  SELECT s.diena AS data, s.laikas, s.darid,
+  SELECT ROW_NUMBER() OVER (ORDER BY s.diena, darbuotojas, s.laikas, s.tipas, s.uzsakymas, s.aprasymas, s.darid) AS id,
+    s.diena AS data, s.laikas, s.darid,
     TRIM(CONCAT(IFNULL(d.d_pav, ''), ' ', IFNULL(d.d_var, ''))) AS darbuotojas,
     s.tipas, IFNULL(s.uzsakymas, '') AS uzsakymas, IFNULL(s.klientas, '') AS klientas,
     IFNULL(s.aprasymas, '') AS aprasymas, s.valandos
@@ -74,12 +76,13 @@ DELIMITER ;
 
 DELETE FROM tbl_fields_in_datasets_from_sp WHERE sp_name = 'prc_get_schedule';
 INSERT INTO tbl_fields_in_datasets_from_sp (sp_name, ds_id, col_name, col_caption, hide, display_index, num_format, bold, sortable, `readonly`, totaltype, dyn_col) VALUES
-  ('prc_get_schedule', '0', 'data', 'Data', 0, 0, '#', 1, 1, 1, 1, 0),
-  ('prc_get_schedule', '0', 'laikas', 'Laikas', 0, 1, '', 0, 1, 1, 0, 0),
-  ('prc_get_schedule', '0', 'darid', 'Darbuotojo id', 1, 2, '0', 0, 1, 1, 0, 0),
-  ('prc_get_schedule', '0', 'darbuotojas', 'Darbuotojas', 0, 3, '', 0, 1, 1, 0, 0),
-  ('prc_get_schedule', '0', 'tipas', 'Veikla', 0, 4, '', 0, 1, 1, 0, 0),
-  ('prc_get_schedule', '0', 'uzsakymas', 'Užsakymas', 0, 5, '', 0, 1, 1, 0, 0),
-  ('prc_get_schedule', '0', 'klientas', 'Klientas', 0, 6, '', 0, 1, 1, 0, 0),
-  ('prc_get_schedule', '0', 'aprasymas', 'Aprašymas', 0, 7, '', 0, 1, 1, 0, 0),
-  ('prc_get_schedule', '0', 'valandos', 'Darbo val.', 0, 8, '0.00', 0, 1, 1, 2, 0);
+  ('prc_get_schedule', '0', 'id', 'Eil. Nr.', 1, 0, '0', 0, 1, 1, 0, 0),
+  ('prc_get_schedule', '0', 'data', 'Data', 0, 1, '#', 1, 1, 1, 1, 0),
+  ('prc_get_schedule', '0', 'laikas', 'Laikas', 0, 2, '', 0, 1, 1, 0, 0),
+  ('prc_get_schedule', '0', 'darid', 'Darbuotojo id', 1, 3, '0', 0, 1, 1, 0, 0),
+  ('prc_get_schedule', '0', 'darbuotojas', 'Darbuotojas', 0, 4, '', 0, 1, 1, 0, 0),
+  ('prc_get_schedule', '0', 'tipas', 'Veikla', 0, 5, '', 0, 1, 1, 0, 0),
+  ('prc_get_schedule', '0', 'uzsakymas', 'Užsakymas', 0, 6, '', 0, 1, 1, 0, 0),
+  ('prc_get_schedule', '0', 'klientas', 'Klientas', 0, 7, '', 0, 1, 1, 0, 0),
+  ('prc_get_schedule', '0', 'aprasymas', 'Aprašymas', 0, 8, '', 0, 1, 1, 0, 0),
+  ('prc_get_schedule', '0', 'valandos', 'Darbo val.', 0, 9, '0.00', 0, 1, 1, 2, 0);
