@@ -57,6 +57,8 @@ Public Class FormEfficiency
 
 
         LoadData()
+        ' The button (hidden in the designer) shows where the parameter EfficiencyProgram names the program.
+        btnRunPython.Visible = JalbeRa.MySQL.VelroroParameter.GetParameter(conn, "EfficiencyProgram", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg) <> ""
 
         ' DoubleBuffered is protected on DataGridView, so reflection is used to set it and reduce
         ' redraw flicker.

@@ -32,6 +32,8 @@ Public Class FormPrognosis
         End If
 
         LoadData()
+        ' The button (hidden in the designer) shows where the parameter PrognosisProgram names the program.
+        btnPrognosis.Visible = JalbeRa.MySQL.VelroroParameter.GetParameter(conn, "PrognosisProgram", JalbeRa.MySQL.ConnInfo.GetConnEmplDaridFromWinReg) <> ""
     End Sub
     Private Sub LoadData()
         ' The first part groups actual orders by calendar month of uzdat, counting distinct orders

@@ -164,7 +164,7 @@ Public Class FormWorkerCategories
         e.Row.Cells("id").Value = maxId
         e.Row.Cells("pav").Value = "Kategorija"
         e.Row.Cells("amount").Value = 0D
-        newRows.Add(CInt(e.Row.Cells("id").Value))
+        newRows.Add(maxId)
         ' The event can fire again for the same pending row, so maxId advances only once per new
         ' id.
         If Not dict.ContainsKey(maxId) Then
@@ -179,6 +179,15 @@ Public Class FormWorkerCategories
         End If
         loaded = True
 
+    End Sub
+
+    ''' <summary>
+    ''' Mono raises no DefaultValuesNeeded for the row for new records, so it is raised here when
+    ''' editing starts in that row (Mono also reads Nothing from that row's cells, so the handler
+    ''' keeps maxId, not the cell).
+    ''' </summary>
+    Private Sub dgv_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles dgv.CellBeginEdit
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso dgv.Rows(e.RowIndex).IsNewRow Then DataGridView1_DefaultValuesNeeded(dgv, New DataGridViewRowEventArgs(dgv.Rows(e.RowIndex)))
     End Sub
 
     Public Class Categories

@@ -87,6 +87,9 @@ Public Class FrmPersonnelProjectPlanning
                         ' row at the currency manager's current position invisible. Without this,
                         ' hiding that row throws instead.
                         cm.SuspendBinding()
+                        ' Mono will not hide the row at the position even so: the position first
+                        ' moves to another row, one still shown where there is one.
+                        If cm.Position = J AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then cm.Position = DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Index <> J).OrderBy(Function(r) If(r.Visible, 0, 1)).Select(Function(r) r.Index).DefaultIfEmpty(J).First()
                         DataGridView1.Rows(J).Visible = False
                         cm.ResumeBinding()
                     End If

@@ -11,6 +11,9 @@ Public Class frmDgv
         StartPosition = FormStartPosition.CenterParent
         Controls.Add(dgv)
         dgv.DataSource = aTable
+        ' Mono binds the grid again when its handle is made, which would show the columns callers
+        ' hide before Show; the handle is made here.
+        dgv.Handle.ToInt64()
     End Sub
 
     Public Sub SetHeaderStyle(aAlignment As DataGridViewContentAlignment)

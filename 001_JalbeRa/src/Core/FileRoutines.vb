@@ -251,7 +251,7 @@ Public Class FileRoutines
 
                         If System.IO.File.Exists(FileName) Then
 
-                            If isSameDate(System.IO.File.GetLastWriteTime(FileName), FTPGetLastDate(FileName, rsObj("ftp_server") & Path.AltDirectorySeparatorChar & "public_html" & Path.AltDirectorySeparatorChar & "AiGrafikai" & Path.AltDirectorySeparatorChar & file, rsObj("ftp_user_name"), rsObj("ftp_user_password"))) Then
+                            If isSameDate(System.IO.File.GetLastWriteTime(FileName), FTPGetLastDate(FileName, rsObj("ftp_server") & "/public_html/AiGrafikai/" & file, rsObj("ftp_user_name"), rsObj("ftp_user_password"))) Then
 
                                 Return True
 
@@ -264,7 +264,7 @@ Public Class FileRoutines
 
                         End If
 
-                        rv = FTPDownloadFile(FileName, rsObj("ftp_server") & Path.AltDirectorySeparatorChar & "public_html" & Path.AltDirectorySeparatorChar & "AiGrafikai" & Path.AltDirectorySeparatorChar & file, rsObj("ftp_user_name"), rsObj("ftp_user_password"))
+                        rv = FTPDownloadFile(FileName, rsObj("ftp_server") & "/public_html/AiGrafikai/" & file, rsObj("ftp_user_name"), rsObj("ftp_user_password"))
 
                     End If
                     rsObj.Close()
