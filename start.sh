@@ -8,6 +8,8 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build cytano.slnx -c Release -nologo -v q
 .ci/db.sh cytano "$@"
+# The analysis tools run the stand-ins under stubs/ (parameters already set are kept).
+mysql -uroot cytano -e "INSERT IGNORE INTO acc_tbl_parameters (code, darid, computer, par_value) VALUES ('PythonPath', '', '', 'python3'), ('PrognosisProgram', '', '', '$PWD/stubs/Prognosis/main.py'), ('EfficiencyProgram', '', '', '$PWD/stubs/Efficiency/main.py')"
 cd 002_cytano/src/bin/Release
 args=(127.0.0.1 cytano cytano cytano 3306 "${CYTANO_DARID:-1}" cytano)
 if [ -n "${DISPLAY:-}" ]; then mono cytano.exe "${args[@]}"; else xvfb-run -a -s "-screen 0 1600x1000x24" mono cytano.exe "${args[@]}"; fi
