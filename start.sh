@@ -13,6 +13,8 @@ dotnet build cytano.slnx -c Release -nologo -v q
 ftp="${CYTANO_FTP_DIR:-$HOME/.cytano/ftp}"; mkdir -p "$ftp"
 /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -w -d "$ftp" -u cytano -P cytano >/dev/null 2>&1 &
 trap "kill $! 2>/dev/null || true" EXIT
+# The analysis tools run the stand-ins under stubs/ (parameters already set are kept).
+mysql -uroot cytano -e "INSERT IGNORE INTO acc_tbl_parameters (code, darid, computer, par_value) VALUES ('PythonPath', '', '', 'python3'), ('PrognosisProgram', '', '', '$PWD/stubs/Prognosis/main.py'), ('EfficiencyProgram', '', '', '$PWD/stubs/Efficiency/main.py')"
 cd 002_cytano/src/bin/Release
 args=(127.0.0.1 cytano cytano cytano 3306 "${CYTANO_DARID:-1}" cytano)
 if [ -n "${DISPLAY:-}" ]; then mono cytano.exe "${args[@]}"; else xvfb-run -a -s "-screen 0 1600x1000x24" mono cytano.exe "${args[@]}"; fi
