@@ -85,6 +85,15 @@ Public Class StartTests
     End Sub
 
     <Test>
+    Public Sub EndOfWorkAsksAndNoKeepsTheProgramOpen()
+        DialogAnswer = "No"
+        MenuItem("tsmiEndOfWork").PerformClick()
+        Assert.That(Dialogs, Has.Some.Contains("Baigti darbą?"))
+        Assert.IsTrue(MainWindow.Visible)
+        Assert.AreEqual(ConnectionState.Open, MainWindow.cnMain.Connection.State)
+    End Sub
+
+    <Test>
     Public Sub AboutAndHelpAnswer()
         Dim about As Form = Nothing
         OnModal = Function(f)
