@@ -145,7 +145,7 @@ Public Class RentTests
 
     <Test>
     Public Sub RentReportExportWritesTheWorkbookUnderExportWithoutHiddenColumns()
-        Dim file = IO.Path.Combine(Application.StartupPath, "Export", "Form rent 03-2019.xlsx")
+        Dim file = IO.Path.Combine(Application.StartupPath, "Export", "Nuomos ataskaita 03-2019.xlsx")
         If IO.File.Exists(file) Then IO.File.Delete(file)
         InModal(Of FormRent)("tsmiRentReport1",
             Sub(f)
@@ -155,8 +155,8 @@ Public Class RentTests
             End Sub)
         CollectionAssert.IsEmpty(Dialogs)
         Dim sheet = OpenSheet(file)
-        Assert.AreEqual("Form rent", Text(sheet, 1, 1))
-        StringAssert.StartsWith("Lessor: UAB Testas", Text(sheet, 2, 1))
+        Assert.AreEqual("Nuomos ataskaita", Text(sheet, 1, 1))
+        StringAssert.StartsWith("Nuomotojas: UAB Testas", Text(sheet, 2, 1))
         Assert.AreEqual("Vieneto", Text(sheet, 5, 10))
         ' Rows from 7: three rent rows and the total; Flag, adrid and prid (hidden) are left out, so
         ' the 42 columns become 39.
@@ -299,7 +299,7 @@ Public Class RentTests
             StringAssert.Contains("11020" & vbTab & "2019-02" & vbTab & "Pirkėjų skolos" & vbTab & "0,00", printed)
             StringAssert.DoesNotContain("mytable", printed)
             Dim sheet = OpenSheet(ShownBook(since))
-            CollectionAssert.AreEqual({"Code", "11010", "Iš viso:"}, {Text(sheet, 1, 1), Text(sheet, 2, 1), Text(sheet, 7, 3)})
+            CollectionAssert.AreEqual({"Kodas", "11010", "Iš viso:"}, {Text(sheet, 1, 1), Text(sheet, 2, 1), Text(sheet, 7, 3)})
         Finally
             f.Close()
         End Try
