@@ -75,7 +75,7 @@ Partial Public Class ucDGV
     ''' <summary>
     ''' Fixed export folder; it is created on first export if it does not exist.
     ''' </summary>
-    Private strExportPath As String = "C:\VelroroFailaiDarbiniai\_WorkingFiles\Exported"
+    Private strExportPath As String = "C:" & DirectorySeparatorChar & "VelroroFailaiDarbiniai" & DirectorySeparatorChar & "_WorkingFiles" & DirectorySeparatorChar & "Exported"
     Private ExcelFile As String = strExportPath & DirectorySeparatorChar & "ucDGV.xls"
     Private CSVFile As String = strExportPath & DirectorySeparatorChar & "ucDGVcsv.txt"
     Private bShowDataGridViewFilter As Boolean
@@ -1156,6 +1156,9 @@ Partial Public Class ucDGV
                 Else
                     frm.SetDesktopLocation(System.Windows.Forms.Cursor.Position.X, System.Windows.Forms.Cursor.Position.Y)
                 End If
+                ' Filling the list raises its ItemCheck handler, which calls BeginInvoke and so needs
+                ' the dialog's handle; .NET's GetWorkingArea above makes it, Mono's does not.
+                Dim hWnd As IntPtr = frm.Handle
                 FillSelectColumnsCheckedListBox()
                 frm.StoredProcedureName = sStoredProcedureName
                 frm.StoredProcedureDsId = sStoredProcedureDsId

@@ -120,9 +120,24 @@ Namespace DGVPrinterHelper
                 (location = PrintLocation.LastOnly AndAlso mPage = mPages)
         End Function
 
+        ''' <summary>
+        ''' The page is drawn on an image of 1/100 inch a pixel, and the image is printed: Mono's
+        ''' print surface places text in points but lines in 1/100 inch, and clips the text away.
+        ''' </summary>
         Private Sub OnPrintPage(sender As Object, e As PrintPageEventArgs)
+            Dim page = e.PageBounds
+            Using image As New Bitmap(page.Width, page.Height)
+                image.SetResolution(100, 100)
+                Using g = Graphics.FromImage(image)
+                    g.Clear(Color.White)
+                    DrawPage(g, e)
+                End Using
+                e.Graphics.DrawImage(image, New Rectangle(0, 0, page.Width, page.Height))
+            End Using
+        End Sub
+
+        Private Sub DrawPage(g As Graphics, e As PrintPageEventArgs)
             mPage += 1
-            Dim g = e.Graphics
             Dim m = e.MarginBounds
             Dim y As Single = m.Top
             If Shows(TitlePrint) AndAlso Title <> "" Then

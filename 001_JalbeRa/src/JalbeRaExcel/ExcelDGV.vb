@@ -8,6 +8,7 @@ Namespace Global.JalbeRaExcel.Export
     ''' Writes a grid to an Excel file: the title and subtitles, the header row of the visible
     ''' columns in display order, and every row. Column types come from a list counted from 1
     ''' by the grid column's index; "decimal" (and other number types) are written as numbers.
+    ''' Without a list, cells holding numbers (not text) are written as numbers.
     ''' </summary>
     Public Class ExcelDGV
         Private ReadOnly mDGV As DataGridView
@@ -49,7 +50,8 @@ Namespace Global.JalbeRaExcel.Export
                 For i = 0 To columns.Count - 1
                     Dim value = dgvRow.Cells(columns(i).Index).Value
                     If value Is Nothing OrElse IsDBNull(value) Then Continue For
-                    Dim type = If(aDataTypes IsNot Nothing AndAlso columns(i).Index + 1 < aDataTypes.Count, LCase(aDataTypes(columns(i).Index + 1)), "")
+                    Dim own = If(aDataTypes Is Nothing AndAlso TypeOf value IsNot String AndAlso IsNumeric(value), "decimal", "")
+                    Dim type = If(aDataTypes IsNot Nothing AndAlso columns(i).Index + 1 < aDataTypes.Count, LCase(aDataTypes(columns(i).Index + 1)), own)
                     Dim number As Double
                     If (type = "decimal" OrElse type = "double" OrElse type = "integer" OrElse type = "int") AndAlso Double.TryParse(CStr(value), number) Then
                         row.CreateCell(i).SetCellValue(number)

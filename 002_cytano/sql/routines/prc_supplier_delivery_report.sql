@@ -2,7 +2,8 @@
 -- with what was received. Dates come as 'yyyy/MM/dd' or 'yyyy-MM-dd' text; the order date range
 -- applies when p_filter_by_order_dates = '1', the posting (income) date range of the line when
 -- p_filter_by_income_dates = '1'; p_supplier_id -1 = all suppliers. delay_days: days the received
--- (or, while not fully received, today's) date is past the order's term.
+-- (or, while not fully received, today's) date is past the order's term. Quantities come with two
+-- decimals, as the field list's format "0.00" shows them (the grid shows the values as they come).
 DELIMITER //
 DROP PROCEDURE IF EXISTS prc_supplier_delivery_report //
 CREATE PROCEDURE prc_supplier_delivery_report(
@@ -22,11 +23,11 @@ BEGIN
          CAST(t.prid AS CHAR) AS product_code,
          IFNULL(z.pr_pavad, '') AS product_name,
          IFNULL(g.gvnt, '') AS unit,
-         t.tkiek AS ordered_quantity,
+         CAST(t.tkiek AS DECIMAL(15,2)) AS ordered_quantity,
          uz.terminas AS term,
-         t.paj_kiek AS received_quantity,
+         CAST(t.paj_kiek AS DECIMAL(15,2)) AS received_quantity,
          t.paj_dat AS income_date,
-         GREATEST(t.tkiek - t.paj_kiek, 0) AS remaining_quantity,
+         CAST(GREATEST(t.tkiek - t.paj_kiek, 0) AS DECIMAL(15,2)) AS remaining_quantity,
          IF(uz.terminas IS NULL, 0,
             GREATEST(DATEDIFF(IF(t.paj_kiek >= t.tkiek AND t.paj_dat IS NOT NULL, t.paj_dat, CURDATE()), uz.terminas), 0)) AS delay_days
   FROM uz
