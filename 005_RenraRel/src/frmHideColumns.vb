@@ -94,9 +94,9 @@ Public Class frmHideColumns
 
             End If
         Next
-        ' The key must match the one read in FromReg; it needs a seventh command-line argument. The
-        ' form whose grid this is: the owner's owner when frmFormParameters opened this, else the owner.
-        Core.VelroroRegistry.SetVelroroParameter(String.Format("{0}_{1}_VisibleColumns", Environment.GetCommandLineArgs(6), If(Me.Owner.Owner, Me.Owner).Name), cols)
+        ' The key must match the one read in FromReg; it needs a seventh command-line argument. It is
+        ' kept under the name of the form whose grid this is, which the Form* windows read back.
+        Core.VelroroRegistry.SetVelroroParameter(String.Format("{0}_{1}_VisibleColumns", Environment.GetCommandLineArgs(6), Me.Columns(0).DataGridView.FindForm().Name), cols)
     End Sub
 
     Public Shared Function FromReg(formName As String) As String()
@@ -158,7 +158,7 @@ Public Class frmHideColumns
         If IsNothing(Me.Columns) Then
             Exit Sub
         End If
-        Dim colThere As String() = FromReg(If(Me.Owner.Owner, Me.Owner).Name)
+        Dim colThere As String() = FromReg(Me.Columns(0).DataGridView.FindForm().Name)
         For Each c As DataGridViewColumn In Me.Columns
             If colThere.Contains(c.Name) Then
                 c.Visible = False

@@ -74,10 +74,32 @@ Namespace DGVPrinterHelper
         End Function
 
         ''' <summary>Shows the preview of the grid without showing the print dialog again.</summary>
+        ''' <remarks>
+        ''' Mono's print dialog leaves its own controller on the document, which its preview then
+        ''' prints through instead of previewing, and the Print button of Mono's preview (a ToolBar;
+        ''' .NET's is a ToolStrip) does nothing. So the preview gets a controller of its own, and
+        ''' that button prints through the dialog's. Mono's preview also asks for the file name of
+        ''' "Print to file" again on every repaint, so that choice waits for the button.
+        ''' </remarks>
         Public Sub PrintPreviewNoDisplay(dgv As DataGridView)
             Prepare(dgv)
+            Dim chosen = printDocument.PrintController
+            Dim toFile = printDocument.PrinterSettings.PrintToFile
+            printDocument.PrintController = New StandardPrintController()
             Using preview As New PrintPreviewDialog()
                 preview.Document = printDocument
+                For Each bar In preview.Controls.OfType(Of ToolBar)()
+                    printDocument.PrinterSettings.PrintToFile = False
+                    AddHandler bar.ButtonClick, Sub(sender, e)
+                                                    If e.Button IsNot bar.Buttons(0) Then Exit Sub
+                                                    Dim shown = printDocument.PrintController
+                                                    printDocument.PrintController = chosen
+                                                    printDocument.PrinterSettings.PrintToFile = toFile
+                                                    printDocument.Print()
+                                                    printDocument.PrinterSettings.PrintToFile = False
+                                                    printDocument.PrintController = shown
+                                                End Sub
+                Next
                 preview.ShowDialog()
             End Using
         End Sub
