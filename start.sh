@@ -7,7 +7,8 @@ set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build cytano.slnx -c Release -nologo -v q
-.ci/db.sh cytano "$@"
+# Extra .sql files (e.g. tests/data/*.sql) are loaded into a fresh database.
+.ci/db.sh ${1:+--fresh} cytano "$@"
 # The FTP server that catalogue_login (xftpserv 127.0.0.1:2121) names, for the activity documents'
 # files; it ends with the program.
 ftp="${CYTANO_FTP_DIR:-$HOME/.cytano/ftp}"; mkdir -p "$ftp"
