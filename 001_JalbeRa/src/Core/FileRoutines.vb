@@ -178,8 +178,8 @@ Public Class FileRoutines
             Dim req As Net.WebClient = New Net.WebClient
 
             req.Credentials = New System.Net.NetworkCredential(ftpusername, ftppassword)
-            ' Callers join the parts with Path.AltDirectorySeparatorChar, "\" under Mono's MONO_IOMAP;
-            ' Windows' Uri reads "\" as "/" in an ftp address, Mono's does not.
+            ' Callers join the parts with Path.AltDirectorySeparatorChar, "\" under Mono's MONO_IOMAP
+            ' (here and in FTPGetLastDate); Windows' Uri reads "\" as "/" in an ftp address, Mono's does not.
             ftpuri = ftpuri.Replace("\"c, "/"c)
             If ftpuri Like "ftp://*" = False Then
                 ftpuri = "ftp://" + ftpuri
@@ -200,6 +200,7 @@ Public Class FileRoutines
     ''' <summary>Gets date when file was last modified on the FTP server</summary>
     Public Shared Function FTPGetLastDate(ByVal downloadpath As String, ByVal ftpuri As String, ByVal ftpusername As String, ByVal ftppassword As String) As Date
         Try
+            ftpuri = ftpuri.Replace("\"c, "/"c)
             If ftpuri Like "ftp://*" = False Then
                 ftpuri = "ftp://" + ftpuri
             ElseIf ftpuri Like "ftp://*ftp://*" Then
@@ -254,7 +255,7 @@ Public Class FileRoutines
 
                         If System.IO.File.Exists(FileName) Then
 
-                            If isSameDate(System.IO.File.GetLastWriteTime(FileName), FTPGetLastDate(FileName, rsObj("ftp_server") & "/public_html/AiGrafikai/" & file, rsObj("ftp_user_name"), rsObj("ftp_user_password"))) Then
+                            If isSameDate(System.IO.File.GetLastWriteTime(FileName), FTPGetLastDate(FileName, rsObj("ftp_server") & Path.AltDirectorySeparatorChar & "public_html" & Path.AltDirectorySeparatorChar & "AiGrafikai" & Path.AltDirectorySeparatorChar & file, rsObj("ftp_user_name"), rsObj("ftp_user_password"))) Then
 
                                 Return True
 
@@ -267,7 +268,7 @@ Public Class FileRoutines
 
                         End If
 
-                        rv = FTPDownloadFile(FileName, rsObj("ftp_server") & "/public_html/AiGrafikai/" & file, rsObj("ftp_user_name"), rsObj("ftp_user_password"))
+                        rv = FTPDownloadFile(FileName, rsObj("ftp_server") & Path.AltDirectorySeparatorChar & "public_html" & Path.AltDirectorySeparatorChar & "AiGrafikai" & Path.AltDirectorySeparatorChar & file, rsObj("ftp_user_name"), rsObj("ftp_user_password"))
 
                     End If
                     rsObj.Close()
