@@ -249,8 +249,7 @@ Public Class ProjectsTests
             End Function)
         Assert.IsNull(failed)
         Assert.AreEqual({"Statyba|Mokyklos renovacija|3520|1080|330|2710|180|2980"}, grid, "planned, done, accepted")
-        StringAssert.EndsWith("(2024-02) 0 0", months(0))
-        StringAssert.EndsWith("(2024-03) 480 330", months(1))
+        Assert.AreEqual({"Vasaris(2024-02) 0 0", "Kovas(2024-03) 480 330"}, months)
         Assert.IsTrue(settings)
         CollectionAssert.IsEmpty(Dialogs)
     End Sub

@@ -21,7 +21,7 @@ Public Class StartTests
 
     <Test>
     Public Sub StartShowsCompanyEmployeeAndTheCompanysMenus()
-        StringAssert.Contains("(UAB Testas)", MainWindow.Text)
+        Assert.AreEqual("cytano (UAB Testas)", MainWindow.Text)
         Assert.IsTrue(MenuItem("tsmiWarehouse").Available, "configured menu shown")
         Assert.IsTrue(MenuItem("tsmiPersonnel").Available)
         StringAssert.Contains("Jonaitis", MenuItem("tsmiEmployee").Text)
@@ -64,8 +64,31 @@ Public Class StartTests
         Assert.AreEqual("en-US", JalbeRa.MySQL.ConnInfo.GetCompanyLanguageFromWinReg())
         Assert.IsTrue(MenuItem("tsmiEnglish").Checked)
         Assert.AreEqual(0, MainWindow.MdiChildren.Length)
+        Assert.AreEqual("Warehouse", MenuItem("tsmiWarehouse").Text)
+        Assert.AreEqual("Close all windows", MenuItem("tsmiCloseAllWindows").Text)
+        MenuItem("tsmiRussian").PerformClick()
+        Assert.AreEqual("Склад", MenuItem("tsmiWarehouse").Text)
+        Assert.AreEqual("Специальное", MenuItem("tsmiSpecial").Text)
         MenuItem("tsmiLithuanian").PerformClick()
         Assert.AreEqual("lt-LT", JalbeRa.MySQL.ConnInfo.GetCompanyLanguageFromWinReg())
+        Assert.AreEqual("Sandėlis", MenuItem("tsmiWarehouse").Text)
+        Assert.AreEqual("Nuoma", MenuItem("tsmiRent").Text)
+    End Sub
+
+    <Test>
+    Public Sub CompanysDisabledMenusAreDisabledAtStart()
+        Execute("UPDATE catalogue_cytano SET disabled_menus = 'tsmiWarehouseMovement, tsmiBookkeeping'")
+        Dim window As New frmMainCytaNo()
+        Try
+            window.Show()
+            Pump()
+            Assert.IsFalse(MenuItem("tsmiWarehouseMovement", window).Enabled)
+            Assert.IsFalse(MenuItem("tsmiBookkeeping", window).Enabled)
+            Assert.IsTrue(MenuItem("tsmiWarehouseRemainder", window).Enabled)
+        Finally
+            Execute("UPDATE catalogue_cytano SET disabled_menus = ''")
+            window.Close()
+        End Try
     End Sub
 
     <Test>

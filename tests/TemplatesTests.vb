@@ -46,6 +46,8 @@ Public Class TemplatesTests
         StringAssert.Contains("Durys|", text)
         StringAssert.Contains("216,00000€", text) ' 2 × 108.00 after the 10 % discount
         StringAssert.Contains("|321,86000 €", text) ' total with VAT
+        StringAssert.Contains("Kiekis: 2,000 vnt.|Suma be PVM:|", text)
+        StringAssert.Contains("Iš viso su PVM|", text)
         StringAssert.DoesNotContain("//", text)
     End Sub
 

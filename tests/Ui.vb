@@ -65,7 +65,7 @@ Public Module Ui
         Return found
     End Function
 
-    Public Function MenuItem(name As String) As ToolStripMenuItem
+    Public Function MenuItem(name As String, Optional window As Form = Nothing) As ToolStripMenuItem
         Dim all As New List(Of ToolStripMenuItem)
         Dim walk As Action(Of ToolStripItemCollection) =
             Sub(items)
@@ -74,7 +74,7 @@ Public Module Ui
                     walk(item.DropDownItems)
                 Next
             End Sub
-        walk(Descendants(MainWindow).OfType(Of MenuStrip).First().Items)
+        walk(Descendants(If(window, MainWindow)).OfType(Of MenuStrip).First().Items)
         Dim found = all.FirstOrDefault(Function(i) i.Name = name)
         Assert.IsNotNull(found, "no menu item " & name)
         Return found

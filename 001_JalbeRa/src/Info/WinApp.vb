@@ -98,8 +98,9 @@ Namespace Info
     End Sub
 
     ''' <summary>
-    ''' Disables listed items only if they are currently visible. Hidden items keep their enabled
-    ''' state, so the order of this call relative to ShowMenus changes the result.
+    ''' Disables listed items that are shown (their own visible state, as ShowMenus sets it, not
+    ''' whether their drop-down is open). Hidden items keep their enabled state, so this call
+    ''' follows ShowMenus.
     ''' </summary>
     Public Shared Sub DisableMenus(aForm As Form)
       Try
@@ -121,7 +122,7 @@ Namespace Info
         For Each item As ToolStripItem In vAllMenues
           For Each item2find As String In vArray
             If LCase(Trim(item2find)) = LCase(Trim(item.Name)) Then
-              If Not item Is Nothing And item.Visible = True Then
+              If Not item Is Nothing And item.Available = True Then
                 item.Enabled = False
               End If
             End If
@@ -162,7 +163,7 @@ Namespace Info
     End Sub
 
     ''' <summary>
-    ''' Disables every currently visible menu item; hidden items keep their enabled state.
+    ''' Disables every shown menu item (its own visible state); hidden items keep their enabled state.
     ''' </summary>
     Public Shared Sub DisableAllMenus(aForm As Form)
       Try
@@ -176,7 +177,7 @@ Namespace Info
         Next
 
         For Each item As ToolStripItem In vAllMenues
-          If Not item Is Nothing And item.Visible = True Then
+          If Not item Is Nothing And item.Available = True Then
             item.Enabled = False
           End If
         Next
