@@ -162,8 +162,8 @@ Public Class ProjectsTests
         Assert.IsTrue(IO.File.Exists(shown), "the filled workbook is saved")
         Dim filled = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(shown).Sheets(1)
         Dim v = Function(a As String) Convert.ToString(filled.Range(a).Value, Globalization.CultureInfo.InvariantCulture)
-        Assert.AreEqual({"UAB Statyba", "Mokyklos renovacija", "Stogas", "Stogo darbai", "Stogo dengimas", "30", "600", "600", "726", "Fasadas", "180"},
-                        {v("A1"), v("B1"), v("A3"), v("B3"), v("A4"), v("B4"), v("D4"), v("A5"), v("B5"), v("A6"), v("A8")})
+        Assert.AreEqual({"UAB Statyba", "Mokyklos renovacija", "Stogas", "Stogo darbai", "Stogo dengimas", "30", "600", "600", "726", "Fasadas", "Sienų darbai", "Fasado dažymas", "180"},
+                        {v("A1"), v("B1"), v("A3"), v("B3"), v("A4"), v("B4"), v("D4"), v("A5"), v("B5"), v("A6"), v("B6"), v("A7"), v("A8")})
         CollectionAssert.IsEmpty(Dialogs)
         f.Close()
     End Sub

@@ -150,13 +150,13 @@ Partial Public Class frmBuilding
                                         samata = cP.Samatos(samatosIndex)
                                     Loop
                                     sutKiekValues += 1
-                                    ' Each [start] moves to the next chapter of the first estimate
+                                    ' Each [start] moves to the next chapter of the current estimate
                                     ' and stays on the last chapter once the list runs out; the
                                     ' job position resets to the first job.
-                                    If cP.Samatos(0).skyriai.Count - 1 > skyriausIndex Then
+                                    If samata.skyriai.Count - 1 > skyriausIndex Then
                                         skyriausIndex += 1
                                     End If
-                                    skyrius = cP.Samatos(0).skyriai(skyriausIndex)
+                                    skyrius = samata.skyriai(skyriausIndex)
                                     darbasIndex = 0
                                     darbas = skyrius.darbai(darbasIndex)
                                     s = s.Replace("[start]", "")
