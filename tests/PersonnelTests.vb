@@ -164,6 +164,34 @@ Public Class PersonnelTests
         CollectionAssert.IsEmpty(Dialogs)
     End Sub
 
+    <Test>
+    Public Sub ProjectPlanningS2LeavesNoBlankRowInTheTripTables()
+        Dim template = IO.Path.Combine(IO.Path.GetTempPath(), "cytano_t17_S2.docx")
+        Using doc = WordprocessingDocument.Create(template, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
+            doc.AddMainDocumentPart().Document = New W.Document(New W.Body(Enumerable.Range(1, 5).Select(Function(i) New W.Table(New W.TableRow(New W.TableCell(New W.Paragraph())), New W.TableRow(New W.TableCell(New W.Paragraph()))))))
+        End Using
+        Microsoft.Win32.Registry.SetValue($"HKEY_CURRENT_USER\Software\VB and VBA Program Settings\VELRORO9001_{JalbeRa.MySQL.ConnInfo.CustomerCompany}\PARAMETRAI", "FormPrintFromTemplate_S2_Path", template)
+        Dim rows As String = Nothing, generating = False
+        InPlanning(Sub(f)
+                       Preview(f, "P-12001").CurrentCell = Find(Of DataGridView)(f, "DataGridView1").Rows(0).Cells(1)
+                       Find(Of Button)(f, "Button2").PerformClick()
+                   End Sub,
+                   Function(p)
+                       If TypeOf p IsNot FormPrintFromTemplate Then Return False
+                       If Not generating Then
+                           generating = True
+                           Find(Of Button)(p, "btnGenerate").PerformClick()
+                       ElseIf rows Is Nothing AndAlso Find(Of Button)(p, "btnSave").Visible Then
+                           Using doc = WordprocessingDocument.Open(IO.Path.Combine(Windows.Forms.Application.StartupPath, "cytano_t17_S2.docx"), False)
+                               rows = String.Join(",", doc.MainDocumentPart.Document.Body.Elements(Of W.Table).Select(Function(t) t.Elements(Of W.TableRow).Count()))
+                           End Using
+                           p.Close()
+                       End If
+                       Return True
+                   End Function)
+        Assert.AreEqual("2,3,2,2,2", rows, "two planned, one with a trip, accommodation and ticket")
+    End Sub
+
     ' --- DU: employees, monthly pay, timesheets, settings ---
 
     <Test>

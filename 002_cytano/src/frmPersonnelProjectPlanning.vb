@@ -734,9 +734,9 @@ tbProj.Text
             Next
 
             TitlesandSQL.Add(String.Format("delete;2;{0}", entr), "")
-            TitlesandSQL.Add(String.Format("delete;3;{0}", entr), "")
-            TitlesandSQL.Add(String.Format("delete;4;{0}", entr), "")
-            TitlesandSQL.Add(String.Format("delete;5;{0}", entr), "")
+            TitlesandSQL.Add(String.Format("delete;3;{0}", isKomandiruotas), "")
+            TitlesandSQL.Add(String.Format("delete;4;{0}", tarybineVietaEntr), "")
+            TitlesandSQL.Add(String.Format("delete;5;{0}", reisoInfoEntr), "")
             If conn.State <> ConnectionState.Closed Then conn.Close()
             Dim frm As New FormPrintFromTemplate(DataForReplacementAndWhereToReplace, TitlesandSQL, Nothing, Convert.ToInt32(DataGridView1.Rows(DataGridView1.SelectedCells(0).RowIndex).Cells(0).Value), True, False, False, "", "S2", Nothing, 1, False, False, "", 0, Nothing, False)
             frm.ShowDialog(Me)
