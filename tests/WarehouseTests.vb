@@ -251,6 +251,7 @@ Public Class WarehouseTests
         Pump()
         Dim layout = Find(Of DataGridView)(f, "DataGridView3")
         Assert.IsTrue(layout.Visible)
+        Assert.AreEqual("ABCDEFGHIJKLMNOPQRSTUVWXYZ", String.Concat(layout.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value)), "one row per rack")
         StringAssert.Contains("Kėdė ąžuolinė", CStr(layout.Rows(1).Cells(4).Value), "rack B, place 4")
         StringAssert.Contains("Stalas pušinis", CStr(layout.Rows(2).Cells(3).Value), "rack C, place 3")
         Find(Of Button)(f, "btnExportExcel").PerformClick()

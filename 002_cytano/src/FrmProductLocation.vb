@@ -351,9 +351,9 @@ Public Class FrmProductLocation
         Dim l As Integer = 0
         Dim j As Integer = 0
         Dim vietaSarasas As String
-        ' Row labels for the layout. The loop bound 26 matches these 27 entries, and I, J, K and L
-        ' appear twice. Locations whose first character is not listed never appear.
-        Dim lentynos() As String = New String() {"A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K", "L", "I", "J", "K", "L", "M", "N", "O", "P", "Q", "R", "S", "T", "U", "V", "Z"}
+        ' Row labels for the layout. The loop bound 25 matches these 26 entries. Locations whose
+        ' first character is not listed never appear.
+        Dim lentynos() As String = New String() {"A", "B", "C", "D", "E", "F", "G", "H", "I", "J", "K", "L", "M", "N", "O", "P", "Q", "R", "S", "T", "U", "V", "W", "X", "Y", "Z"}
 
         ' Column 0 holds the row label and columns 1 to 30 hold the second location segment. A
         ' segment above 30 has no column.
@@ -396,7 +396,7 @@ Public Class FrmProductLocation
         ' This needs at least one row in DataGridView1, since row 0 is read here.
         GridVieta = DataGridView1.Rows(i).Cells(j).FormattedValue.ToString()
         vietaExplode = DataGridView1.Rows(i).Cells(j).FormattedValue.ToString().Replace(",", ".").Replace("-", ".").Split(".")
-        For i = 0 To 26
+        For i = 0 To 25
             Dim row As String() = New String() {lentynos(i)}
 
             DataGridView3.Rows.Add(row)
