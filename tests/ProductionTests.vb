@@ -193,6 +193,12 @@ Public Class ProductionTests
         CollectionAssert.IsEmpty(Dialogs)
         Assert.AreEqual("Operacijų eiga - Projektas 'GAM-7001'|10|10 / 10|3 / 10|0 / 4", positions)
         Assert.AreEqual("Operacijų eiga (viena operacija) - Projektas 'GAM-7001'|Dažymas|3|7|Dažymo kamera|0", operation)
+        ' The first customer of the list (item 0 is "all") has no order of UAB Baldų namai.
+        Dim customer = Find(Of ComboBox)(form, "cmbCustomer")
+        customer.SelectedIndex = customer.FindStringExact("Be sutarties")
+        Find(Of Button)(form, "btnPreview").PerformClick()
+        Pump()
+        Assert.IsFalse(Grid(form, "ucdgvOrdersMaster").Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("customer").Value) = "UAB Baldų namai"))
     End Sub
 
     <Test>

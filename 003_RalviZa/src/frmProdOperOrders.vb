@@ -191,6 +191,7 @@ Public Class frmProdOperOrders
         Dim cn As New JalbeRa.MySQL.Connection(True, "", "", "", "", "")
         Try
             cmbCustomer.Items.Clear()
+            cmbCustomer.Items.Add(New Core.ValueText(0, resMan.GetResourceString("AllMasculine", "Visi")))
             Dim sqlQuery0 As String = "call prc_get_customers()"
             Using prc_get_customers As New MySqlCommand(sqlQuery0, cn.Connection)
                 prc_get_customers.CommandTimeout = JalbeRa.MySQL.ConnInfo.GetMySQLDataTimeout
