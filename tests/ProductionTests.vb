@@ -269,6 +269,10 @@ Public Class ProductionTests
         checkTypes({"0"})
         Assert.AreEqual(0, data.Rows.Count)
         CollectionAssert.Contains(Find(Of ListBox)(viewer, "Parameters").Items, "OrderTypesValueFilterPar = P")
+        ' No kind ticked: the header says none, and no order is shown.
+        checkTypes({})
+        Assert.AreEqual(0, data.Rows.Count)
+        CollectionAssert.Contains(Find(Of ListBox)(viewer, "Parameters").Items, "OrderTypesFilterPar = Užsakymų tipai: Jokio")
     End Sub
 
     <Test>

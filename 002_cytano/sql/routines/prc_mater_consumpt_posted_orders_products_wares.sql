@@ -7,7 +7,7 @@
 -- order date range (uz.uzdat) and its flag; product filter p_from_begin / p_exact / name / code
 -- (from the start, whole text, else fragment); posting document number and order number
 -- fragments; warehouse (scn.paid), customer (uz.adrid_g), currency (scn.valid), -1 = all; order
--- kinds as uz.uzpoz letters joined by p_delim ('' = all).
+-- kinds as uz.uzpoz letters joined by p_delim ('' = none).
 -- Costs: material_cost is the material's unit cost (goods_v.gsavik); per detail = consumption ×
 -- cost; per product = details × per detail; sum = posted amount × per product.
 DELIMITER //
@@ -69,7 +69,7 @@ BEGIN
     AND (IFNULL(TRIM(p_warehouse_id), '') IN ('', '-1') OR n.paid = TRIM(p_warehouse_id))
     AND (IFNULL(TRIM(p_customer_id), '') IN ('', '-1') OR u.adrid_g = TRIM(p_customer_id))
     AND (IFNULL(TRIM(p_currency_id), '') IN ('', '-1') OR n.valid = TRIM(p_currency_id))
-    AND (v_types = '' OR FIND_IN_SET(u.uzpoz, v_types) > 0)
+    AND FIND_IN_SET(u.uzpoz, v_types) > 0
     AND (v_code = ''
          OR (IFNULL(p_from_begin, '1') = '1' AND IFNULL(p_exact, '0') = '1' AND (IFNULL(g.g_kodas, '') = v_code OR CAST(k.prid AS CHAR) = v_code))
          OR (IFNULL(p_from_begin, '1') = '1' AND IFNULL(p_exact, '0') <> '1' AND (IFNULL(g.g_kodas, '') LIKE CONCAT(v_code, '%') OR CAST(k.prid AS CHAR) LIKE CONCAT(v_code, '%')))
