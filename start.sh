@@ -1,8 +1,9 @@
 #!/usr/bin/env bash
 # Builds the program, starts a local MariaDB on 127.0.0.1 if none runs, loads the schema into
 # the database "cytano" and starts the program as its launcher does:
-#   cytano.exe <server> <database> <user> <password> <port> <employee darid> <mission>
-# under the current display, or under Xvfb where there is none.
+#   cytano.exe <server> <database> <user> <password> <port> <employee darid> <mission> [<document>]
+# under the current display, or under Xvfb where there is none. CYTANO_DOCUMENT gives the 8th
+# argument, uzid(<order id>) or scnid(<invoice id>), for the Templates window.
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
@@ -17,5 +18,5 @@ trap "kill $! 2>/dev/null || true" EXIT
 # The analysis tools run the stand-ins under stubs/ (parameters already set are kept).
 mysql -uroot cytano -e "INSERT IGNORE INTO acc_tbl_parameters (code, darid, computer, par_value) VALUES ('PythonPath', '', '', 'python3'), ('PrognosisProgram', '', '', '$PWD/stubs/Prognosis/main.py'), ('EfficiencyProgram', '', '', '$PWD/stubs/Efficiency/main.py')"
 cd 002_cytano/src/bin/Release
-args=(127.0.0.1 cytano cytano cytano 3306 "${CYTANO_DARID:-1}" cytano)
+args=(127.0.0.1 cytano cytano cytano 3306 "${CYTANO_DARID:-1}" cytano ${CYTANO_DOCUMENT:+"$CYTANO_DOCUMENT"})
 if [ -n "${DISPLAY:-}" ]; then mono cytano.exe "${args[@]}"; else xvfb-run -a -s "-screen 0 1600x1000x24" mono cytano.exe "${args[@]}"; fi
