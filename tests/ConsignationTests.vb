@@ -231,6 +231,19 @@ Public Class ConsignationTests
     End Sub
 
     <Test>
+    Public Sub AShorterListAfterALaterMailWasCurrentIsShown()
+        Dim frm = OpenMails()
+        Dim master = Find(Of DataGridView)(frm, "dgvMaster")
+        master.CurrentCell = master.Rows(1).Cells("consignor")
+        Find(Of DateTimePicker)(frm, "dtpSentMailDateFrom").Value = #4/2/2024#
+        Find(Of DateTimePicker)(frm, "dtpSentMailDateTo").Value = #4/5/2024#
+        Find(Of CheckBox)(frm, "cbEmailDate").Checked = True
+        Assert.AreEqual({5102}, Ids(master), "the mail sent in the range")
+        Assert.AreEqual({5103}, Ids(Find(Of DataGridView)(frm, "dgvDetails")))
+        CollectionAssert.IsEmpty(Dialogs)
+    End Sub
+
+    <Test>
     Public Sub PostedMailIsNotDeletedAnUnpostedOneLosesALineOrIsDeletedWithItsGoods()
         Dim frm = OpenMails()
         Dim master = Find(Of DataGridView)(frm, "dgvMaster")

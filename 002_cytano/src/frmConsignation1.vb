@@ -202,6 +202,9 @@ Public Class frmConsignation1
             ' for that reason.
             dataSet.Relations.Add(cr)
 
+            ' Unchained first: else the new master list makes the details read the old current
+            ' row, past the end of a shorter list (Mono throws "list position").
+            bsDetails.DataSource = Nothing
             bsMaster.DataSource = dataSet
             bsMaster.DataMember = "tbl_posts_sold_cons_goods"
 
