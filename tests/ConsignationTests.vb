@@ -253,16 +253,22 @@ Public Class ConsignationTests
         Assert.That(Dialogs, Has.One.Contains("laiško šalinti negalima"))
         Assert.AreEqual({5102, 5101}, Ids(master))
 
-        ' The Delete key in the goods: .NET's grid raises UserDeletingRow for the selected row (Mono's never does).
+        ' The Delete key on the goods' selected row, handed on as the message loop does (SendKeys needs an active window).
         Dim pressDelete = Sub()
                               details.Rows(0).Selected = True
-                              GetType(DataGridView).GetMethod("OnUserDeletingRow", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(details, {New DataGridViewRowCancelEventArgs(details.Rows(0))})
+                              details.Focus()
+                              Dim key = Message.Create(details.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)
+                              If details.PreProcessControlMessage(key) <> PreProcessControlState.MessageProcessed Then
+                                  GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(details, {key})
+                              End If
                           End Sub
         pressDelete()
         Assert.That(Dialogs, Has.One.Contains("prekių iš laiško šalinti negalima"))
+        Assert.AreEqual({5103}, Ids(details), "a posted mail's line stays")
         master.CurrentCell = master.Rows(1).Cells("consignor")
         pressDelete()
         Assert.AreEqual("5102", Query("SELECT GROUP_CONCAT(id) FROM tbl_sold_cons_goods WHERE post_id = 5101").Rows(0)(0), "line deleted")
+        Assert.AreEqual({5102}, Ids(details))
 
         Find(Of Button)(frm, "btnDelete").PerformClick()
         Assert.AreEqual({5102}, Ids(master))

@@ -689,6 +689,20 @@ Public Class frmConsignation1
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The Delete key in dgvDetails is taken here, before the grid: Mono's grid removes the row
+    ''' without raising UserDeletingRow. The row leaves the grid only if the handler lets it.
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+        If keyData = Keys.Delete AndAlso dgvDetails.Focused AndAlso dgvDetails.SelectedRows.Count > 0 Then
+            Dim args As New DataGridViewRowCancelEventArgs(dgvDetails.SelectedRows(0))
+            dgvDetails_UserDeletingRow(dgvDetails, args)
+            If Not args.Cancel Then bsDetails.RemoveAt(args.Row.Index)
+            Return True
+        End If
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
     Private Sub dgvDetails_UserDeletingRow(sender As Object, e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles dgvDetails.UserDeletingRow
         Try
             If TypeOf sender Is DataGridView Then
