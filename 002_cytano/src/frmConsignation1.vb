@@ -202,6 +202,9 @@ Public Class frmConsignation1
             ' for that reason.
             dataSet.Relations.Add(cr)
 
+            ' Unchained first: else the new master list makes the details read the old current
+            ' row, past the end of a shorter list (Mono throws "list position").
+            bsDetails.DataSource = Nothing
             bsMaster.DataSource = dataSet
             bsMaster.DataMember = "tbl_posts_sold_cons_goods"
 
@@ -685,6 +688,20 @@ Public Class frmConsignation1
             jalbera.Core.Exception.ExceptionMessage(ex.Message, "frmConsignation1." + sender.name + "_RowPostPaint")
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The Delete key in dgvDetails is taken here, before the grid: Mono's grid removes the row
+    ''' without raising UserDeletingRow. The row leaves the grid only if the handler lets it.
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+        If keyData = Keys.Delete AndAlso dgvDetails.Focused AndAlso dgvDetails.SelectedRows.Count > 0 Then
+            Dim args As New DataGridViewRowCancelEventArgs(dgvDetails.SelectedRows(0))
+            dgvDetails_UserDeletingRow(dgvDetails, args)
+            If Not args.Cancel Then bsDetails.RemoveAt(args.Row.Index)
+            Return True
+        End If
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
 
     Private Sub dgvDetails_UserDeletingRow(sender As Object, e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles dgvDetails.UserDeletingRow
         Try
