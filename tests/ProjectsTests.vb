@@ -386,6 +386,8 @@ Public Class ProjectsTests
         Find(Of Button)(f, "Button1").PerformClick()
         Assert.IsNotNull(categories, "administrators open the worker categories")
         CollectionAssert.IsEmpty(Dialogs)
+        Find(Of DateTimePicker)(f, "DateTimePicker2").Value = #3/2/2024#
+        Assert.AreEqual(0, grid.RowCount, "a period with no work")
         f.Close()
     End Sub
     <Test>

@@ -410,8 +410,9 @@ Public Class FormWages
         End Using
         ' Only workers found in this result are listed, keyed by darid. Binding can raise
         ' ComboBox1.SelectedIndexChanged, which filters the old grid rows; GetDgvData filters
-        ' again once the rows are rebuilt.
-        ComboBox1.DataSource = New BindingSource(darbuotojai_dict, Nothing)
+        ' again once the rows are rebuilt. It binds a list: Mono's BindingSource fails on an empty
+        ' Dictionary.
+        ComboBox1.DataSource = New BindingSource(darbuotojai_dict.ToList(), Nothing)
         ComboBox1.DisplayMember = "Value"
         ComboBox1.ValueMember = "Key"
         If conn.State <> ConnectionState.Closed Then
