@@ -439,7 +439,7 @@ Public Class ProjectsTests
             Sub(docs)
                 Dim grid = Find(Of DataGridView)(docs, "DataGridView1")
                 Dim old = grid.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells("uzid").Value) = 9101)
-                listed = String.Join("|", {"id", "docNr", "docCat", "docName", "workers", "file"}.Select(Function(c) old.Cells(c).Value))
+                listed = String.Join("|", {"id", "docNr", "docCat", "docName", "workers", "file"}.Select(Function(c) old.Cells(c).FormattedValue))
                 Find(Of Button)(docs, "btnNewDocument").PerformClick()
                 Dim r = grid.Rows(grid.RowCount - 1)
                 uzid = CInt(r.Cells("uzid").Value)
@@ -469,7 +469,7 @@ Public Class ProjectsTests
                 Return True
             End Function)
         Assert.IsNull(failed)
-        Assert.AreEqual("900|S-1|1|Rangos sutartis|Ona Onaitė|sutartis.pdf", listed)
+        Assert.AreEqual("900|S-1|Sutartis|Rangos sutartis|Ona Onaitė|sutartis.pdf", listed)
         Assert.AreEqual("Petras Petraitis, Ona Onaitė", workers)
         Assert.AreEqual({"V-7", "Statybos leidimas", "Skubu", "9001;9002;", "t9_leidimas.pdf", file}, stored.Rows(0).ItemArray)
         Assert.AreEqual("leidimas", IO.File.ReadAllText(IO.Path.Combine(Environment.GetEnvironmentVariable("CYTANO_FTP_DIR"), "docs", "docs", file)), "uploaded by FTP")

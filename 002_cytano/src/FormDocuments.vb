@@ -228,6 +228,11 @@ Public Class FormDocuments
 
         DataGridView1.AutoResizeColumns()
     End Sub
+    Private Sub DataGridView1_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting
+        ' Mono's combo cells show their value, the dtip, so it is shown by its name here; .NET's
+        ' have already given the name.
+        If e.ColumnIndex = DataGridView1.Columns("docCat").Index AndAlso TypeOf e.Value Is Integer Then e.Value = dokdict(e.Value)
+    End Sub
     Private Sub DeleteInfo(uzid As Integer, did As Integer)
         ' The uz row is only marked deleted, while its dok_list and uz_add rows are removed. The
         ' three statements run as one command. A did of 0 removes no dok_list row.
