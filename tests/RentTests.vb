@@ -235,8 +235,8 @@ Public Class RentTests
             End Sub)
         CollectionAssert.IsEmpty(Dialogs)
         Dim sheet = OpenSheet(file)
-        CollectionAssert.AreEqual({"1", "UAB Be sutarties", "50", "UAB Statybų nuoma", "=SUM(C7:C8)"},
-                                  {Text(sheet, 7, 1), Text(sheet, 7, 2), Text(sheet, 7, 3), Text(sheet, 8, 2), CType(sheet.Cells(9, 3), Excel.Range).Formula})
+        CollectionAssert.AreEqual({"Nuomos mokestis", "1", "UAB Be sutarties", "50", "UAB Statybų nuoma", "=SUM(C7:C8)"},
+                                  {Text(sheet, 6, 3), Text(sheet, 7, 1), Text(sheet, 7, 2), Text(sheet, 7, 3), Text(sheet, 8, 2), CType(sheet.Cells(9, 3), Excel.Range).Formula})
     End Sub
 
     <Test>

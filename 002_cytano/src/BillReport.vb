@@ -198,9 +198,10 @@ Public Class BillReport
             ' Item(3) is read after the checkbox insert and before this one, so it is the
             ' procedure's third field. Clone copies the column's settings, not its cell values.
             ' After both inserts the procedure's fields start at index 2, and the column hidden
-            ' above moves to index 3.
+            ' above moves to index 3. The clone gets a blank header cell of its own, since Mono's
+            ' Clone shares the original's.
             DataGridView1.Columns.Insert(1, CType(DataGridView1.Columns.Item(3).Clone(), DataGridViewColumn))
-            DataGridView1.Columns(1).HeaderText = ""
+            DataGridView1.Columns(1).HeaderCell = New DataGridViewColumnHeaderCell
             ' This adds the totals row. Loops that use RowCount - 2 rely on it always being the
             ' last row.
             DataGridView1.Rows.Add(1)
