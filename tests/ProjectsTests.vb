@@ -385,6 +385,8 @@ Public Class ProjectsTests
         Find(Of Button)(f, "Button1").PerformClick()
         Assert.IsNotNull(categories, "administrators open the worker categories")
         CollectionAssert.IsEmpty(Dialogs)
+        Find(Of DateTimePicker)(f, "DateTimePicker2").Value = #3/2/2024#
+        Assert.AreEqual(0, grid.RowCount, "a period with no work")
         f.Close()
     End Sub
     <Test>
@@ -436,7 +438,7 @@ Public Class ProjectsTests
             Sub(docs)
                 Dim grid = Find(Of DataGridView)(docs, "DataGridView1")
                 Dim old = grid.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells("uzid").Value) = 9101)
-                listed = String.Join("|", {"id", "docNr", "docCat", "docName", "workers", "file"}.Select(Function(c) old.Cells(c).Value))
+                listed = String.Join("|", {"id", "docNr", "docCat", "docName", "workers", "file"}.Select(Function(c) old.Cells(c).FormattedValue))
                 Find(Of Button)(docs, "btnNewDocument").PerformClick()
                 Dim r = grid.Rows(grid.RowCount - 1)
                 uzid = CInt(r.Cells("uzid").Value)
@@ -466,7 +468,7 @@ Public Class ProjectsTests
                 Return True
             End Function)
         Assert.IsNull(failed)
-        Assert.AreEqual("900|S-1|1|Rangos sutartis|Ona Onaitė|sutartis.pdf", listed)
+        Assert.AreEqual("900|S-1|Sutartis|Rangos sutartis|Ona Onaitė|sutartis.pdf", listed)
         Assert.AreEqual("Petras Petraitis, Ona Onaitė", workers)
         Assert.AreEqual({"V-7", "Statybos leidimas", "Skubu", "9001;9002;", "t9_leidimas.pdf", file}, stored.Rows(0).ItemArray)
         Assert.AreEqual("leidimas", IO.File.ReadAllText(IO.Path.Combine(Environment.GetEnvironmentVariable("CYTANO_FTP_DIR"), "docs", "docs", file)), "uploaded by FTP")
