@@ -88,6 +88,34 @@ Public Class PersonnelTests
         Return Find(Of DataGridView)(f, "DataGridView1")
     End Function
 
+    ''' <summary>
+    ''' Sets the template of the planning's document kind, presses its button for P-12001's first
+    ''' row, generates the document in FormPrintFromTemplate and reads the written file.
+    ''' </summary>
+    Private Shared Function Generated(Of T)(kind As String, button As String, template As String, read As Func(Of W.Body, T)) As T
+        Microsoft.Win32.Registry.SetValue($"HKEY_CURRENT_USER\Software\VB and VBA Program Settings\VELRORO9001_{JalbeRa.MySQL.ConnInfo.CustomerCompany}\PARAMETRAI", $"FormPrintFromTemplate_{kind}_Path", template)
+        Dim result As T = Nothing, generating = False, done = False
+        InPlanning(Sub(f)
+                       Preview(f, "P-12001").CurrentCell = Find(Of DataGridView)(f, "DataGridView1").Rows(0).Cells(1)
+                       Find(Of Button)(f, button).PerformClick()
+                   End Sub,
+                   Function(p)
+                       If TypeOf p IsNot FormPrintFromTemplate Then Return False
+                       If Not generating Then
+                           generating = True
+                           Find(Of Button)(p, "btnGenerate").PerformClick()
+                       ElseIf Not done AndAlso Find(Of Button)(p, "btnSave").Visible Then
+                           Using doc = WordprocessingDocument.Open(IO.Path.Combine(Windows.Forms.Application.StartupPath, IO.Path.GetFileName(template)), False)
+                               result = read(doc.MainDocumentPart.Document.Body)
+                           End Using
+                           done = True
+                           p.Close()
+                       End If
+                       Return True
+                   End Function)
+        Return result
+    End Function
+
     <Test>
     Public Sub ProjectPlanningShowsPlannedEmployeesFiltersThemAndShowsTheirInfo()
         InPlanning(Sub(f)
@@ -137,28 +165,9 @@ Public Class PersonnelTests
                 New W.Paragraph(New W.Run(New W.Text("Projektas //sritis_proj_nr// //proj_pav//, atsakingas //atsakingas//"))),
                 New W.Table(row(Enumerable.Range(1, 11).Select(Function(i) "H" & i)), row(Enumerable.Repeat("", 11)))))
         End Using
-        Microsoft.Win32.Registry.SetValue($"HKEY_CURRENT_USER\Software\VB and VBA Program Settings\VELRORO9001_{JalbeRa.MySQL.ConnInfo.CustomerCompany}\PARAMETRAI", "FormPrintFromTemplate_S1_Path", template)
-        Dim filled As List(Of String) = Nothing, generating = False
-        InPlanning(Sub(f)
-                       Dim grid = Preview(f, "P-12001")
-                       grid.CurrentCell = grid.Rows(0).Cells(1)
-                       Find(Of Button)(f, "Button1").PerformClick()
-                   End Sub,
-                   Function(p)
-                       If TypeOf p IsNot FormPrintFromTemplate Then Return False
-                       If Not generating Then
-                           generating = True
-                           Find(Of Button)(p, "btnGenerate").PerformClick()
-                       ElseIf filled Is Nothing AndAlso Find(Of Button)(p, "btnSave").Visible Then
-                           Using doc = WordprocessingDocument.Open(IO.Path.Combine(Windows.Forms.Application.StartupPath, "cytano_t12_S1.docx"), False)
-                               Dim body = doc.MainDocumentPart.Document.Body
-                               filled = {body.Elements(Of W.Paragraph).First().InnerText}.Concat(
-                                   body.Descendants(Of W.TableRow).Select(Function(r) String.Join("|", r.Elements(Of W.TableCell).Take(4).Select(Function(c) c.InnerText)))).ToList()
-                           End Using
-                           p.Close()
-                       End If
-                       Return True
-                   End Function)
+        Dim filled = Generated("S1", "Button1", template,
+                               Function(body) {body.Elements(Of W.Paragraph).First().InnerText}.Concat(
+                                   body.Descendants(Of W.TableRow).Select(Function(r) String.Join("|", r.Elements(Of W.TableCell).Take(4).Select(Function(c) c.InnerText)))).ToList())
         CollectionAssert.AreEqual({"Projektas P-12001 Laivo korpuso remontas, atsakingas Antanas Kairys", "H1|H2|H3|H4",
                                    "1|Antanas Kairys|1980-05-01 00:00:00|Suvirintojas", "2|Birutė Lapė|1990-07-15 00:00:00|Montuotoja"}, filled)
         CollectionAssert.IsEmpty(Dialogs)
@@ -170,25 +179,7 @@ Public Class PersonnelTests
         Using doc = WordprocessingDocument.Create(template, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
             doc.AddMainDocumentPart().Document = New W.Document(New W.Body(Enumerable.Range(1, 5).Select(Function(i) New W.Table(New W.TableRow(New W.TableCell(New W.Paragraph())), New W.TableRow(New W.TableCell(New W.Paragraph()))))))
         End Using
-        Microsoft.Win32.Registry.SetValue($"HKEY_CURRENT_USER\Software\VB and VBA Program Settings\VELRORO9001_{JalbeRa.MySQL.ConnInfo.CustomerCompany}\PARAMETRAI", "FormPrintFromTemplate_S2_Path", template)
-        Dim rows As String = Nothing, generating = False
-        InPlanning(Sub(f)
-                       Preview(f, "P-12001").CurrentCell = Find(Of DataGridView)(f, "DataGridView1").Rows(0).Cells(1)
-                       Find(Of Button)(f, "Button2").PerformClick()
-                   End Sub,
-                   Function(p)
-                       If TypeOf p IsNot FormPrintFromTemplate Then Return False
-                       If Not generating Then
-                           generating = True
-                           Find(Of Button)(p, "btnGenerate").PerformClick()
-                       ElseIf rows Is Nothing AndAlso Find(Of Button)(p, "btnSave").Visible Then
-                           Using doc = WordprocessingDocument.Open(IO.Path.Combine(Windows.Forms.Application.StartupPath, "cytano_t17_S2.docx"), False)
-                               rows = String.Join(",", doc.MainDocumentPart.Document.Body.Elements(Of W.Table).Select(Function(t) t.Elements(Of W.TableRow).Count()))
-                           End Using
-                           p.Close()
-                       End If
-                       Return True
-                   End Function)
+        Dim rows = Generated("S2", "Button2", template, Function(body) String.Join(",", body.Elements(Of W.Table).Select(Function(t) t.Elements(Of W.TableRow).Count())))
         Assert.AreEqual("2,3,2,2,2", rows, "two planned, one with a trip, accommodation and ticket")
     End Sub
 
