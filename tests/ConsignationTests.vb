@@ -245,33 +245,43 @@ Public Class ConsignationTests
 
     <Test>
     Public Sub PostedMailIsNotDeletedAnUnpostedOneLosesALineOrIsDeletedWithItsGoods()
+        Execute("INSERT INTO tbl_posts_sold_cons_goods (id, consignor_adrid, warehouse_paid, sent_date_time, sent_sum, finally_posted) VALUES (5103, 5001, 5001, '2024-03-30 08:00:00', 0, 0)")
+        Execute("INSERT INTO tbl_sold_cons_goods (id, post_id) VALUES (5104, 5103)")
         Dim frm = OpenMails()
         Dim master = Find(Of DataGridView)(frm, "dgvMaster")
         Dim details = Find(Of DataGridView)(frm, "dgvDetails")
         DialogAnswer = "Yes"
         Find(Of Button)(frm, "btnDelete").PerformClick()
         Assert.That(Dialogs, Has.One.Contains("laiško šalinti negalima"))
-        Assert.AreEqual({5102, 5101}, Ids(master))
+        Assert.AreEqual({5102, 5101, 5103}, Ids(master))
 
-        ' The Delete key on the goods' selected row, handed on as the message loop does (SendKeys needs an active window).
-        Dim pressDelete = Sub()
-                              details.Rows(0).Selected = True
-                              details.Focus()
-                              Dim key = Message.Create(details.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)
-                              If details.PreProcessControlMessage(key) <> PreProcessControlState.MessageProcessed Then
-                                  GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(details, {key})
+        ' The Delete key on a grid's selected row, handed on as the message loop does (SendKeys needs an active window).
+        Dim pressDelete = Sub(dgv As DataGridView, index As Integer)
+                              dgv.ClearSelection()
+                              dgv.Rows(index).Selected = True
+                              dgv.Focus()
+                              Dim key = Message.Create(dgv.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)
+                              If dgv.PreProcessControlMessage(key) <> PreProcessControlState.MessageProcessed Then
+                                  GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {key})
                               End If
                           End Sub
-        pressDelete()
+        pressDelete(master, 0)
+        Assert.That(Dialogs, Has.Exactly(2).Contains("laiško šalinti negalima"))
+        Assert.AreEqual({5102, 5101, 5103}, Ids(master), "a posted mail stays")
+        pressDelete(details, 0)
         Assert.That(Dialogs, Has.One.Contains("prekių iš laiško šalinti negalima"))
         Assert.AreEqual({5103}, Ids(details), "a posted mail's line stays")
         master.CurrentCell = master.Rows(1).Cells("consignor")
-        pressDelete()
+        pressDelete(details, 0)
         Assert.AreEqual("5102", Query("SELECT GROUP_CONCAT(id) FROM tbl_sold_cons_goods WHERE post_id = 5101").Rows(0)(0), "line deleted")
         Assert.AreEqual({5102}, Ids(details))
 
         Find(Of Button)(frm, "btnDelete").PerformClick()
-        Assert.AreEqual({5102}, Ids(master))
+        Assert.AreEqual({5102, 5103}, Ids(master))
         Assert.AreEqual(0, Query("SELECT * FROM tbl_sold_cons_goods WHERE post_id = 5101").Rows.Count, "its goods can be mailed again")
+        pressDelete(master, 1)
+        Assert.AreEqual({5102}, Ids(master))
+        Assert.AreEqual("5102", Query("SELECT GROUP_CONCAT(id) FROM tbl_posts_sold_cons_goods WHERE consignor_adrid = 5001").Rows(0)(0), "an unposted mail deleted by its key")
+        Assert.That(Dialogs.Last(), Does.Contain("Tikrai pašalinti laišką"), "asked, and no error after")
     End Sub
 End Class

@@ -149,6 +149,8 @@ Public Class ProjectsTests
         Next
         ws.SaveAs(template)
         VelroroRegistry.SetVelroroParameter("1_frmBuilding_OpenTemplateWindows", "0")
+        ' The second estimate gets a second chapter; its block still begins with the first.
+        Execute("UPDATE turuz SET sk_eil_nr = 2, skyrius = 'Langai' WHERE tid = 9003")
         Dim f = OpenBuilding()
         OnModal = Function(m)
                       If TypeOf m IsNot frmWriteToRegistry Then Return False
@@ -159,6 +161,7 @@ Public Class ProjectsTests
         Find(Of Button)(f, "Button7").PerformClick()
         Assert.AreEqual(template, VelroroRegistry.GetVelroroParameter("1_frmBuilding_Forma3", ""))
         Find(Of Button)(f, "Button8").PerformClick()
+        Execute("UPDATE turuz SET sk_eil_nr = 1, skyrius = 'Sienų darbai' WHERE tid = 9003")
         Assert.IsTrue(IO.File.Exists(shown), "the filled workbook is saved")
         Dim filled = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(shown).Sheets(1)
         Dim v = Function(a As String) Convert.ToString(filled.Range(a).Value, Globalization.CultureInfo.InvariantCulture)
@@ -433,12 +436,18 @@ Public Class ProjectsTests
         Execute("INSERT INTO uz (uzid, uzpoz, uzdat, eil_nr, uz_nr, uz_objektas) VALUES (9101, 'D', NOW(), 900, 'S-1', 'Rangos sutartis')")
         Execute("INSERT INTO dok_list (did, uzid, dtip, pavad, failas, pdata) VALUES (9101, 9101, 1, 'sutartis.pdf', 'sutartis1.pdf', NOW())")
         Execute("INSERT INTO uz_add (uzid, papild_darid) VALUES (9101, '9002;')")
-        Dim uzid As Integer, listed As String = Nothing, workers As String = Nothing, file As String = Nothing, stored As DataTable = Nothing
+        Dim uzid As Integer, listed As String = Nothing, chosen As String = Nothing, workers As String = Nothing, file As String = Nothing, stored As DataTable = Nothing
         Dim failed = RunModal(Of FormDocuments)("tsmiActivityDocuments",
             Sub(docs)
                 Dim grid = Find(Of DataGridView)(docs, "DataGridView1")
                 Dim old = grid.Rows.Cast(Of DataGridViewRow).First(Function(x) CInt(x.Cells("uzid").Value) = 9101)
                 listed = String.Join("|", {"id", "docNr", "docCat", "docName", "workers", "file"}.Select(Function(c) old.Cells(c).FormattedValue))
+                grid.CurrentCell = old.Cells("docCat")
+                grid.BeginEdit(True)
+                Dim category = CType(grid.EditingControl, ComboBox)
+                category.SelectedIndex = category.FindStringExact("Brėžinys")
+                grid.CurrentCell = old.Cells("docName")
+                chosen = $"{old.Cells("docCat").FormattedValue} {Query("SELECT dtip FROM dok_list WHERE did = 9101").Rows(0)(0)}"
                 Find(Of Button)(docs, "btnNewDocument").PerformClick()
                 Dim r = grid.Rows(grid.RowCount - 1)
                 uzid = CInt(r.Cells("uzid").Value)
@@ -469,6 +478,7 @@ Public Class ProjectsTests
             End Function)
         Assert.IsNull(failed)
         Assert.AreEqual("900|S-1|Sutartis|Rangos sutartis|Ona Onaitė|sutartis.pdf", listed)
+        Assert.AreEqual("Brėžinys 4", chosen, "the category chosen in the cell, shown and stored")
         Assert.AreEqual("Petras Petraitis, Ona Onaitė", workers)
         Assert.AreEqual({"V-7", "Statybos leidimas", "Skubu", "9001;9002;", "t9_leidimas.pdf", file}, stored.Rows(0).ItemArray)
         Assert.AreEqual("leidimas", IO.File.ReadAllText(IO.Path.Combine(Environment.GetEnvironmentVariable("CYTANO_FTP_DIR"), "docs", "docs", file)), "uploaded by FTP")

@@ -233,6 +233,14 @@ Public Class FormDocuments
         ' have already given the name.
         If e.ColumnIndex = DataGridView1.Columns("docCat").Index AndAlso TypeOf e.Value Is Integer Then e.Value = dokdict(e.Value)
     End Sub
+    Private Sub DataGridView1_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
+        ' Mono's combo cell parses the shown name, not the chosen value: the chosen category's
+        ' dtip is committed here, the edit ended and stored as CellEndEdit does.
+        If e.ColumnIndex <> DataGridView1.Columns("docCat").Index OrElse TypeOf DataGridView1.EditingControl IsNot ComboBox Then Exit Sub
+        DataGridView1.CurrentCell.Value = CType(DataGridView1.EditingControl, ComboBox).SelectedValue
+        DataGridView1.CancelEdit()
+        DataGridView1_CellEndEdit(sender, New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex))
+    End Sub
     Private Sub DeleteInfo(uzid As Integer, did As Integer)
         ' The uz row is only marked deleted, while its dok_list and uz_add rows are removed. The
         ' three statements run as one command. A did of 0 removes no dok_list row.

@@ -292,12 +292,14 @@ Partial Public Class frmBuilding
 
                                 End If
 
-                                ' Moving past the last estimate keeps the current one.
+                                ' Moving past the last estimate keeps the current one; the next
+                                ' estimate's block begins with its first chapter.
                                 If s.Contains("[next_estimate]") Then
                                     s = s.Replace("[next_estimate]", "")
                                     samatosIndex += 1
                                     Try
                                         samata = cP.Samatos(samatosIndex)
+                                        skyriausIndex = -1
                                     Catch
 
                                     End Try

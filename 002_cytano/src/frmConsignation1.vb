@@ -690,16 +690,23 @@ Public Class frmConsignation1
     End Sub
 
     ''' <summary>
-    ''' The Delete key in dgvDetails is taken here, before the grid: Mono's grid removes the row
-    ''' without raising UserDeletingRow. The row leaves the grid only if the handler lets it.
+    ''' The Delete key in dgvMaster and dgvDetails is taken here, before the grid: Mono's grid
+    ''' removes the row without raising UserDeletingRow. The row leaves the grid only if the
+    ''' handler lets it.
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
-        If keyData = Keys.Delete AndAlso dgvDetails.Focused AndAlso dgvDetails.SelectedRows.Count > 0 Then
-            Dim args As New DataGridViewRowCancelEventArgs(dgvDetails.SelectedRows(0))
-            dgvDetails_UserDeletingRow(dgvDetails, args)
-            If Not args.Cancel Then bsDetails.RemoveAt(args.Row.Index)
-            Return True
-        End If
+        For Each dgv In {dgvMaster, dgvDetails}
+            If keyData = Keys.Delete AndAlso dgv.Focused AndAlso dgv.SelectedRows.Count > 0 Then
+                Dim args As New DataGridViewRowCancelEventArgs(dgv.SelectedRows(0))
+                If dgv Is dgvMaster Then dgvMaster_UserDeletingRow(dgv, args) Else dgvDetails_UserDeletingRow(dgv, args)
+                If Not args.Cancel Then
+                    ' An edit left open in the row would be committed into the deleted row.
+                    dgv.CancelEdit()
+                    CType(dgv.DataSource, BindingSource).RemoveAt(args.Row.Index)
+                End If
+                Return True
+            End If
+        Next
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
