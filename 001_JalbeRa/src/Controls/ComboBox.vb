@@ -76,7 +76,7 @@ Namespace Controls
                             cbox.ValueMember = table.Columns(tableValue).ColumnName
                             cbox.DisplayMember = table.Columns(tableDisplayName).ColumnName
                         ElseIf (table.Columns.Count = 1) Then
-                            cbox.DisplayMember = CharsConversions.Charc_swli(table.Columns(tableValue).ColumnName)
+                            cbox.DisplayMember = table.Columns(tableValue).ColumnName
                             cbox.ValueMember = table.Columns(tableValue).ColumnName
                         End If
 
