@@ -43,8 +43,9 @@ Namespace Controls
 
                 mDataGridView = aDataGridView
             Catch ex As System.Exception
-                ' If loading the culture fails, the grid is never stored and mDataGridView stays
-                ' Nothing.
+                ' If loading the culture fails, the grid is still stored so later calls can use
+                ' it.
+                mDataGridView = aDataGridView
                 Core.Exception.ExceptionMessage(ex.Message, "Controls.DGV.New")
             End Try
         End Sub
@@ -84,7 +85,7 @@ Namespace Controls
                 Return sReportTitle
             End Get
             Set(value As String)
-                sReportTitle = aReportTitle
+                sReportTitle = value
             End Set
         End Property
 
@@ -93,7 +94,7 @@ Namespace Controls
                 Return sReportSubtitle
             End Get
             Set(value As String)
-                sReportSubtitle = aReportSubtitle
+                sReportSubtitle = value
             End Set
         End Property
 
@@ -102,7 +103,7 @@ Namespace Controls
                 Return sReportSubtitle1
             End Get
             Set(value As String)
-                sReportSubtitle1 = aReportSubtitle
+                sReportSubtitle1 = value
             End Set
         End Property
 
@@ -111,7 +112,7 @@ Namespace Controls
                 Return sReportSubtitle2
             End Get
             Set(value As String)
-                sReportSubtitle2 = aReportSubtitle
+                sReportSubtitle2 = value
             End Set
         End Property
 
@@ -164,7 +165,7 @@ Namespace Controls
             ' Stays -1 when no row matches.
             GetRowIndex = -1
 
-            For Each Row In mDataGridView.Rows
+            For Each Row In dgv.Rows
                 ' The first column must convert to Integer. An empty cell, as in the new-row
                 ' placeholder, converts to 0, so ID 0 can match it. DBNull throws.
                 If CInt(Row.Cells(0).Value) = ID Then
