@@ -77,8 +77,11 @@ Namespace Controls
       vDataAdapter.SelectCommand = New MySqlCommand("call " & sTreeProcName & "(" & iTreeRootId & ", " & inParentID & ")", vCN)
       vDataAdapter.SelectCommand.CommandTimeout = IIf(MySQL.ConnInfo.GetMySQLDataTimeout = "", "300", MySQL.ConnInfo.GetMySQLDataTimeout)
       vCN.Open()
-      vDataAdapter.Fill(vDataSet, "treeview")
-      vCN.Close()
+      Try
+        vDataAdapter.Fill(vDataSet, "treeview")
+      Finally
+        vCN.Close()
+      End Try
       Try
         'The code below iterates through each row in the table, 
         'adding a new TreeNode for each. It also recursively adds 
@@ -133,10 +136,11 @@ Namespace Controls
           mNode.Expand()
           .SelectedNode = mNode
           .Focus()
-          .EndUpdate()
         End With
       Catch ex As Exception
         Core.Exception.ExceptionMessage(ex.Message, "Controls.Tree.FillTreeView")
+      Finally
+        mTreeView.EndUpdate()
       End Try
     End Sub
 
