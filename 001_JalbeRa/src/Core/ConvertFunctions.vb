@@ -126,7 +126,7 @@ Public Class ConvertFunctions
   Public Function SumInWords(aValue As Object, Optional aCurrencyName As String = "EUR") As String
     SumInWords = ""
     ' Empty text counts as zero, which also keeps ValToDbl away from empty input.
-    If aValue = "" Then aValue = 0
+    If Convert.ToString(aValue) = "" Then aValue = 0
     Try
       Dim scient(9) As String
       scient(0) = mResourceManager.GetResourceString("thousand", "tūkstantis")
