@@ -44,7 +44,7 @@ Namespace Core
                 ' The last space-separated token is compared case-insensitively, so "am", "AM" and
                 ' "Am" all match. The text also needs both a space and a colon.
                 If InStr(strTime, " ") > 0 AndAlso InStr(strTime, ":") > 0 AndAlso LCase(Trim(Mid(strTime, InStrRev(LCase(strTime), " "), Len(strTime)))) = "am" Then
-                    strUSHour = If(Len(Mid(strTime, 1, InStr(strTime, ":") - 1)) < 2, "0" & Mid(strTime, 1, InStr(strTime, ":") - 1), Mid(strTime, 1, InStr(strTime, ":") - 1))
+                    strUSHour = If(Mid(strTime, 1, InStr(strTime, ":") - 1) = "12", "00", If(Len(Mid(strTime, 1, InStr(strTime, ":") - 1)) < 2, "0" & Mid(strTime, 1, InStr(strTime, ":") - 1), Mid(strTime, 1, InStr(strTime, ":") - 1)))
 
                 ElseIf InStr(strTime, " ") > 0 AndAlso InStr(strTime, ":") > 0 AndAlso LCase(Trim(Mid(strTime, InStrRev(LCase(strTime), " "), Len(strTime)))) = "pm" Then
                     ' Maps the hour to 12-23. For example, 1 PM gives 13 and 12 PM gives 12 Mod 12
@@ -128,7 +128,7 @@ Namespace Core
             strFinal = strTime
             If culture = "en-US" Then
                 If InStr(strTime, " ") > 0 AndAlso InStr(strTime, ":") > 0 AndAlso LCase(Trim(Mid(strTime, InStrRev(LCase(strTime), " "), Len(strTime)))) = "am" Then
-                    strUSHour = If(Len(Mid(strTime, 1, InStr(strTime, ":") - 1)) < 2, "0" & Mid(strTime, 1, InStr(strTime, ":") - 1), Mid(strTime, 1, InStr(strTime, ":") - 1))
+                    strUSHour = If(Mid(strTime, 1, InStr(strTime, ":") - 1) = "12", "00", If(Len(Mid(strTime, 1, InStr(strTime, ":") - 1)) < 2, "0" & Mid(strTime, 1, InStr(strTime, ":") - 1), Mid(strTime, 1, InStr(strTime, ":") - 1)))
 
                 ElseIf InStr(strTime, " ") > 0 AndAlso InStr(strTime, ":") > 0 AndAlso LCase(Trim(Mid(strTime, InStrRev(LCase(strTime), " "), Len(strTime)))) = "pm" Then
                     strUSHour = (Convert.ToInt32(Mid(strTime, 1, InStr(strTime, ":") - 1)) Mod 12 + 12).ToString()
@@ -193,7 +193,7 @@ Namespace Core
             Dim strRUTime As String
             If culture = "en-US" Then
                 If InStr(strTime, " ") > 0 AndAlso InStr(strTime, ":") > 0 AndAlso LCase(Trim(Mid(strTime, InStrRev(LCase(strTime), " "), Len(strTime)))) = "am" Then
-                    strUSHour = If(Len(Mid(strTime, 1, InStr(strTime, ":") - 1)) < 2, "0" & Mid(strTime, 1, InStr(strTime, ":") - 1), Mid(strTime, 1, InStr(strTime, ":") - 1))
+                    strUSHour = If(Mid(strTime, 1, InStr(strTime, ":") - 1) = "12", "00", If(Len(Mid(strTime, 1, InStr(strTime, ":") - 1)) < 2, "0" & Mid(strTime, 1, InStr(strTime, ":") - 1), Mid(strTime, 1, InStr(strTime, ":") - 1)))
 
                 ElseIf InStr(strTime, " ") > 0 AndAlso InStr(strTime, ":") > 0 AndAlso LCase(Trim(Mid(strTime, InStrRev(LCase(strTime), " "), Len(strTime)))) = "pm" Then
                     strUSHour = (Convert.ToInt32(Mid(strTime, 1, InStr(strTime, ":") - 1)) Mod 12 + 12).ToString()
