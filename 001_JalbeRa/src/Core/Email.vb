@@ -52,12 +52,12 @@ Public Class Email
         Try
 
             If Box.Text.Length = 0 Then Exit Function
-            Dim CurPos As Long = 0
-            Dim StartPos As Long = Box.TextLength
+            Dim CurPos As Long = Box.SelectionStart
+            Dim StartPos As Long = Box.SelectionLength
             Box.Select(0, 1)
             Dim html, color, fontname As String
             html = "<html>"
-            color = Box.SelectionColor.ToKnownColor.ToString
+            color = System.Drawing.ColorTranslator.ToHtml(Box.SelectionColor)
             Dim bold As Boolean = Box.SelectionFont.Bold
             Dim italic As Boolean = Box.SelectionFont.Italic
             fontname = Box.SelectionFont.FontFamily.Name
@@ -68,7 +68,7 @@ Public Class Email
             If Box.Text.Substring(0, 1) = " " Then
                 html = html & "&nbsp;"
             Else
-                html = html & Box.Text.Substring(0, 1)
+                html = html & Box.Text.Substring(0, 1).Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
             End If
 
             Dim i As Integer = 0
@@ -79,8 +79,8 @@ Public Class Email
                 If Box.Text.Substring(i - 1, 1) = Convert.ToChar(&HA) Then
                     html = html & "<br>"
                 End If
-                If Box.SelectionColor.ToKnownColor.ToString <> color Or Box.SelectionFont.FontFamily.Name <> fontname Then
-                    html = html & "</span><span style=""font-family: " & Box.SelectionFont.FontFamily.Name & "; color: " & Box.SelectionColor.ToKnownColor.ToString & """>"
+                If System.Drawing.ColorTranslator.ToHtml(Box.SelectionColor) <> color Or Box.SelectionFont.FontFamily.Name <> fontname Then
+                    html = html & "</span><span style=""font-family: " & Box.SelectionFont.FontFamily.Name & "; color: " & System.Drawing.ColorTranslator.ToHtml(Box.SelectionColor) & """>"
                 End If
                 If Box.SelectionFont.Bold <> bold Then
                     If Box.SelectionFont.Bold = False Then
@@ -99,9 +99,9 @@ Public Class Email
                 If Mid(Box.Text, i, 1) = " " Then
                     html = html & "&nbsp;"
                 Else
-                    html = html & Mid(Box.Text, i, 1)
+                    html = html & Mid(Box.Text, i, 1).Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
                 End If
-                color = Box.SelectionColor.ToKnownColor.ToString
+                color = System.Drawing.ColorTranslator.ToHtml(Box.SelectionColor)
                 bold = Box.SelectionFont.Bold
                 italic = Box.SelectionFont.Italic
                 fontname = Box.SelectionFont.FontFamily.Name
