@@ -73,7 +73,7 @@ Public Class StringFunctions
         leftLength = number.Length
       End If
       ' This difference counts the separator plus the decimals.
-      If number.Length - leftLength < decimalPlaces Then
+      If number.Length - leftLength - If(decPointFound, 1, 0) < decimalPlaces Then
         If decPointFound = False And decimalPlaces <> 0 Then
           number = number & DecChar
         End If
