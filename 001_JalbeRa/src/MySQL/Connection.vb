@@ -71,7 +71,7 @@ Namespace MySQL
                 Me.Password = .Item(3).ToString
                 Me.Port = .Item(4).ToString
                 Me.EmplDarid = .Item(5).ToString
-                Me.Mission = .Item(6).ToString
+                If .Count > 6 Then Me.Mission = .Item(6).ToString
             End With
             If Connect() Then
                 SetCustomerCompany()
@@ -91,7 +91,7 @@ Namespace MySQL
             Me.Password = args(4).ToString
             Me.Port = args(5).ToString
             Me.EmplDarid = args(6).ToString
-            Me.Mission = args(7).ToString
+            If args.Count > 7 Then Me.Mission = args(7).ToString
             If Connect() Then
                 SetCustomerCompany()
                 SetEmployee()
@@ -691,8 +691,8 @@ Namespace MySQL
                                             " limit 1"
                             Using cmdwork As New MySqlCommand(sqlwork, conn)
                                 cmdwork.Parameters.AddWithValue("@darid", sEmplDarid)
+                                cmdwork.CommandTimeout = IIf(ConnInfo.GetMySQLDataTimeout = "", "300", ConnInfo.GetMySQLDataTimeout)
                                 Using readerwork As MySqlDataReader = cmdwork.ExecuteReader
-                                    cmdwork.CommandTimeout = IIf(ConnInfo.GetMySQLDataTimeout = "", "300", ConnInfo.GetMySQLDataTimeout)
                                     If readerwork.Read Then
                                         sEmplStorePaid = If(IsDBNull(readerwork.Item("paid")), "", readerwork.Item("paid"))
                                         sEmplStoreName = Charc_swli(If(IsDBNull(readerwork.Item("pavad")), "", readerwork.Item("pavad")))
@@ -753,7 +753,6 @@ Namespace MySQL
             Try
                 If IsNothing(conn) Then Exit Sub
                 If conn.State <> ConnectionState.Closed Then conn.Close()
-                conn = Nothing
             Catch ex As System.Exception
                 Exception.ExceptionMessage(ex.Message, "MySQL.Connection.Disconnect")
             End Try
