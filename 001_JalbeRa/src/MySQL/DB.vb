@@ -1,4 +1,5 @@
 Option Explicit On
+Imports System.Linq
 Imports MySql.Data.MySqlClient
 
 Namespace MySQL
@@ -20,7 +21,7 @@ Public Class DB
         Try
             'reemplazar parametros
             Dim sql As String = cmd.CommandText
-            For Each oParameter As MySqlParameter In cmd.Parameters
+            For Each oParameter As MySqlParameter In cmd.Parameters.Cast(Of MySqlParameter)().OrderByDescending(Function(p) p.ParameterName.Length)
                 If IsNothing(oParameter.Value) Then
                     sql = sql.Replace(oParameter.ParameterName, "")
                 Else
@@ -51,11 +52,11 @@ Public Class DB
         Try
             'reemplazar parametros
             Dim sql As String = cmd.CommandText
-            For Each oParameter As MySqlParameter In cmd.Parameters
+            For Each oParameter As MySqlParameter In cmd.Parameters.Cast(Of MySqlParameter)().OrderByDescending(Function(p) p.ParameterName.Length)
                 If IsNothing(oParameter.Value) Then
                     sql = sql.Replace(oParameter.ParameterName, "''")
                 Else
-                    sql = sql.Replace(oParameter.ParameterName, "'" & oParameter.Value.ToString() & "'")
+                    sql = sql.Replace(oParameter.ParameterName, "'" & oParameter.Value.ToString().Replace("'", "''") & "'")
                 End If
 
             Next
@@ -76,8 +77,8 @@ Public Class DB
 
         sRes = cmd.CommandText
 
-        For Each parameter As MySqlParameter In cmd.Parameters
-            sRes = sRes.Replace(parameter.ParameterName, $"'{parameter.Value}'")
+        For Each parameter As MySqlParameter In cmd.Parameters.Cast(Of MySqlParameter)().OrderByDescending(Function(p) p.ParameterName.Length)
+            sRes = sRes.Replace(parameter.ParameterName, $"'{Convert.ToString(parameter.Value).Replace("'", "''")}'")
         Next
 
         Return sRes
@@ -431,18 +432,25 @@ Public Class DB
         End If
 
         Dim dt As DataTable = New DataTable
-        If IsNothing(cmd) Then
+        Dim ownCmd As Boolean = IsNothing(cmd)
+        If ownCmd Then
             cmd = New MySqlCommand(sql, conn)
         End If
 
-        Using reader As MySqlDataReader = cmd.ExecuteReader()
-            dt.Load(reader)
-            reader.Close()
-        End Using
+        Try
+            Using reader As MySqlDataReader = cmd.ExecuteReader()
+                dt.Load(reader)
+                reader.Close()
+            End Using
+        Finally
+            If ownCmd Then
+                cmd.Dispose()
+            End If
 
-        If conn.State Then
-            conn.Close()
-        End If
+            If conn.State Then
+                conn.Close()
+            End If
+        End Try
 
         Return dt
     End Function
