@@ -29,7 +29,7 @@ Namespace MySQL
         ''' that matches no Case returns the initial value.
         ''' </summary>
         Private Function GetMySQLParameterTypeByName(ByVal strType As String) As MySqlDbType
-            Dim oParameterType As MySqlDbType = ""
+            Dim oParameterType As MySqlDbType = Nothing
 
             Try
                 Select Case LCase(Trim(strType))
