@@ -11,6 +11,7 @@ Public Class ResourceManager
     Private sResourcesPath As String
     Private rm As System.Resources.ResourceManager
     Private sLanguage As String
+    Private sBaseName As String
 
     ''' <summary>
     ''' Event fired when there is something wrong with resource
@@ -84,6 +85,7 @@ Public Class ResourceManager
             ' thread culture and fills sCulture, which validation reads.
             Culture = aCulture
             sResourcesPath = aResourcesPath
+            sBaseName = aBaseName
             ' Validation only raises NoResourceExist. The manager below is created whatever the
             ' result.
             ResourcesValidating()
@@ -148,8 +150,7 @@ Public Class ResourceManager
                 End If
             End If
             If resError = ResourceExistingErrors.NoError Then
-                ' The file is looked up under the fixed base name "resource", even when another
-                ' base name was given.
+                ' The file is looked up under the base name given to the constructor.
                 If Not ResourceFileExist(sCulture) Then
                     resError = ResourceExistingErrors.NotExistResourceFile
                     resMessage = "In subfolder Resources not exists resource file."
@@ -228,7 +229,7 @@ Public Class ResourceManager
         Try
             ' The only caller passes sCulture, so the comparison is always true and the file check
             ' decides.
-            Return sCulture = culture And My.Computer.FileSystem.FileExists(sResourcesPath & Path.DirectorySeparatorChar & "resource" & "." & culture & ".resources")
+            Return sCulture = culture And My.Computer.FileSystem.FileExists(sResourcesPath & Path.DirectorySeparatorChar & sBaseName & "." & culture & ".resources")
         Catch ex As Exception
             Core.Exception.ExceptionMessage(ex.Message, "Region.ResourceManager.ResourceFileExist")
         End Try
