@@ -50,9 +50,9 @@ Public Class BillReport
         Thread.CurrentThread.CurrentCulture = New CultureInfo(ResMan.Culture, False)
 
         Fill_ComboBox(conn, CType(Me.ComboBox1, ComboBox), "call prc_get_year()", 0, 1)
-        ' Falls back to the last year in the list when the current year is missing.
-        Me.ComboBox1.SelectedIndex = CInt(IIf(Me.ComboBox1.FindStringExact(Date.Now.Year.ToString) = -1, Me.ComboBox1.Items.Count - 1, Me.ComboBox1.FindStringExact(Date.Now.Year.ToString)))
-        ' In January AddMonths(-1) gives month 12, while the year box still shows the current
+        ' Falls back to the last year in the list when the previous month's year is missing.
+        Me.ComboBox1.SelectedIndex = CInt(IIf(Me.ComboBox1.FindStringExact(Date.Now.AddMonths(-1).Year.ToString) = -1, Me.ComboBox1.Items.Count - 1, Me.ComboBox1.FindStringExact(Date.Now.AddMonths(-1).Year.ToString)))
+        ' In January AddMonths(-1) gives month 12, and the year box shows the previous
         ' year.
         Me.ComboBox2.SelectedIndex = CInt(Date.Now.AddMonths(-1).Month) - 1
 
@@ -121,12 +121,14 @@ Public Class BillReport
                 cmd.Parameters.AddWithValue("@p_month", Me.ComboBox2.Text)
 
                 If Me.ComboBox3.Text <> "" And Me.ComboBox3.Visible Then
-                    ' FindString matches by prefix, while the id sent below is SelectedValue.
-                    If Me.ComboBox3.FindString(Me.ComboBox3.Text) = -1 Then
+                    ' FindStringExact matches the whole name, and that item is selected before
+                    ' its SelectedValue is sent below.
+                    If Me.ComboBox3.FindStringExact(Me.ComboBox3.Text) = -1 Then
                         MessageBox.Show(ResMan.GetResourceString("Client with that name does not exist.", "TRANSLATION NOT FOUND"), ResMan.GetResourceString("Information", "TRANSLATION NOT FOUND"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                         trigger = True
                         Exit Sub
                     Else
+                        Me.ComboBox3.SelectedIndex = Me.ComboBox3.FindStringExact(Me.ComboBox3.Text)
                         cmd.Parameters.AddWithValue("@p_adrid", Me.ComboBox3.SelectedValue)
                     End If
 
@@ -304,9 +306,12 @@ Public Class BillReport
 
         Catch ex As Exception
             Call ExceptionMessage(ex.Message, "FillDataGridView")
+            trigger = True
             For Each con As Control In Me.Controls
                 con.Enabled = True
             Next
+        Finally
+            If conn.State <> ConnectionState.Closed Then conn.Close()
         End Try
     End Sub
     Private Sub CbClient_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CbClient.CheckedChanged
@@ -531,7 +536,7 @@ Public Class BillReport
                     .Range(.Cells(iRow, 1), .Cells(iRow, dtable.Columns.Count)).Merge()
                     .Cells(iRow, 1).HorizontalAlignment = Excel.Constants.xlLeft
                     s = ""
-                    If ComboBox3.Visible = True Then s = CType(Me.ComboBox3.SelectedItem(1), String)
+                    If ComboBox3.Visible = True AndAlso Me.ComboBox3.SelectedItem IsNot Nothing Then s = CType(Me.ComboBox3.SelectedItem(1), String)
                     .Cells(iRow, 1) = s
 
 
@@ -691,6 +696,10 @@ Public Class BillReport
 
             Catch ex As Exception
                 ExceptionMessage(ex.Message, "JalbeRaExcel.Export.ExcelDGV.ExportToExcel2")
+                If excel_app IsNot Nothing AndAlso Not excel_app.Visible Then
+                    If excel_workbook IsNot Nothing Then excel_workbook.Close(False)
+                    excel_app.Quit()
+                End If
             Finally
                 For Each con As Control In Me.Controls
                     con.Enabled = True
