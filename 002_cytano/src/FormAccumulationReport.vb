@@ -127,12 +127,13 @@ Public Class FormAccumulationReport
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles btnSettings.Click
         Dim form = New frmFormParameters(If(DataGridView1.RowCount > 0, DataGridView1.Columns, Nothing), New Integer(0) {},
                                          Nothing, New Boolean() {True, False, False, False})
-        form.ShowDialog(New FormAccumulationReport() With {.Location = Me.Location})
+        form.ShowDialog(Me)
     End Sub
 
     Private Sub BtnPreview_Click(sender As Object, e As EventArgs) Handles btnPreview.Click
         ' The filters are locked while the query runs so they cannot change mid-load.
         EnableOrDisableForm(enable:=False)
+        Try
 
         Dim query As String = "call prc_get_project_costs_reports(@p_du, @p_med, @p_mech, @p_proj_id, @p_adrid, @p_data_begin, @p_data_end, @p_poz)"
         ' A fresh dictionary per preview keeps months from an earlier run from piling onto the
@@ -148,17 +149,17 @@ Public Class FormAccumulationReport
                 ' SelectedValue is sent.
                 .Parameters.AddWithValue("@p_proj_id", If(cbProjects.Text = "", -1, cbProjects.SelectedValue))
                 .Parameters.AddWithValue("@p_adrid", If(cbCustomers.Text = "", -1, cbCustomers.SelectedValue))
-                ' ToShortDateString follows the current culture's short date pattern, so the text
-                ' sent depends on the machine's regional settings.
-                .Parameters.AddWithValue("@p_data_begin", dtpStart.Value.ToShortDateString)
-                .Parameters.AddWithValue("@p_data_end", dtpEnd.Value.ToShortDateString)
+                ' Dates are sent as yyyy-MM-dd text, independent of the machine's regional settings.
+                .Parameters.AddWithValue("@p_data_begin", dtpStart.Value.ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture))
+                .Parameters.AddWithValue("@p_data_end", dtpEnd.Value.ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture))
                 .Parameters.AddWithValue("@p_poz", 0)
 
                 If conn.State <> ConnectionState.Open Then conn.Open()
                 Using sdr As MySqlDataReader = .ExecuteReader
-                    ' With no rows, the controls must be re-enabled here because the return skips
-                    ' the normal re-enable at the end. The grid is not cleared on this path.
+                    ' With no rows, the grid is cleared so it matches the empty Projects, and the
+                    ' controls are re-enabled before the return.
                     If Not sdr.HasRows Then
+                        DataGridView1.Rows.Clear()
                         EnableOrDisableForm(enable:=True)
                         Exit Sub
                     End If
@@ -223,7 +224,10 @@ Public Class FormAccumulationReport
         '// Resize columns
         DataGridView1.AutoResizeColumns()
 
+        Finally
+        If conn.State <> ConnectionState.Closed Then conn.Close()
         EnableOrDisableForm(enable:=True)
+        End Try
     End Sub
 
     Private Sub BtnClearCustomers_Click(sender As Object, e As EventArgs) Handles btnClearCustomers.Click
