@@ -163,6 +163,7 @@ Public Class FormDocuments
         If Not conn.State = ConnectionState.Open Then conn.Open()
         Dim mySqlCommand As New MySqlCommand(prcSQLstring, conn)
         Dim mySqlDataReader As MySqlDataReader = mySqlCommand.ExecuteReader
+        Try
         DataGridView1.Rows.Clear()
 
         Do While mySqlDataReader.Read
@@ -222,9 +223,11 @@ Public Class FormDocuments
             nr.Cells("filePath").Value = Core.CharsConversions.Charc_lisw(FormMechGraph.Isnull(mySqlDataReader("filepath")))
             nr.Cells("notes").Value = FormMechGraph.Isnull(mySqlDataReader("pastaba"))
         Loop
-        mySqlDataReader.Close()
-        mySqlCommand.Dispose()
-        If conn.State = ConnectionState.Open Then conn.Close()
+        Finally
+            mySqlDataReader.Close()
+            mySqlCommand.Dispose()
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
 
         DataGridView1.AutoResizeColumns()
     End Sub
@@ -421,10 +424,10 @@ Public Class FormDocuments
 
             If ofd.ShowDialog = DialogResult.OK Then
                 Dim fn As String = ofd.SafeFileName
-                ' The extension is the text after the last dot. A name with no dot makes extn
-                ' longer than fn, and Substring below throws.
+                ' The extension is the text after the last dot. A name with no dot has an empty
+                ' extension.
                 Dim arr = fn.Split(".")
-                Dim extn As String = "." & arr(arr.Count - 1)
+                Dim extn As String = If(arr.Count > 1, "." & arr(arr.Count - 1), "")
                 Dim curTime As Date = Date.Now
                 Dim ovewrite As Boolean = False
                 If FormMechGraph.Isnull(nr.Cells("filePath").Value) <> "" Then
@@ -444,9 +447,13 @@ Public Class FormDocuments
                 fn = $"{fn}{curTime.Year}{curTime.Month}{curTime.Day}{curTime.Hour}{curTime.Minute}{curTime.Second}{curTime.Millisecond}{extn}"
 
                 ' UploadFile opens and closes the shared connection itself, so it has to run
-                ' before conn is opened below. It reports its own errors and returns normally, so
-                ' the database is still updated when the transfer failed.
-                Me.UploadFile(Core.CharsConversions.Charc_lisw(fn), ofd.FileName)
+                ' before conn is opened below. It reports its own errors and then rethrows, so
+                ' the database is not updated when the transfer failed.
+                Try
+                    Me.UploadFile(Core.CharsConversions.Charc_lisw(fn), ofd.FileName)
+                Catch
+                    Exit Sub
+                End Try
                 Dim uzid As String = nr.Cells("uzid").Value.ToString
                 Dim prcSQLstring As String = $"call prc_create_new_document_path('{uzid}',@pavad,@failas)"
 
@@ -466,7 +473,7 @@ Public Class FormDocuments
                     nr.Cells("did").Value = FormMechGraph.IsnullInt(mySqlCommand.ExecuteScalar)
                 End If
                 nr.Cells("file").Value = ofd.SafeFileName
-                nr.Cells("filePath").Value = fn
+                nr.Cells("filePath").Value = Core.CharsConversions.Charc_lisw(fn)
                 nr.Cells("dateFrom").Value = Date.Now.ToShortDateString
                 mySqlCommand.Dispose()
                 If conn.State = ConnectionState.Open Then conn.Close()
@@ -529,6 +536,8 @@ Public Class FormDocuments
             If conn.State = ConnectionState.Open Then conn.Close()
         Catch ex As Exception
             Core.Exception.ExceptionMessage(ex.Message, "pgWorkPlace.ShowDrawing")
+            If conn.State = ConnectionState.Open Then conn.Close()
+            Throw
         End Try
     End Sub
 
