@@ -224,7 +224,7 @@ Public Class FormMechGraph
         trigger = False
 
         'refresh project combobox
-        JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, ComboBoxProj, String.Format("call prc_get_project_names('{0}','{1}')", DateTimePickerNuo.Value, DateTimePickerIki.Value), 0, 1)
+        JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, ComboBoxProj, String.Format("call prc_get_project_names('{0}','{1}')", DateTimePickerNuo.Value.ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture), DateTimePickerIki.Value.ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture)), 0, 1)
 
         'refresh user combobox
         JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, comboboxUzsakovas, "call prc_get_darbuotojai()", 0, 1)
@@ -233,7 +233,7 @@ Public Class FormMechGraph
         JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, ComboBoxMechGroup, "call prc_get_mechanism_groups()", 0, 1)
 
         'refhres project combobox in other tab
-        JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, ComboBoxProjPrideti, String.Format("call prc_get_project_names('{0}','{1}')", DateTimePickerNuo.Value, DateTimePickerIki.Value), 0, 1)
+        JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, ComboBoxProjPrideti, String.Format("call prc_get_project_names('{0}','{1}')", DateTimePickerNuo.Value.ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture), DateTimePickerIki.Value.ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture)), 0, 1)
 
         'refresh mechanism combobox
         JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, ComboBoxmechanizmasP, "call prc_get_mechanisms('')", 0, 2)
@@ -300,9 +300,9 @@ Public Class FormMechGraph
                 da.date_to.Add(readerNuoma("iki_dat"))
                 da.color.Add(If(IsnullInt(readerNuoma("spalva")) = 0, 986895, readerNuoma("spalva")))
                 da.oper.Add(Isnull(readerNuoma("Vykdytojas")))
-                da.oper_darid.Add(Isnull(readerNuoma("darid")))
+                da.oper_darid.Add(IsnullInt(readerNuoma("darid")))
                 da.uzsakovas.Add(Isnull(readerNuoma("Uzsakovas")))
-                da.uz_darid.Add(Isnull(readerNuoma("u_darid")))
+                da.uz_darid.Add(IsnullInt(readerNuoma("u_darid")))
                 da.eligible.Add(True)
                 da.nuoma.Add(IsnullBoolean(readerNuoma("nuoma")))
 
@@ -482,6 +482,9 @@ Public Class FormMechGraph
         selectorFrom = -1
         selectorTo = -1
         selectedRow = -1
+        BDelete.Visible = False
+        bSave.Visible = False
+        BNext.Visible = False
         painted = New List(Of DataGridViewCell)
         toClean = painted
 
@@ -775,9 +778,9 @@ Public Class FormMechGraph
 
                 Refresh_TopRight()
                 Try
-                    ' This copies the position, not the project id. An out-of-range index is
-                    ' ignored by the empty Catch.
-                    ComboBoxProjPrideti.SelectedIndex = comboboxProjectRight.SelectedIndex
+                    ' This copies the project id, not the position. A value that cannot be set
+                    ' is ignored by the empty Catch.
+                    ComboBoxProjPrideti.SelectedValue = comboboxProjectRight.SelectedValue
 
                 Catch
                 End Try
@@ -1026,7 +1029,10 @@ Public Class FormMechGraph
                     row.Visible = True
                 End If
             Next
-            DataGridView1.FirstDisplayedScrollingRowIndex = 0
+            Dim firstVisibleRow As Integer = DataGridView1.Rows.GetFirstRow(DataGridViewElementStates.Visible)
+            If firstVisibleRow > -1 Then
+                DataGridView1.FirstDisplayedScrollingRowIndex = firstVisibleRow
+            End If
 
         End If
     End Sub
@@ -1078,8 +1084,8 @@ Public Class FormMechGraph
             cmdd.Parameters.AddWithValue("@uzid", ComboBoxProjPrideti.SelectedValue)
             cmdd.Parameters.AddWithValue("@prid", ComboBoxmechanizmasP.SelectedValue)
             cmdd.Parameters.AddWithValue("@darid", darid)
-            cmdd.Parameters.AddWithValue("@nuo_dat", dtpNuoP.Value.ToShortDateString)
-            cmdd.Parameters.AddWithValue("@iki_dat", dtpIkiP.Value.ToShortDateString)
+            cmdd.Parameters.AddWithValue("@nuo_dat", dtpNuoP.Value.ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture))
+            cmdd.Parameters.AddWithValue("@iki_dat", dtpIkiP.Value.ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture))
             cmdd.ExecuteNonQuery()
             cmdd.Dispose()
 
@@ -1139,8 +1145,13 @@ Public Class FormMechGraph
         cmdd.ExecuteNonQuery()
         cmdd.Dispose()
 
-        ' This is decided on the cell's entries as they were before the reload below rebuilds ci.
-        If ci.index(String.Format("{0},{1}", selectedColumn, selectedRow)).da_index.Count > 1 Then
+        ' This is decided on the cell's entries as they were before the reload rebuilds ci.
+        Dim hadSeveral As Boolean = ci.index(String.Format("{0},{1}", selectedColumn, selectedRow)).da_index.Count > 1
+
+        refresh_da()
+
+        If hadSeveral Then
+            currentShown = 0
             Refresh_TopRight()
             BNext.Visible = False
         Else
@@ -1149,8 +1160,6 @@ Public Class FormMechGraph
             bSave.Visible = False
             BNext.Visible = False
         End If
-
-        refresh_da()
 
         If conn.State <> ConnectionState.Closed Then
             conn.Close()
@@ -1198,7 +1207,7 @@ Public Class FormMechGraph
 
         Refresh_TopRight()
         Try
-            ComboBoxProjPrideti.SelectedIndex = comboboxProjectRight.SelectedIndex
+            ComboBoxProjPrideti.SelectedValue = comboboxProjectRight.SelectedValue
         Catch
         End Try
     End Sub
@@ -1213,16 +1222,16 @@ Public Class FormMechGraph
         pi.laikotarpis_iki = DateTimePickerIki.Value
 
         If checkboxProjektas.Checked AndAlso Not ComboBoxProj.SelectedIndex = -1 Then
-            pi.projektu_filtras = ComboBoxProj.SelectedText
+            pi.projektu_filtras = ComboBoxProj.Text
         End If
         If CheckBoxMechGroup.Checked AndAlso Not ComboBoxMechGroup.SelectedIndex = -1 Then
-            pi.mechanizmu_grupes_filtras = ComboBoxMechGroup.SelectedText
+            pi.mechanizmu_grupes_filtras = ComboBoxMechGroup.Text
         End If
-        If checkboxUzsakovas.Checked AndAlso Not ComboBoxVykd.SelectedIndex = -1 Then
-            pi.uzsakovu_filtras = ComboBoxVykd.SelectedText
+        If checkboxUzsakovas.Checked AndAlso Not comboboxUzsakovas.SelectedIndex = -1 Then
+            pi.uzsakovu_filtras = comboboxUzsakovas.Text
         End If
-        If checkboxVykd.Checked AndAlso Not comboboxUzsakovas.SelectedIndex = -1 Then
-            pi.vykdytoju_filtras = comboboxUzsakovas.SelectedText
+        If checkboxVykd.Checked AndAlso Not ComboBoxVykd.SelectedIndex = -1 Then
+            pi.vykdytoju_filtras = ComboBoxVykd.Text
         End If
 
         For ctr As Integer = 0 To da.eligible.Count - 1 Step 1
@@ -1240,7 +1249,7 @@ Public Class FormMechGraph
                         pi.projektas.Add(New List(Of String) From {})
                         pi.pastaba.Add(New List(Of String) From {})
                     End If
-                    Dim i As Integer = pi.mechanizmo_pavadinimas.Count - 1
+                    Dim i As Integer = pi.uzsakymo_kodas.IndexOf(mech_dict.p_code(index_prod))
                     pi.rezervuota(i).Add(String.Format("{0} - {1}", da.date_from(ctr).ToShortDateString, da.date_to(ctr).ToShortDateString))
                     pi.vykdytojas(i).Add(da.oper(ctr))
                     pi.uzsakovas(i).Add(da.uzsakovas(ctr))
@@ -1291,7 +1300,7 @@ Public Class FormMechGraph
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
         Dim na As New frmFormParameters(Nothing, Nothing, Nothing, New Boolean() {False, False, True, False, False, False})
-        na.ShowDialog(New FormMechGraph With {.Location = Me.Location})
+        na.ShowDialog(Me)
     End Sub
 
     Private Sub Settings_Changed(sender As Object, e As EventArgs) Handles DateTimePickerIki.ValueChanged, DateTimePickerNuo.ValueChanged
