@@ -77,7 +77,7 @@ Public Class FormPrintFromTemplate
             Dim myconn = New MySqlConnection(sqlStr)
             conn = myconn
         End If
-        If Environment.GetCommandLineArgs.Count > 1 Then
+        If Environment.GetCommandLineArgs.Count > 6 Then
             ' Setting Checked here raises CheckedChanged, which writes the same value back under
             ' the same registry name.
             cbGenerateAutomatically.Checked = JalbeRa.Core.Variables.GetProperBooleanValue(JalbeRa.Core.VelroroRegistry.GetVelroroParameter($"{Environment.GetCommandLineArgs()(6)}_{Me.Name}_GenerateAfterStart", 0))
@@ -466,6 +466,9 @@ Public Class FormPrintFromTemplate
             Try
                 oDispatcher.executeDispatch(oFrame, ".uno:Paste", oFrame.getname, 0, oArgs) 'prikelimas
             Catch ex As Exception
+                JalbeRa.Core.Exception.ExceptionMessage(ex.Message, "OOPaste")
+                oSearch = oDoc.findNext(oSearch, oReplace)
+                Continue While
 
             End Try
             Dim oSelect As Object = oController.getselection 'prikeltas objektas
@@ -565,7 +568,7 @@ Public Class FormPrintFromTemplate
     Private Sub CbGenerateAutomatically_CheckedChanged(sender As Object, e As EventArgs) Handles cbGenerateAutomatically.CheckedChanged
         ' Stored under "<seventh argument>_FormPrintFromTemplate_GenerateAfterStart", the same
         ' name Load reads.
-        JalbeRa.Core.VelroroRegistry.SetVelroroParameter($"{Environment.GetCommandLineArgs()(6)}_{Me.Name}_GenerateAfterStart", JalbeRa.Core.Variables.GetProperBooleanValue(cbGenerateAutomatically.Checked)) 'kai paleidžias paruošimą iš karto
+        If Environment.GetCommandLineArgs.Count > 6 Then JalbeRa.Core.VelroroRegistry.SetVelroroParameter($"{Environment.GetCommandLineArgs()(6)}_{Me.Name}_GenerateAfterStart", JalbeRa.Core.Variables.GetProperBooleanValue(cbGenerateAutomatically.Checked)) 'kai paleidžias paruošimą iš karto
     End Sub
 
     Private Sub BtnGenerate_Click(sender As Object, e As EventArgs) Handles btnGenerate.Click
