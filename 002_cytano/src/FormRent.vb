@@ -60,9 +60,9 @@ Public Class FormRent
 
         'Fill comboboxes
         JalbeRa.Controls.ComboBox.Fill_ComboBox(conn, ComboBox1, "call prc_get_year()", 0, 1)
-        ' Falls back to the last year in the list when the current year is missing. An empty list
+        ' Falls back to the last year in the list when the previous month's year is missing. An empty list
         ' gives -1, which means no selection.
-        ComboBox1.SelectedIndex = IIf(ComboBox1.FindStringExact(Date.Now.Year.ToString) = -1, ComboBox1.Items.Count - 1, ComboBox1.FindStringExact(Date.Now.Year.ToString))
+        ComboBox1.SelectedIndex = IIf(ComboBox1.FindStringExact(Date.Now.AddMonths(-1).Year.ToString) = -1, ComboBox1.Items.Count - 1, ComboBox1.FindStringExact(Date.Now.AddMonths(-1).Year.ToString))
         ' Zero-based index of the previous month: running in March gives 1 and running in January
         ' gives 11. The year combo is chosen separately above.
         ComboBox2.SelectedIndex = Date.Now.AddMonths(-1).Month - 1
@@ -99,9 +99,15 @@ Public Class FormRent
 
     Private Sub GetDgvData()
         Try
-            If ComboBox3.Visible And ComboBox3.FindString(ComboBox3.Text) = -1 Then
+            If ComboBox3.Visible And ComboBox3.FindStringExact(ComboBox3.Text) = -1 Then
                 MessageBox.Show(ResMan.GetResourceString("Client with that name does not exist.", "TRANSLATION NOT FOUND"), ResMan.GetResourceString("Info", "TRANSLATION NOT FOUND"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
+            ElseIf ComboBox3.Visible Then
+                ' The client named is selected, so its id is sent below; trigger keeps this from
+                ' starting a reload.
+                trigger = False
+                ComboBox3.SelectedIndex = ComboBox3.FindStringExact(ComboBox3.Text)
+                trigger = True
             End If
 
             If conn.State <> ConnectionState.Open Then conn.Open()
@@ -329,7 +335,7 @@ Public Class FormRent
                     ' saved list only fits a grid with the same column order. Each entry must fit
                     ' an Int16.
                     Dim keywordarr() As String = keywordfromreg.Split(";"c)
-                    For i As Short = 0 To DataGridView1.ColumnCount - 1
+                    For i As Short = 0 To Math.Min(DataGridView1.ColumnCount, keywordarr.Length) - 1
                         DataGridView1.Columns(i).Width = Convert.ToInt16(keywordarr(i))
                     Next
                 End If
@@ -358,6 +364,7 @@ Public Class FormRent
         Catch ex As Exception
             Core.Exception.ExceptionMessage(ex.Message, NameOf(GetDgvData))
         Finally
+            If conn.State <> ConnectionState.Closed Then conn.Close()
             DataGridView1.Invalidate()
         End Try
     End Sub
@@ -393,8 +400,10 @@ Public Class FormRent
                     ' A group whose columns are all hidden is 1 or 2 px wide and is not painted,
                     ' but xdraw1 still advances so later captions stay on their own groups.
                     If rects(xdraw1).Width > 2 Then
-                        e.Graphics.FillRectangle(New SolidBrush(SystemColors.Window), rects.Item(xdraw1))
-                        e.Graphics.DrawString(Usable_top_row(xdraw1), fontHeading, New SolidBrush(DataGridView1.ColumnHeadersDefaultCellStyle.ForeColor), rects.Item(xdraw1), Alignment)
+                        e.Graphics.FillRectangle(SystemBrushes.Window, rects.Item(xdraw1))
+                        Using textBrush As New SolidBrush(DataGridView1.ColumnHeadersDefaultCellStyle.ForeColor)
+                            e.Graphics.DrawString(Usable_top_row(xdraw1), fontHeading, textBrush, rects.Item(xdraw1), Alignment)
+                        End Using
                         e.Graphics.DrawRectangle(PenBorder, rects.Item(xdraw1))
                     End If
                     xdraw1 += 1
@@ -403,6 +412,9 @@ Public Class FormRent
                 End If
             End If
         Next
+        fontHeading.Dispose()
+        Alignment.Dispose()
+        PenBorder.Dispose()
     End Sub
 
     Private Sub Panel5_Paint(sender As Panel, e As PaintEventArgs) Handles Panel5.Paint 'fill background of panel5, to cover DataGridView
@@ -427,8 +439,11 @@ Public Class FormRent
         ' 1 px, so the band above the frozen columns stays fixed while Panel2 scrolls underneath.
         sender.Width = width
         rects = New Rectangle(0, 0, width, sender.Height)
-        e.Graphics.FillRectangle(New SolidBrush(SystemColors.Window), rects)
+        e.Graphics.FillRectangle(SystemBrushes.Window, rects)
         e.Graphics.DrawRectangle(PenBorder, rects)
+        fontHeading.Dispose()
+        Alignment.Dispose()
+        PenBorder.Dispose()
     End Sub
 
     Private Sub Dgv1_header_click(sender As DataGridView, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.ColumnHeaderMouseClick
@@ -645,7 +660,7 @@ Public Class FormRent
                 .Range(.Cells(r, 1), .Cells(r, dtable2export.Columns.Count)).Merge()
                 .Cells(r, 1).HorizontalAlignment = Excel.Constants.xlLeft
                 Dim tmpStr As String = ""
-                If ComboBox3.Visible Then tmpStr = String.Format("{0}: {1}", ResMan.GetResourceString("Tennant", "Tennant"), ComboBox3.SelectedItem(1))
+                If ComboBox3.Visible AndAlso ComboBox3.SelectedItem IsNot Nothing Then tmpStr = String.Format("{0}: {1}", ResMan.GetResourceString("Tennant", "Tennant"), ComboBox3.SelectedItem(1))
 
                 If TextBox5.TextLength > 0 Then
                     If ComboBox3.Visible Then tmpStr &= String.Format(" {0}: {1}", ResMan.GetResourceString("Object", "Object"), TextBox5.Text) Else tmpStr = String.Format("{0}: {1}", ResMan.GetResourceString("Object", "Object"), TextBox5.Text)
@@ -775,7 +790,7 @@ Public Class FormRent
                 Next
             End With
 
-            Dim path As String = Application.StartupPath & System.IO.Path.DirectorySeparatorChar & "Export" & System.IO.Path.DirectorySeparatorChar & vText
+            Dim path As String = Application.StartupPath & System.IO.Path.DirectorySeparatorChar & "Export" & System.IO.Path.DirectorySeparatorChar & String.Join("-", vText.Split(System.IO.Path.GetInvalidFileNameChars()))
             'file name by dates
 
             If ReportPeriod Then  'save only if report does not return atskiras dates
@@ -799,7 +814,7 @@ Public Class FormRent
                 End If
             End If
             If CbClient.Checked Then
-                path &= String.Format(" {0}", ComboBox3.Text.Replace("\", "").Replace("/", "").Replace(":", "").Replace("?", "").Replace("""", "").Replace(" < ", "").Replace(" > ", "").Replace("|", ""))
+                path &= String.Format(" {0}", ComboBox3.Text.Replace("\", "").Replace("/", "").Replace(":", "").Replace("?", "").Replace("""", "").Replace(" < ", "").Replace(" > ", "").Replace("|", "").Replace("<", "").Replace(">", "").Replace("*", ""))
             End If
 
             path &= ".xlsx"
@@ -849,6 +864,10 @@ Public Class FormRent
             End With
         Catch ex As Exception
             Core.Exception.ExceptionMessage(ex.Message, $"JalbeRaExcel.Export.ExcelDGV.{NameOf(ExportToExcel)}2")
+            If Not oExcel.Visible Then
+                If oBooks IsNot Nothing Then oBooks.Close(False)
+                oExcel.Quit()
+            End If
         Finally
             For Each con As Control In Controls
                 con.Enabled = True
@@ -977,9 +996,7 @@ Public Class FormRent
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim frmparam As New frmFormParameters(If(DataGridView1.RowCount > 0, DataGridView1.Columns, Nothing), {1, 2, 3}, Nothing, {True, True, True, False, True})
-        ' The dialog's owner is a new, unshown FormRent placed at this form's location, not this
-        ' form itself.
-        frmparam.ShowDialog(New FormRent() With {.Location = Location})
+        frmparam.ShowDialog(Me)
         Draw_Panel2()
         Panel5.Invalidate()
     End Sub
