@@ -268,10 +268,10 @@ Public Class FormTransactionLogSheet
     Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged
 
         If TextBox1.Tag = "n" Then Exit Sub
-        ' This is a prefix match on "code name", with quotes doubled for RowFilter syntax, e.g.
+        ' This is a prefix match on "code name", escaped for RowFilter syntax, e.g.
         ' "24" shows codes starting with 24. Refiltering rebinds the list, so checks are restored
         ' from selectedItems.
-        view.RowFilter = String.Format("Name Like '{0}*'", TextBox1.Text.Replace("'", "''"))
+        view.RowFilter = String.Format("Name Like '{0}*'", EscapeLikeValue(TextBox1.Text))
         For i As Integer = 0 To BillListBox.Items.Count - 1 Step 1
             Dim selectedData As DataRowView = BillListBox.Items(i)
             Dim selectedRow As DataRow = selectedData.Row
@@ -284,6 +284,24 @@ Public Class FormTransactionLogSheet
         BillListBox.SelectedIndex = -1
         prevselectedBill = -1
     End Sub
+
+    Friend Shared Function EscapeLikeValue(value As String) As String
+        ' Leading wildcards keep their meaning; later ones and brackets are matched as text.
+        Dim sb As New System.Text.StringBuilder(value.Length)
+        Dim lead As Boolean = True
+        For Each c As Char In value
+            lead = lead AndAlso (c = "*"c OrElse c = "%"c)
+            Select Case c
+                Case "["c, "]"c, "*"c, "%"c
+                    If lead Then sb.Append(c) Else sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
 
     Private Sub btnClearAll_Click(sender As Object, e As EventArgs) Handles btnClearAll.Click
         ' Only the items that pass the current filter are affected.
@@ -368,7 +386,7 @@ Public Class FormTransactionLogSheet
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim helper As New frmFormParameters(If(DataGridView1.RowCount > 0, DataGridView1.Columns, Nothing), Nothing, Nothing, {True, True, True, False, True})
-        helper.ShowDialog(New FormTransactionLogSheet With {.Location = Me.Location})
+        helper.ShowDialog(Me)
     End Sub
 
     Private Sub ToReg()
