@@ -33,7 +33,11 @@ Public Class FormWarehouseRemainder
             Using reader As MySqlDataReader = cmd.ExecuteReader()
                 ' With no warehouses, no grids are built and run stays False, so resizing and the
                 ' settings boxes do nothing.
-                If Not reader.HasRows Then Exit Sub
+                If Not reader.HasRows Then
+                    reader.Close()
+                    conn.Close()
+                    Exit Sub
+                End If
                 Dim table As New DataTable()
                 table.Load(reader)
                 For Each row As Object In table.Rows
@@ -260,7 +264,7 @@ Public Class FormWarehouseRemainder
     Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged
         If run Then
             Dim new_cols As Integer = columns
-            Int32.TryParse(TextBox1.Text, new_cols)
+            If Not Int32.TryParse(TextBox1.Text, new_cols) Then Exit Sub
             If new_cols = columns Then
                 ' run is cleared so that rewriting the text does not re-enter this handler.
                 run = False
@@ -285,7 +289,7 @@ Public Class FormWarehouseRemainder
     Private Sub TextBox2_TextChanged(sender As Object, e As EventArgs) Handles TextBox2.TextChanged
         If run Then
             Dim new_rows As Integer = rows
-            Int32.TryParse(TextBox2.Text, new_rows)
+            If Not Int32.TryParse(TextBox2.Text, new_rows) Then Exit Sub
             If new_rows = rows Then
                 run = False
                 TextBox2.Text = new_rows
