@@ -203,6 +203,7 @@ Public Class FormWorkTask
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If ListBox1.SelectedItem Is Nothing Then Exit Sub
         lbDateIki.Visible = False
         lbDateNuo.Visible = False
         Label2.Visible = False
@@ -211,6 +212,7 @@ Public Class FormWorkTask
 
         lastDate = New DateTime(MonthCalendar1.SelectionStart.Year, MonthCalendar1.SelectionStart.Month, 1)
         If conn.State <> ConnectionState.Open Then conn.Open()
+        Try
         For Each P In projektai
             ' A project must be selected in the list. SelectedItem is read late-bound as a
             ' DictionaryEntry.
@@ -251,9 +253,9 @@ Public Class FormWorkTask
             End Using
         End Using
 
-        ' Passes the last day of the selected month as a culture-formatted short date, e.g. day 30
+        ' Passes the last day of the selected month as year-month-day, e.g. day 30
         ' for a 30-day month.
-        query = String.Format("call prc_WorkTask('{0}',{1})", New DateTime(MonthCalendar1.SelectionStart.Year, MonthCalendar1.SelectionStart.Month, Date.DaysInMonth(MonthCalendar1.SelectionStart.Year, MonthCalendar1.SelectionStart.Month)).ToShortDateString, cP.id)
+        query = String.Format("call prc_WorkTask('{0}',{1})", New DateTime(MonthCalendar1.SelectionStart.Year, MonthCalendar1.SelectionStart.Month, Date.DaysInMonth(MonthCalendar1.SelectionStart.Year, MonthCalendar1.SelectionStart.Month)).ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture), cP.id)
 
         Using cmd As MySqlCommand = New MySqlCommand(query, conn)
             Using dr As MySqlDataReader = cmd.ExecuteReader()
@@ -499,6 +501,9 @@ Public Class FormWorkTask
         ' Queued entries are grid positions from the previous load and would point at other
         ' materials now, so the list starts empty.
         updateFields = New List(Of Integer)
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -643,7 +648,7 @@ Public Class FormWorkTask
                         If DataGridView1("tipas", i).Value = "medziaga" Then
                             Exit For
                         ElseIf DataGridView1("tipas", i).Value = "vid_medziaga" Then
-                            If huidiDec = 0 Then
+                            If huidiDec = 0 OrElse iseilosDec = 0 Then
                                 DataGridView1("atlikta", i).Value = 0
                             Else
                                 ' Each source row gets the same share as its material: child
@@ -684,6 +689,7 @@ Public Class FormWorkTask
         Dim cmd As New MySqlCommand
         cmd.Connection = conn
 
+        Try
         For Each r As Integer In updateFields
             Dim s_index As Integer = DataGridView1("smid", r).Value
             Dim m_index As Integer = DataGridView1("mid", r).Value
@@ -716,7 +722,9 @@ Public Class FormWorkTask
 
         Next
 
-        If conn.State = ConnectionState.Open Then conn.Close()
+        Finally
+            If conn.State = ConnectionState.Open Then conn.Close()
+        End Try
 
         updateFields.Clear()
 
