@@ -559,7 +559,7 @@ Public Class FrmPersonnelProjectPlanningARCHYVAS
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Dim frm As New frmFormParameters(If(DataGridView1.RowCount > 0, DataGridView1.Columns, Nothing), Nothing, Nothing, {True, True, True, False, True})
-        frm.ShowDialog(New FrmPersonnelProjectPlanningARCHYVAS With {.Location = Me.Location})
+        frm.ShowDialog(Me)
     End Sub
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Try
