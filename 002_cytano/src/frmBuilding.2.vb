@@ -18,6 +18,7 @@ Partial Public Class frmBuilding
 
         trigger = False
 
+        Try
         With cnMain.Connection
             If .State <> ConnectionState.Open Then .Open()
         End With
@@ -37,9 +38,9 @@ Partial Public Class frmBuilding
         Dim da As Integer = -1
 
         ' The report date is the last day of the selected month. For example, any day in a 30-day
-        ' month becomes day 30. The format follows the current culture's short date.
+        ' month becomes day 30. The date is passed as year-month-day.
         sql = String.Format("call prc_accumulation_report_new('{0}',{1})", New DateTime(DateTimePicker1.Value.Year, DateTimePicker1.Value.Month _
-                        , System.DateTime.DaysInMonth(DateTimePicker1.Value.Year, DateTimePicker1.Value.Month)).ToShortDateString, cP.id)
+                        , System.DateTime.DaysInMonth(DateTimePicker1.Value.Year, DateTimePicker1.Value.Month)).ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture), cP.id)
 
         Using cmm As MySql.Data.MySqlClient.MySqlCommand = New MySqlCommand(sql, cnMain.Connection)
             Using rdr As MySql.Data.MySqlClient.MySqlDataReader = cmm.ExecuteReader
@@ -325,13 +326,13 @@ Partial Public Class frmBuilding
                         sky.MenKainaBePrisk += dar.MenKainaBePrisk
                         sky.MenKaina += dar.MenKaina
                     End If
-                    sky.savikaina += dar.saviKaina
+                    sky.savikaina += dar.saviKaina * dar.kiekis
                     If dar.medziagos.Count = 0 Then DataGridView1.Item("+", dar.index).Value = ""
                     sky.Darb += dar.Darb
                     sky.Mech += dar.Mech
                     sky.Medz += dar.Medz
                     sky.Kaina += dar.Kaina
-                    sky.sKaina += dar.Kaina
+                    sky.sKaina += dar.sKaina
                     ' This runs after the first pass, so vnt_kaina is already the recomputed
                     ' per-unit price, not the database price.
                     sky.tKaina += dar.vnt_kaina * dar.visas_kiekis
@@ -385,8 +386,10 @@ Partial Public Class frmBuilding
 
         Button2_Click(Button2, New EventArgs)
         AdjustDatagridValues()
+        Finally
         trigger = True
         Me.Enabled = True
+        End Try
 
     End Sub
 
