@@ -118,14 +118,14 @@ Partial Public Class frmBuilding
                             End If
                             ' Inserting the copied range at its own position shifts the original
                             ' down, so each pass leaves one more copy of the block.
-                            sheet.Range(sheet.Cells(rowCellStart + i * colDif, colCellStart), sheet.Cells(rowCellEnd + i * colDif, colCellEnd)).Copy()
-                            sheet.Range(sheet.Cells(rowCellStart + i * colDif, colCellStart), sheet.Cells(rowCellEnd + i * colDif, colCellEnd)).Insert(Excel.XlInsertShiftDirection.xlShiftDown)
+                            sheet.Range(sheet.Cells(rowCellStart + counter * colDif, colCellStart), sheet.Cells(rowCellEnd + counter * colDif, colCellEnd)).Copy()
+                            sheet.Range(sheet.Cells(rowCellStart + counter * colDif, colCellStart), sheet.Cells(rowCellEnd + counter * colDif, colCellEnd)).Insert(Excel.XlInsertShiftDirection.xlShiftDown)
                             counter += 1
                         Next
 
                         ' Read the used range again so the inserted blocks are included before
                         ' placeholders are filled.
-                        arrValues = sheet.UsedRange.Value2
+                        arrValues = sheet.UsedRange.Formula
                         Dim samata As Samata = cP.Samatos(0)
                         Dim samatosIndex As Integer = 0
                         Dim skyriausIndex As Integer = -1
@@ -319,7 +319,7 @@ Partial Public Class frmBuilding
 
 
                         ' The whole array is written back in one call instead of cell by cell.
-                        sheet.UsedRange.Value2 = arrValues
+                        sheet.UsedRange.Formula = arrValues
                         xlcRepublic.Visible = True
                         xlcRepublic.WindowState = Excel.XlWindowState.xlMaximized
                         wbRepublic.Activate()
@@ -390,18 +390,24 @@ Partial Public Class frmBuilding
 
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
         Dim s = CnMain.Connection
-        If s.State <> ConnectionState.Open Then s.Open()
-        Dim sql As String = "call prc_perform_relocation(@date,@id)"
-        Using c As New MySqlCommand(sql, s)
-            ' The procedure gets the last day of the selected month, e.g. month 2 of a leap year
-            ' gives day 29, sent as a short date string in the current culture.
-            c.Parameters.AddWithValue("@date", New Date(DateTimePicker1.Value.Year, DateTimePicker1.Value.Month, Date.DaysInMonth(DateTimePicker1.Value.Year, DateTimePicker1.Value.Month)).ToShortDateString)
-            c.Parameters.AddWithValue("@id", cP.id)
-            c.ExecuteNonQuery()
-        End Using
+        Try
+            If s.State <> ConnectionState.Open Then s.Open()
+            Dim sql As String = "call prc_perform_relocation(@date,@id)"
+            Using c As New MySqlCommand(sql, s)
+                ' The procedure gets the last day of the selected month, e.g. month 2 of a leap year
+                ' gives day 29, sent as year-month-day.
+                c.Parameters.AddWithValue("@date", New Date(DateTimePicker1.Value.Year, DateTimePicker1.Value.Month, Date.DaysInMonth(DateTimePicker1.Value.Year, DateTimePicker1.Value.Month)).ToString("yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture))
+                c.Parameters.AddWithValue("@id", cP.id)
+                c.ExecuteNonQuery()
+            End Using
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Return
+        Finally
+            If s.State = ConnectionState.Open Then s.Close()
+        End Try
         ' The grid is only refreshed after the procedure has run, so it shows the moved
         ' quantities.
-        If s.State = ConnectionState.Open Then s.Close()
         RefreshGrid()
         MessageBox.Show("Kiekiai sėkmingai perkelti.", "Informacija", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub

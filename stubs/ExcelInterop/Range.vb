@@ -94,25 +94,30 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
 
+        ' A cell's formula, or its value as invariant text; a range of several cells gives an array of them, as Excel's does.
         Public Property Formula As Object
             Get
-                Dim c As XCell = Sheet.GetCell(R1, C1, False)
-                If c Is Nothing Then Return ""
-                If c.Formula IsNot Nothing Then Return c.Formula
-                Return If(c.Value Is Nothing, "", Convert.ToString(c.Value, CultureInfo.InvariantCulture))
+                Return GetValues(True, True)
             End Get
             Set(value As Object)
-                SetValues(value)
+                SetValues(value, CultureInfo.InvariantCulture)
             End Set
         End Property
 
-        Private Function GetValues(serialDates As Boolean) As Object
+        Private Function CellFormula(r As Integer, c As Integer) As String
+            Dim cell As XCell = Sheet.GetCell(r, c, False)
+            If cell Is Nothing Then Return ""
+            If cell.Formula IsNot Nothing Then Return cell.Formula
+            Return If(cell.Value Is Nothing, "", Convert.ToString(cell.Value, CultureInfo.InvariantCulture))
+        End Function
+
+        Private Function GetValues(serialDates As Boolean, Optional formulas As Boolean = False) As Object
             Dim last As Area = Clamp()
-            If R1 = R2 AndAlso C1 = C2 Then Return CellValue(R1, C1, serialDates)
+            If R1 = R2 AndAlso C1 = C2 Then Return If(formulas, CellFormula(R1, C1), CellValue(R1, C1, serialDates))
             Dim a As Array = Array.CreateInstance(GetType(Object), New Integer() {last.R2 - R1 + 1, last.C2 - C1 + 1}, New Integer() {1, 1})
             For r As Integer = R1 To last.R2
                 For c As Integer = C1 To last.C2
-                    a.SetValue(CellValue(r, c, serialDates), r - R1 + 1, c - C1 + 1)
+                    a.SetValue(If(formulas, CellFormula(r, c), CellValue(r, c, serialDates)), r - R1 + 1, c - C1 + 1)
                 Next
             Next
             Return a
@@ -125,7 +130,7 @@ Namespace Microsoft.Office.Interop.Excel
             Return cell.Value
         End Function
 
-        Private Sub SetValues(value As Object)
+        Private Sub SetValues(value As Object, Optional culture As CultureInfo = Nothing)
             Dim last As Area = Clamp()
             Dim arr As Array = TryCast(value, Array)
             For r As Integer = R1 To last.R2
@@ -140,13 +145,13 @@ Namespace Microsoft.Office.Interop.Excel
                             v = If(i < arr.GetLength(0) AndAlso j < arr.GetLength(1), arr.GetValue(arr.GetLowerBound(0) + i, arr.GetLowerBound(1) + j), "#N/A")
                         End If
                     End If
-                    SetCell(r, c, v)
+                    SetCell(r, c, v, If(culture, CultureInfo.CurrentCulture))
                 Next
             Next
             Sheet.Book.Saved = False
         End Sub
 
-        Private Sub SetCell(r As Integer, c As Integer, v As Object)
+        Private Sub SetCell(r As Integer, c As Integer, v As Object, culture As CultureInfo)
             Dim cell As XCell = Sheet.GetCell(r, c, True)
             cell.Formula = Nothing
             If v Is Nothing OrElse TypeOf v Is DBNull OrElse TypeOf v Is System.Reflection.Missing Then
@@ -159,7 +164,7 @@ Namespace Microsoft.Office.Interop.Excel
                 ElseIf s.StartsWith("=") AndAlso s.Length > 1 Then
                     cell.Formula = s
                     cell.Value = Nothing
-                ElseIf Double.TryParse(s, NumberStyles.AllowLeadingSign Or NumberStyles.AllowDecimalPoint Or NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite, CultureInfo.CurrentCulture, d) Then
+                ElseIf Double.TryParse(s, NumberStyles.AllowLeadingSign Or NumberStyles.AllowDecimalPoint Or NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite, culture, d) Then
                     cell.Value = d
                 ElseIf Date.TryParseExact(s.Trim(), DateFormats(), CultureInfo.CurrentCulture, DateTimeStyles.None, t) Then
                     cell.Value = t
