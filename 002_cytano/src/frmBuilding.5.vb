@@ -288,7 +288,7 @@ Partial Public Class frmBuilding
             Return CStr(IIf(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\VB and VBA Program Settings\" & Reg_AppName & "\PARAMETRAI", "frmBuildingLangIlgiai", Nothing) <> Nothing, My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\VB and VBA Program Settings\" & Reg_AppName & "\PARAMETRAI", "frmBuildingLangIlgiai", Nothing), Nothing))
         Catch ex As Exception
             ExceptionMessage(ex.Message, "FromReg")
-            Return 0
+            Return Nothing
         End Try
     End Function
 
