@@ -149,9 +149,11 @@ Public Class frmDUNustatymai
 
         ' Header clicks raise CellClick with RowIndex -1.
         If cbNustatymai.Text = "Papildomi įkainiai" AndAlso e.RowIndex >= 0 Then
-            ' CellEndEdit uses this ID as its WHERE key, so the update goes to the row last
-            ' clicked, not the row being edited.
-            lblAdrid.Text = DataGridView1.Rows(e.RowIndex).Cells(0).Value.ToString()
+            ' CellEndEdit sets this ID again from the row being edited, shows it in its
+            ' confirmation message and uses it as its WHERE key.
+            If Not DataGridView1.Rows(e.RowIndex).IsNewRow Then
+                lblAdrid.Text = DataGridView1.Rows(e.RowIndex).Cells(0).Value.ToString()
+            End If
         End If
 
     End Sub
@@ -214,8 +216,11 @@ Public Class frmDUNustatymai
                 Case 2
                     Upd = "update papildomi_ikainiai set KompensacijaUzKeliones = @Reiksme where ID = @ID"
                     Reiksme = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString().Replace(",", ".")
+                Case Else
+                    Exit Sub
             End Select
             Try
+                lblAdrid.Text = DataGridView1.Rows(e.RowIndex).Cells(0).Value.ToString()
                 Dim result As String = CustomMessageBox.Show({"Taip", "Ne"}, "Ar tikrai norite pakeisti duomenis? nes bus pakeisti mokėjimų įkainiai" & lblAdrid.Text, "Patvirtinimas pakeitimų")
                 ' On any answer other than "Taip" the grid keeps the edited value while the
                 ' database keeps the old one until the next preview.
@@ -228,6 +233,7 @@ Public Class frmDUNustatymai
                     conn.Close()
                 End If
             Catch ex As Exception
+                conn.Close()
                 JalbeRa.Core.Exception.ExceptionMessage(ex.Message, "frmDuNustatymai" & sender.name & "_KeyDown")
             End Try
         End If
