@@ -119,8 +119,9 @@ Public Class frmFormParameters
 	End Sub
 
 	Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BHideShowTableColumns.Click
-		Dim fhc As New frmHideColumns(gridColumns, ic, loc)
-		fhc.ShowDialog(Me)
+		Using fhc As New frmHideColumns(gridColumns, ic, loc)
+			fhc.ShowDialog(Me)
+		End Using
 
 	End Sub
 End Class
