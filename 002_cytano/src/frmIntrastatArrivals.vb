@@ -667,6 +667,7 @@ Partial Public Class frmIntrastatArrivals
                     End If
                 End With
             ElseIf TypeOf sender Is ComboBox Then
+                If g IsNot Nothing Then g.Dispose()
                 g = Graphics.FromHwnd(Me.Handle)
                 tt.SetToolTip(CType(sender, ComboBox), String.Empty)
                 tt.Hide(CType(sender, ComboBox))
