@@ -435,8 +435,8 @@ Public Class frmIntrastatDispatches
             Dim sSQLstring As String = "call prc_get_countries(@eu)"
             Using cmd As New MySqlCommand(sSQLstring, cn.Connection)
                 cmd.Parameters.AddWithValue("@eu", eu)
+                cmd.CommandTimeout() = ConnInfo.GetMySQLDataTimeout()
                 Using dr As MySqlDataReader = cmd.ExecuteReader
-                    cmd.CommandTimeout() = ConnInfo.GetMySQLDataTimeout()
                     While dr.Read
                         cklbCountries.Items.Add(New ValueText3(CStr(If(IsDBNull(dr("sal_kodas")), "", dr("sal_kodas"))), _
                                                                     CStr(If(IsDBNull(dr("sal_sajunga")), "", dr("sal_sajunga"))), _
@@ -671,6 +671,11 @@ Public Class frmIntrastatDispatches
             End If
         Catch ex As Exception
             Core.Exception.ExceptionMessage(ex.Message, "frmIntrastatDispatches." & sender.Name & "_MouseEnter")
+        Finally
+            If g IsNot Nothing Then
+                g.Dispose()
+                g = Nothing
+            End If
         End Try
     End Sub
 
