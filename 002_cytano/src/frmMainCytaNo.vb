@@ -201,9 +201,9 @@ Public Class frmMainCytaNo
         Dim frm As New FormAccumulationReport
         ' ShowDialog blocks until the form closes. A form shown modally is not disposed when it
         ' closes, hence the explicit Dispose.
+        frm.WindowState = FormWindowState.Maximized
         frm.ShowDialog(Me)
         frm.Dispose()
-        frm.WindowState = FormWindowState.Maximized
     End Sub
     Private Sub tsmiAccountStatementReport_Click(sender As Object, e As EventArgs)
         Try
@@ -218,9 +218,9 @@ Public Class frmMainCytaNo
     Private Sub TsmiRentReport1_Click(sender As Object, e As EventArgs) Handles tsmiRentReport1.Click
         Try
             Dim frm As New FormRent
+            frm.WindowState = FormWindowState.Maximized
             frm.ShowDialog(Me)
             frm.Dispose()
-            frm.WindowState = FormWindowState.Maximized
         Catch ex As Exception
             Core.Exception.ExceptionMessage(ex.Message, "frmMainCytaNo.TsmiRentReport1_Click")
         End Try
@@ -704,7 +704,7 @@ Public Class frmMainCytaNo
                 Return tsmiMeetingPlanReport
             Case "frmSupplierDeliveryReport"
                 Return tsmiSupplierDeliveryReport
-            Case "frmOrdersDelaysReports"
+            Case "frmOrdersDelaysReport"
                 Return tsmiOrdersDelaysReport
             Case "frmConsignGoods"
                 Return tsmiConsignGoods
@@ -774,7 +774,7 @@ Public Class frmMainCytaNo
             Case tsmiSupplierDeliveryReport.Name
                 Return "frmSupplierDeliveryReport"
             Case tsmiOrdersDelaysReport.Name
-                Return "frmOrdersDelaysReports"
+                Return "frmOrdersDelaysReport"
             Case tsmiConsignGoods.Name
                 Return "frmConsignGoods"
             Case tsmiPostingSoldConsignGoods.Name
