@@ -208,7 +208,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
             End If
 
             '  Warehouse
-            If Trim(cmbWarehouse.Text) <> "" Then
+            If cmbWarehouse.SelectedIndex >= 0 And Trim(cmbWarehouse.Text) <> "" Then
                 report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("WarehouseFilterPar", ResMan.GetResourceString("WarehouseFilterPar", "Sandėlis: ")))
                 report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("WarehouseValueFilterPar", Trim(cmbWarehouse.Text)))
             Else
@@ -217,7 +217,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
             End If
 
             '  Customer
-            If Trim(cmbCustomer.Text) <> "" Then
+            If cmbCustomer.SelectedIndex >= 0 And Trim(cmbCustomer.Text) <> "" Then
                 report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("CustomerFilterPar", ResMan.GetResourceString("CustomerFilterPar", "Užsakovas: ")))
                 report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("CustomerValueFilterPar", Trim(cmbCustomer.Text)))
             Else
@@ -226,7 +226,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
             End If
 
             '  Currency
-            If Trim(cmbCurrency.Text) <> "" Then
+            If cmbCurrency.SelectedIndex >= 0 And Trim(cmbCurrency.Text) <> "" Then
                 report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("CurrencyFilterPar", ResMan.GetResourceString("CurrencyFilterPar", "Valiuta: ")))
                 report_params.Add(New Microsoft.Reporting.WinForms.ReportParameter("CurrencyValueFilterPar", Trim(cmbCurrency.Text)))
             Else
@@ -841,6 +841,7 @@ Public Class frmMaterConsumptInOrdersProductsRep
                     End If
                 End With
             ElseIf TypeOf sender Is ComboBox Then
+                If g IsNot Nothing Then g.Dispose()
                 g = Graphics.FromHwnd(Handle)
                 tt.SetToolTip(CType(sender, ComboBox), String.Empty)
                 tt.Hide(CType(sender, ComboBox))
