@@ -702,6 +702,7 @@ Public Class frmProductionPlanReport
                 chProductionPlan.Series(ResMan.GetResourceString("Visas pajegumas grupes", "Visas pajėgumas grupės")).Points(j).Label = row.Cells("Visas pajegumas grupes").Value.ToString
 
                 For Each a As ChartSubgroupSerie In ChartSubgroupsSeries
+                    If Trim(a.subgroup_serie_name) = "" Then Continue For
                     chProductionPlan.Series(a.subgroup_load_serie_name).Points.AddXY(row.Cells("Plano savaite").Value.ToString, row.Cells(a.subgroup_load_serie_name).Value.ToString)
                     chProductionPlan.Series(a.subgroup_free_serie_name).Points.AddXY(row.Cells("Plano savaite").Value.ToString, row.Cells(a.subgroup_free_serie_name).Value.ToString)
 
