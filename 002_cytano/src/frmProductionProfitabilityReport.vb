@@ -417,6 +417,7 @@ Public Class frmProductionProfitabilityReport
                     End If
                 End With
             ElseIf TypeOf sender Is ComboBox Then
+                If g IsNot Nothing Then g.Dispose()
                 g = Graphics.FromHwnd(Me.Handle)
                 tt.SetToolTip(CType(sender, ComboBox), String.Empty) : tt.Hide(CType(sender, ComboBox))
                 With CType(sender, ComboBox)
