@@ -465,6 +465,7 @@ Public Class frmSubgrProdCapacPerWeeks
 
             End If
         Catch ex As Exception
+            ucdgvList.DataGridView.Visible = True
             JalbeRa.Core.Exception.ExceptionMessage(ex.Message, "frmSubgrProdCapacPerWeeks." + sender.name + "_Click")
         Finally
             Conn.Connection.Close()
