@@ -34,7 +34,7 @@ Public Class frmThreeHorizParts
                 positionSplitterHorizontalOuter = SplitContainerHorizontalOuter.Panel1MinSize
             End If
             ' Out-of-range values are skipped and the splitter stays where it was.
-            If positionSplitterHorizontalOuter >= SplitContainerHorizontalOuter.Panel1MinSize And positionSplitterHorizontalOuter <= SplitContainerHorizontalOuter.Height - SplitContainerHorizontalOuter.Panel2MinSize Then
+            If positionSplitterHorizontalOuter >= SplitContainerHorizontalOuter.Panel1MinSize And positionSplitterHorizontalOuter <= SplitContainerHorizontalOuter.Height - SplitContainerHorizontalOuter.Panel2MinSize - SplitContainerHorizontalOuter.SplitterWidth Then
                 SplitContainerHorizontalOuter.SplitterDistance = positionSplitterHorizontalOuter
             End If
         Catch ex As System.Exception
