@@ -16,9 +16,9 @@ Public Class frmThreePartsAsT
         Try
             'esto es para esconder todo lo que haya arriba del splitter horizontal fuera visible... Propósito: mostrar al usuario SOLO los objetos siguientes en el panel superior que son visibles....
             Dim positionLower As Integer = 0
-            ' Hidden controls count too; their bottom edge still sets the splitter.
+            ' Only visible controls count; their bottom edge sets the splitter.
             For Each c As Control In SplitContainerHorizontal.Panel1.Controls
-                If c.Top + c.Height > positionLower Then
+                If c.Visible AndAlso c.Top + c.Height > positionLower Then
                     positionLower = c.Top + c.Height
                 End If
             Next
@@ -30,7 +30,7 @@ Public Class frmThreePartsAsT
                 positionSplitterHorizontal = SplitContainerHorizontal.Panel1MinSize
             End If
             ' Values outside the panel minimums are ignored.
-            If positionSplitterHorizontal >= SplitContainerHorizontal.Panel1MinSize And positionSplitterHorizontal <= SplitContainerHorizontal.Height - SplitContainerHorizontal.Panel2MinSize Then
+            If positionSplitterHorizontal >= SplitContainerHorizontal.Panel1MinSize And positionSplitterHorizontal <= SplitContainerHorizontal.Height - SplitContainerHorizontal.Panel2MinSize - SplitContainerHorizontal.SplitterWidth Then
                 SplitContainerHorizontal.SplitterDistance = positionSplitterHorizontal
             End If
         Catch ex As System.Exception
