@@ -452,6 +452,7 @@ Public Class frmProdOperOrders
                 End If
                 txtB = Nothing
             ElseIf TypeOf (sender) Is ComboBox Then
+                If g IsNot Nothing Then g.Dispose()
                 g = Graphics.FromHwnd(Handle)
                 tt.SetToolTip(CType(sender, ComboBox), String.Empty)
                 tt.Hide(CType(sender, ComboBox))
@@ -506,7 +507,7 @@ Public Class frmProdOperOrders
             ' Clicks on column headers or row headers do nothing.
             If e.RowIndex >= 0 AndAlso Not e.ColumnIndex < 0 Then
                 Dim row As DataGridViewRow = ucdgvOrdersMaster.DataGridView.Rows(e.RowIndex)
-                Dim frmProdOperOrdersPositions As New frmProdOperOrdersPositions
+                Using frmProdOperOrdersPositions As New frmProdOperOrdersPositions
                 With frmProdOperOrdersPositions
                     .WindowState = FormWindowState.Maximized
                     ' The grid result must contain "uzid" and "project" columns.
@@ -516,6 +517,7 @@ Public Class frmProdOperOrders
                     ' window is open.
                     .ShowDialog()
                 End With
+                End Using
             End If
         Catch ex As Exception
             Core.Exception.ExceptionMessage(ex.Message, "frmProdOperOrders." & sender.name & "_DGVCellMouseDoubleClick")
