@@ -211,6 +211,7 @@ Public Class frmProdOperOrdersPositions
                 End If
                 txt = Nothing
             ElseIf TypeOf sender Is ComboBox Then
+                If g IsNot Nothing Then g.Dispose()
                 g = Graphics.FromHwnd(Me.Handle)
                 tt.SetToolTip(sender, String.Empty)
                 tt.Hide(sender)
@@ -310,6 +311,7 @@ Public Class frmProdOperOrdersPositions
                 .OrderNum = OrderNum
                 .chid = chid
                 .ShowDialog()
+                .Dispose()
             End With
         Catch ex As Exception
             Core.Exception.ExceptionMessage(ex.Message, "frmProdOperOrders." & sender.name & "_DGVCellMouseDoubleClick")
