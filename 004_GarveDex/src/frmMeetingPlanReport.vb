@@ -155,7 +155,7 @@ Public Class frmMeetingPlanReport
             MyBase.SetUI()
             With ResMan
                 Text = .GetResourceString("tsmiMeetingPlanReport", "Susitikimų planas")
-                gbPeriodAndTown.Text = .GetResourceString("gbPeriodAndТоwn", "Laikotarpis ir miestas")
+                gbPeriodAndTown.Text = .GetResourceString("gbPeriodAndTown", "Laikotarpis ir miestas")
                 laDateFrom.Text = .GetResourceString("laDateFrom", "Data nuo")
                 laDateTo.Text = .GetResourceString("laDateTo", "iki")
                 laTown.Text = .GetResourceString("laTown", "Miestas")
@@ -497,6 +497,7 @@ Public Class frmMeetingPlanReport
             ElseIf TypeOf sender Is ComboBox Then
                 ' Text is measured with the form's graphics, which is assumed to match the font
                 ' rendering of the combo.
+                If g IsNot Nothing Then g.Dispose()
                 g = Graphics.FromHwnd(Handle)
 
                 ' Because the tooltip was just cleared, the comparison below only skips an empty
