@@ -769,6 +769,7 @@ Public Class frmResidualsMovementsReport
             ElseIf TypeOf sender Is ComboBox Then
                 ' The width check measures the text with the combo's font and compares it with the
                 ' whole control width, drop-down button included.
+                If g IsNot Nothing Then g.Dispose()
                 g = Graphics.FromHwnd(Handle)
                 tt.SetToolTip(CType(sender, ComboBox), String.Empty)
                 tt.Hide(CType(sender, ComboBox))
