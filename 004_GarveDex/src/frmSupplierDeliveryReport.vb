@@ -476,6 +476,7 @@ Public Class frmSupplierDeliveryReport
                 End With
             ElseIf TypeOf sender Is ComboBox Then
                 ' The tooltip is shown only when the measured text is wider than the combo box.
+                If g IsNot Nothing Then g.Dispose()
                 g = Graphics.FromHwnd(Me.Handle)
                 tt.SetToolTip(CType(sender, ComboBox), String.Empty)
                 tt.Hide(CType(sender, ComboBox))
@@ -488,6 +489,8 @@ Public Class frmSupplierDeliveryReport
                         End If
                     End If
                 End With
+                g.Dispose()
+                g = Nothing
             End If
 
         Catch ex As Exception
