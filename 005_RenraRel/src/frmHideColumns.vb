@@ -47,6 +47,7 @@ Public Class frmHideColumns
 
         ' This call is required by the designer.
         InitializeComponent()
+        Me.loc = loc
 
         ' Add any initialization after the InitializeComponent() call.
         If Not IsNothing(columns) Then
@@ -142,7 +143,7 @@ Public Class frmHideColumns
     Private Sub CheckedListBox1_ItemCheck(sender As CheckedListBox, e As ItemCheckEventArgs) Handles CheckedListBox1.ItemCheck
         If loading Then Exit Sub
 
-        If btnCheckAll.Text <> uncheckButtonName And e.NewValue = CheckState.Unchecked Then 'If not all unseleced but one is uncheck change button text
+        If btnCheckAll.Text = uncheckButtonName And e.NewValue = CheckState.Unchecked Then 'If not all unseleced but one is uncheck change button text
             ChangeButtonName()
         End If
         ' ItemCheck fires before the state changes, so the new state comes from e.NewValue, not
@@ -194,7 +195,9 @@ Public Class frmHideColumns
                     CheckedListBox1.SetItemChecked(i, False)
                 End If
             Next
-            ChangeButtonName()
+            If btnCheckAll.Text = uncheckButtonName Then
+                ChangeButtonName()
+            End If
         End If
     End Sub
 End Class
