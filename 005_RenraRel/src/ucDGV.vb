@@ -696,7 +696,7 @@ Partial Public Class ucDGV
         ColumnNameByIndex = ""
         Try
             ' Returns "" when the column is not in the visible list or the index is out of range.
-            ColumnNameByIndex = If(VisibleColumns.Contains(mColumns(ColIdx).ColumnName), mColumns(ColIdx).ColumnName, "")
+            ColumnNameByIndex = If(VisibleColumns.Contains("|" & mColumns(ColIdx).ColumnName & "|"), mColumns(ColIdx).ColumnName, "")
         Catch ex As System.Exception
             Exception.ExceptionMessage(ex.Message, "ucDGV.ColumnNameByIndex")
         End Try
@@ -835,6 +835,7 @@ Partial Public Class ucDGV
     End Sub
 
     Public Sub FillDataGridView(ByVal SortByColumn As String, ByVal SortDir As String)
+        Dim ColumnsInput As MySqlDataReader = Nothing
         Try
             Dim dgv As DataGridView = dgvVelroroDGV
             Me.Cursor = Cursors.WaitCursor
@@ -859,7 +860,7 @@ Partial Public Class ucDGV
             ' The reader is opened before AddingColumns. AddingColumns reads the field list
             ' through its own Connection object rather than through this command's connection,
             ' which is busy with the open reader.
-            Dim ColumnsInput As MySqlDataReader = MySQLCommand.ExecuteReader()
+            ColumnsInput = MySQLCommand.ExecuteReader()
 
             AddingColumns()
             ' One total per column position; index i matches mColumns(i) and the reader ordinal.
@@ -870,7 +871,7 @@ Partial Public Class ucDGV
             ' SortByColumn is no longer empty.
             For i = 0 To mColumns.Count - 1
                 DGVSumColumnValues(i) = 0
-                If mColumns(i).Visible And Trim(SortByColumn) = "" And (VisibleColumns.Contains(mColumns(i).ColumnName) Or Trim(VisibleColumns) = "") Then
+                If mColumns(i).Visible And Trim(SortByColumn) = "" And (VisibleColumns.Contains("|" & mColumns(i).ColumnName & "|") Or Trim(VisibleColumns) = "") Then
                     SortByColumn = mColumns(i).ColumnName
                     SortDir = "asc"
                     If dgv.Columns(SortByColumn).SortMode <> DataGridViewColumnSortMode.NotSortable Then dgv.Columns(SortByColumn).HeaderCell.SortGlyphDirection = SortOrder.Ascending
@@ -950,6 +951,7 @@ Partial Public Class ucDGV
             Me.Cursor = Cursors.Default
             Exception.ExceptionMessage(ex.Message, "ucDGV.FillDataGridView")
         Finally
+            If ColumnsInput IsNot Nothing Then ColumnsInput.Close()
             Me.Cursor = Cursors.Default
         End Try
 
@@ -959,9 +961,8 @@ Partial Public Class ucDGV
         Try
             Dim Columns As String = ""
             Dim Widths As String = ""
-            ' Starting with a bar frames every index as "|n|", so the replace below also catches a
-            ' 0 in the first position. Example: display indexes 0 and 2 give "|0|2|", then
-            ' "|1|2|", and "1|2" is stored.
+            ' Starting with a bar frames every index as "|n|"; the outer bars are cut off before
+            ' storing. Example: display indexes 0 and 2 give "|0|2|", and "0|2" is stored.
             Dim DisplayIndexes As String = "|"
             ' With no columns, nothing is written and the stored layout is left as it was.
             If dgvVelroroDGV.Columns.Count = 0 Then
@@ -981,9 +982,7 @@ Partial Public Class ucDGV
             ' readers below rely on that.
             DisplayColumns = Mid(Columns, 1, Columns.Length - 1)
             DisplayColumnsWidths = Mid(Widths, 1, Widths.Length - 1)
-            ' GetColumnDisplayIndexFromRegistry treats a stored value of 0 or less as "no saved
-            ' index" (-1). A 0 is stored as 1 so it still reads back as a real position.
-            DisplayIndexes = Replace(DisplayIndexes, "|0|", "|1|")
+            ' GetColumnDisplayIndexFromRegistry reads a stored 0 back as a real position.
             DisplayColumnsDisplayIndexes = Mid(DisplayIndexes, 2, DisplayIndexes.Length - 2)
 
         Catch ex As System.Exception
@@ -1019,7 +1018,7 @@ Partial Public Class ucDGV
                 Dim ColDisplayIndexes() As String = DisplayColumnsDisplayIndexes.Split("|")
                 For i As Integer = 0 To ColNames.Count - 1
                     If LCase(Trim(ColNames(i))) = LCase(Trim(aColumnName)) Then
-                        GetColumnDisplayIndexFromRegistry = If(ColDisplayIndexes(i) > 0, ColDisplayIndexes(i), -1)
+                        GetColumnDisplayIndexFromRegistry = If(ColDisplayIndexes(i) >= 0, ColDisplayIndexes(i), -1)
                         Exit For
                     End If
                 Next
@@ -1046,7 +1045,7 @@ Partial Public Class ucDGV
         Try
             ' Looks for the row whose first cell, read as an integer, equals ID. It returns -1 if
             ' none matches or if a non-numeric first cell ends the search.
-            For Each row As DataGridViewRow In dgvVelroroDGV.Rows
+            For Each row As DataGridViewRow In dgv.Rows
                 If CInt(row.Cells(0).Value) = ID Then
                     Return row.Index
                 End If
@@ -1216,7 +1215,7 @@ Partial Public Class ucDGV
                         If Trim(strPc) = "" Then
                             frmSC.cklbColumns.SetItemChecked(index, True)
                         Else
-                            If PermanentVisibleColumns.Contains(col.Name) Then
+                            If PermanentVisibleColumns.Contains("|" & col.Name & "|") Then
                                 frmSC.cklbColumns.SetItemChecked(index, True)
                             Else
                                 frmSC.cklbColumns.SetItemChecked(index, False)
@@ -1283,15 +1282,22 @@ Partial Public Class ucDGV
     End Sub
 
     Private Sub btnToExcel_Click(ByVal sender As Object, ByVal e As EventArgs)
-        If dgvVelroroDGV.RowCount < 1 Then Exit Sub
-        If Not Directory.Exists(strExportPath) Then Directory.CreateDirectory(strExportPath)
-        Me.Cursor = Cursors.WaitCursor
-        Dim EclD As New ExcelDGV(dgvVelroroDGV, ReportTitle, ReportSubtitle, ReportSubtitle1)
-        ' Always writes to the same file under the fixed export folder; data_types is passed as
-        ' the host set it.
-        EclD.ToExcel("xls", ExcelFile, data_types)
-        Me.Cursor = Cursors.Default
-        Me.Cursor = Cursors.Default
+        Try
+            If dgvVelroroDGV.RowCount < 1 Then Exit Sub
+            If Not Directory.Exists(strExportPath) Then Directory.CreateDirectory(strExportPath)
+            Me.Cursor = Cursors.WaitCursor
+            Dim EclD As New ExcelDGV(dgvVelroroDGV, ReportTitle, ReportSubtitle, ReportSubtitle1)
+            ' Always writes to the same file under the fixed export folder; data_types is passed as
+            ' the host set it.
+            EclD.ToExcel("xls", ExcelFile, data_types)
+            Me.Cursor = Cursors.Default
+            Me.Cursor = Cursors.Default
+        Catch ex As System.Exception
+            Me.Cursor = Cursors.Default
+            Exception.ExceptionMessage(ex.Message, "ucDGV.btnToExcel_Click")
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
     Private Sub btnToCSV_Click(ByVal sender As Object, ByVal e As EventArgs)
         Try
