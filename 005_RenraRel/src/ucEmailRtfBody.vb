@@ -169,7 +169,7 @@ Public Class ucEmailRtfBody
     ''' is "" for Nothing.
     ''' </summary>
     Private Function GetFormatedValue(ByVal aDGVTableColumnName As String, ByVal aDGVTableCellValue As Object) As String
-        GetFormatedValue = CStr(aDGVTableCellValue)
+        GetFormatedValue = If(IsDBNull(aDGVTableCellValue), "", CStr(aDGVTableCellValue))
 
         Try
             GetFormatedValue = mdgvTableColumns.GetFormatedValue(aDGVTableColumnName, aDGVTableCellValue, False)
@@ -377,8 +377,8 @@ Public Class ucEmailRtfBody
 
                 If sCollapseSamePositionsInEmail <> "0" Then
                     Using cmdCommand As New MySqlCommand("call prc_consign_grouped_email_sold_cons_goods()", MySqlConnection.Connection)
+                        cmdCommand.CommandTimeout() = ConnInfo.GetMySQLDataTimeout()
                         Using data_reader As MySqlDataReader = cmdCommand.ExecuteReader()
-                            cmdCommand.CommandTimeout() = ConnInfo.GetMySQLDataTimeout()
                             Dim col As New List(Of String)
                             For i As Integer = 0 To data_reader.FieldCount - 1
                                 col.Add(data_reader.GetName(i))
@@ -419,6 +419,7 @@ Public Class ucEmailRtfBody
 
         Try
             With rtbEmailBody
+                TotalSum = Nothing
                 For Each col As DataGridViewColumn In dgv.Columns
                     If InStr(";" & LCase(Trim(dgvTableColumnsNames)) & ";", ";" & LCase(Trim(col.Name)) & ";") > 0 Then
                         de = GetDGVTableColumnTotal(col.Name)
