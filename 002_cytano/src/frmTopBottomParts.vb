@@ -36,7 +36,7 @@ Public Class frmTopBottomParts
                 positionSplitterHorizontal = SplitContainerHorizontal.Panel1MinSize
             End If
             ' An out-of-range result keeps the current splitter.
-            If positionSplitterHorizontal >= SplitContainerHorizontal.Panel1MinSize And positionSplitterHorizontal <= SplitContainerHorizontal.Height - SplitContainerHorizontal.Panel2MinSize Then
+            If positionSplitterHorizontal >= SplitContainerHorizontal.Panel1MinSize And positionSplitterHorizontal <= SplitContainerHorizontal.Height - SplitContainerHorizontal.Panel2MinSize - SplitContainerHorizontal.SplitterWidth Then
                 SplitContainerHorizontal.SplitterDistance = positionSplitterHorizontal
             End If
         Catch ex As System.Exception

@@ -42,7 +42,7 @@ Public Class frmThreeHorizPartsBase
 
                 ' A distance outside the allowed range is not applied, and the current split is
                 ' kept.
-                If iNewDistance >= .Panel1MinSize And iNewDistance <= (.Height - .Panel2MinSize) Then
+                If iNewDistance >= .Panel1MinSize And iNewDistance <= (.Height - .Panel2MinSize - .SplitterWidth) Then
                     .SplitterDistance = iNewDistance
                 End If
             End With

@@ -39,7 +39,7 @@ Public Class frmThreePartsAsTBase
 
                 ' Panel1 is the fixed panel, so the fitted height holds while Panel2 takes the
                 ' rest of the resize.
-                If iNewDistance >= .Panel1MinSize And iNewDistance <= (.Height - .Panel2MinSize) Then
+                If iNewDistance >= .Panel1MinSize And iNewDistance <= (.Height - .Panel2MinSize - .SplitterWidth) Then
                     .SplitterDistance = iNewDistance
                 End If
             End With
