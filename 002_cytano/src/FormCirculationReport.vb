@@ -110,10 +110,10 @@ Public Class FormCirculationReport
 
     Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged
         If TextBox1.Tag = "n" Then Exit Sub
-        ' Quotes are doubled so an apostrophe cannot break the filter expression. Filtering
+        ' The text is escaped so a quote or a bracket cannot break the filter expression. Filtering
         ' rebinds the items and loses their checks, so the checks are restored from selectedItems,
         ' which keeps the chosen codes across filters.
-        view.RowFilter = $"Name Like '{TextBox1.Text.Replace("'", "''")}*'"
+        view.RowFilter = $"Name Like '{FormTransactionLogSheet.EscapeLikeValue(TextBox1.Text)}*'"
         For i As Int32 = 0 To BillListBox.Items.Count - 1
             Dim rv As DataRowView = BillListBox.Items(i)
             Dim dr As DataRow = rv.Row
@@ -218,7 +218,7 @@ Public Class FormCirculationReport
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim Fm As New frmFormParameters(If(DataGridView1.RowCount > 0, DataGridView1.Columns, Nothing), Nothing, Nothing, {True, True, True, False, True})
-        Fm.ShowDialog(New FormCirculationReport With {.Location = Location})
+        Fm.ShowDialog(Me)
     End Sub
 
     Private Sub ToReg()

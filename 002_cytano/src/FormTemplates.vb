@@ -606,8 +606,7 @@ Public Class FormTemplates
     End Sub
     Private Sub SettingsButton_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim frm As New frmFormParameters(Nothing, Nothing, Nothing, New Boolean(5) {False, False, False, False, True, False})
-        ' Creating this owner runs this class's field initialisers, including a new Connection.
-        frm.ShowDialog(New FormTemplates)
+        frm.ShowDialog(Me)
     End Sub
     Private Sub GenerateGarrizo_continuation(sender As Object, e As RunWorkerCompletedEventArgs)
         Try

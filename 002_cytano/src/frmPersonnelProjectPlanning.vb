@@ -748,7 +748,7 @@ tbProj.Text
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         ' Grid columns are passed only when rows exist; otherwise Nothing is passed.
         Dim frmF As New frmFormParameters(If(DataGridView1.RowCount > 0, DataGridView1.Columns, Nothing), {0}, Nothing, {True, True, True, False, True})
-        frmF.ShowDialog(New FrmPersonnelProjectPlanning() With {.Location = Location})
+        frmF.ShowDialog(Me)
     End Sub
 
 
