@@ -250,6 +250,7 @@ Public Class frmProdOperOrdersPositionsOperation
 					End If
 				End With
 			ElseIf TypeOf sender Is ComboBox Then
+				If g IsNot Nothing Then g.Dispose()
 				g = Graphics.FromHwnd(Me.Handle)
 				tt.SetToolTip(sender, String.Empty)
 				tt.Hide(sender)
