@@ -235,8 +235,8 @@ Public Class PersonnelTests
     Public Sub PayrollSettingsShowTheTablesAndSaveConfirmedRates()
         Execute("DELETE FROM kategoriju_ikainiai WHERE Kategorija = 'K12-C'")
         Execute("INSERT INTO kategoriju_ikainiai VALUES ('K12-C', 9, 10, 11, 12, 13, 1, 2)")
-        Execute("DELETE FROM papildomi_ikainiai WHERE ID = 12002")
-        Execute("INSERT INTO papildomi_ikainiai (ID, KompensacUzKilnDarba, KompensacijaUzKeliones, pavadinimas) VALUES (12002, 1.5, 0.2, 'Komandiruotė')")
+        Execute("DELETE FROM papildomi_ikainiai WHERE ID IN (12002, 12003)")
+        Execute("INSERT INTO papildomi_ikainiai (ID, KompensacUzKilnDarba, KompensacijaUzKeliones, pavadinimas) VALUES (12002, 1.5, 0.2, 'Komandiruotė'), (12003, 1.1, 0.1, 'Kelionė')")
         Dim form = Open(Of frmDUNustatymai)("tsmiDUnu")
         Dim settings = Find(Of ComboBox)(form, "cbNustatymai")
         Dim grid = Find(Of DataGridView)(form, "DataGridView1")
@@ -263,12 +263,14 @@ Public Class PersonnelTests
 
         show("Papildomi įkainiai")
         row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "12002").Index
-        Raise(grid, "OnCellClick", New DataGridViewCellEventArgs(1, row))
+        ' Another row and the empty new row are clicked; 12002 is then reached by the keyboard.
+        Raise(grid, "OnCellClick", New DataGridViewCellEventArgs(1, grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "12003").Index))
+        Raise(grid, "OnCellClick", New DataGridViewCellEventArgs(1, grid.NewRowIndex))
         grid.CurrentCell = grid.Rows(row).Cells(1)
         grid.BeginEdit(True)
         grid.EditingControl.Text = "1,8"
         grid.EndEdit()
-        Assert.AreEqual(1.8D, Query("SELECT KompensacUzKilnDarba FROM papildomi_ikainiai WHERE ID = 12002").Rows(0)(0))
+        Assert.AreEqual({1.8D, 1.1D}, Query("SELECT KompensacUzKilnDarba FROM papildomi_ikainiai WHERE ID IN (12002, 12003) ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray())
         Assert.That(Dialogs, Has.Some.Contains("mokėjimų įkainiai12002"))
     End Sub
 

@@ -84,6 +84,7 @@ Public Class ProjectsTests
         Assert.AreEqual(570D, Num(Row(grid, "Stogas").Cells("men_kaina").Value))
         Assert.AreEqual(250D, Num(Row(grid, "Fasadas").Cells("men_kaina").Value), "not accepted: the done 50 × 5")
         Assert.AreEqual(600D, Num(Row(grid, "Stogdengio darbas").Cells("darbas").Value), "labour without markup")
+        Assert.AreEqual({1300D, 1300D, 1300D}, {"Stogo dengimas", "Stogo darbai", "Stogas"}.Select(Function(n) Num(Row(grid, n).Cells("savikaina").Value)).ToArray(), "cost price 13 × 100, summed up to the section and the estimate")
         CollectionAssert.IsEmpty(Dialogs)
         f.Close()
     End Sub
@@ -229,7 +230,7 @@ Public Class ProjectsTests
     End Sub
     <Test>
     Public Sub AccumulationReportShowsProjectCostsAndTheirMonths()
-        Dim grid As String() = Nothing, months As String() = Nothing, settings As Boolean
+        Dim grid As String() = Nothing, months As String() = Nothing, settings As Boolean, emptied As Integer = -1
         Dim failed = RunModal(Of FormAccumulationReport)("tsmiSankaupine",
             Sub(m)
                 Find(Of ComboBox)(m, "cbProjects").SelectedValue = 9001
@@ -242,6 +243,10 @@ Public Class ProjectsTests
                 Dim popup = Application.OpenForms.OfType(Of ValsaTix.frmDgv).Last()
                 months = Descendants(popup).OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(0).Value} {r.Cells(1).Value:0.##} {r.Cells(4).Value:0.##}").ToArray()
                 popup.Close()
+                Find(Of ComboBox)(m, "cbCustomers").SelectedValue = 11002
+                Find(Of Button)(m, "btnPreview").PerformClick()
+                emptied = dgv.RowCount
+                Find(Of Button)(m, "btnMoreInfo").PerformClick()
                 Find(Of Button)(m, "btnSettings").PerformClick()
             End Sub,
             Function(d)
@@ -253,6 +258,7 @@ Public Class ProjectsTests
         Assert.IsNull(failed)
         Assert.AreEqual({"Statyba|Mokyklos renovacija|3520|1080|330|2710|180|2980"}, grid, "planned, done, accepted")
         Assert.AreEqual({"Vasaris(2024-02) 0 0", "Kovas(2024-03) 480 330"}, months)
+        Assert.AreEqual(0, emptied, "another customer's projects: none")
         Assert.IsTrue(settings)
         CollectionAssert.IsEmpty(Dialogs)
     End Sub
