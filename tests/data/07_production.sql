@@ -1,4 +1,4 @@
--- Production (issue 7): a job group with two work centres, the operation workflow (OVES) with three
+-- Production: a job group with two work centres, the operation workflow (OVES) with three
 -- operations and two machines, one customer order of two products with work recorded on it, a
 -- supplier receipt of those products for the order, their bill of materials, and password 8 that
 -- guards saving the capacities. Dates are relative to today, as the forms' default periods are.

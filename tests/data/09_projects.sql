@@ -1,4 +1,4 @@
--- Projects (issue 9): a customer, two workers, the project "Mokyklos renovacija" (order 9001) with
+-- Projects: a customer, two workers, the project "Mokyklos renovacija" (order 9001) with
 -- two estimates (orders 9011, 9012) with works 9001 and 9002 (done in March) and 9003 (not done), their components (labour, material, machine),
 -- the plan and the acceptance of March 2024, the days worked, worker categories and machines.
 INSERT INTO refadr (adrid, adrorg) VALUES (9001, 'UAB Statyba');

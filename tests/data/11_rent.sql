@@ -1,4 +1,4 @@
--- Rent and bookkeeping (issue 11), ids 11000-11999. Rent in March 2019: customer 11001 (with a
+-- Rent and bookkeeping, ids 11000-11999. Rent in March 2019: customer 11001 (with a
 -- rent contract) holds 10 scaffolds from February, gets 20 m2 of formwork on 03-11 and returns 4
 -- scaffolds on 03-21; customer 11002 (no contract) gets 5 scaffolds on 03-01.
 INSERT INTO refadr (adrid, adrorg, adrimk) VALUES (11001, 'UAB Statybų nuoma', '311000001'), (11002, 'UAB Be sutarties', '311000002');
