@@ -656,6 +656,7 @@ Public Class frmIntrastatDispatches
                     End If
                 End With
             ElseIf TypeOf sender Is ComboBox Then
+                If g IsNot Nothing Then g.Dispose()
                 g = Graphics.FromHwnd(Me.Handle)
                 tt.SetToolTip(sender, String.Empty)
                 tt.Hide(sender)
@@ -671,11 +672,6 @@ Public Class frmIntrastatDispatches
             End If
         Catch ex As Exception
             Core.Exception.ExceptionMessage(ex.Message, "frmIntrastatDispatches." & sender.Name & "_MouseEnter")
-        Finally
-            If g IsNot Nothing Then
-                g.Dispose()
-                g = Nothing
-            End If
         End Try
     End Sub
 

@@ -489,8 +489,6 @@ Public Class frmSupplierDeliveryReport
                         End If
                     End If
                 End With
-                g.Dispose()
-                g = Nothing
             End If
 
         Catch ex As Exception

@@ -1290,8 +1290,6 @@ Partial Public Class ucDGV
             ' Always writes to the same file under the fixed export folder; data_types is passed as
             ' the host set it.
             EclD.ToExcel("xls", ExcelFile, data_types)
-            Me.Cursor = Cursors.Default
-            Me.Cursor = Cursors.Default
         Catch ex As System.Exception
             Me.Cursor = Cursors.Default
             Exception.ExceptionMessage(ex.Message, "ucDGV.btnToExcel_Click")
