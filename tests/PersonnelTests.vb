@@ -279,7 +279,7 @@ Public Class PersonnelTests
     <Test>
     Public Sub WorkerCategoriesSaveAnEditedRateAndANewCategory()
         Execute("DELETE FROM atl_norm_gal WHERE nid IN (SELECT id FROM atl_norm WHERE p_pav IN ('Montuotojas K12', 'Dažytojas K12'))")
-        Execute("DELETE FROM atl_norm WHERE p_pav IN ('Montuotojas K12', 'Dažytojas K12')")
+        Execute("DELETE FROM atl_norm WHERE p_pav IN ('Montuotojas K12', 'Dažytojas K12', 'Kitas K12')")
         Execute("INSERT INTO atl_norm (id, p_pav, tip) VALUES (12002, 'Montuotojas K12', 'K')")
         ' Two rates saved in the same second: the later one counts.
         Execute("INSERT INTO atl_norm_gal (nid, data_nuo, ga_no) VALUES (12002, '2024-01-01 10:00:00', 9), (12002, '2024-01-01 10:00:00', 9.5)")
@@ -299,6 +299,8 @@ Public Class PersonnelTests
         type(grid.Rows(added).Cells("pav"), "Dažytojas K12")
         type(grid.Rows(added).Cells("amount"), "8,5")
         grid.CurrentCell = grid.Rows(0).Cells("pav")
+        ' Another client adds a category meanwhile, so the id the window expected is taken.
+        Execute("INSERT INTO atl_norm (p_pav, tip) VALUES ('Kitas K12', 'K')")
         Find(Of Button)(form, "btnSave").PerformClick()
         Assert.AreEqual(10.25D, Query("SELECT ga_no FROM atl_norm_gal WHERE nid = 12002 ORDER BY id DESC LIMIT 1").Rows(0)(0))
         Dim saved = Query("SELECT n.id, g.nid, g.ga_no FROM atl_norm n LEFT JOIN atl_norm_gal g ON g.nid = n.id WHERE n.p_pav = 'Dažytojas K12' AND n.tip = 'K'")
@@ -371,7 +373,9 @@ Public Class PersonnelTests
         Dim form = Open(Of FormPrognosis)("tsmiPrognosis")
         Dim grid = Find(Of DataGridView)(form, "DataGridView1")
         CollectionAssert.IsSubsetOf({"2020-01|2||7|", "2020-02|1||5|"}, Rows(grid, "data", "užsakymų kiekis", "užsakymų prognozė", "gaminių kiekis", "gaminių prognozė"))
+        Dim started = Now
         RunProgram(Find(Of Button)(form, "btnPrognosis"))
+        Dim took = Now - started
         grid = Find(Of DataGridView)(form, "DataGridView1")
         Dim months = Enumerable.Range(1, 6).Select(Function(n) Date.Today.AddMonths(n).ToString("yyyy-MM")).ToList()
         Dim future = Rows(grid, "data", "užsakymų kiekis").Where(Function(r) r.EndsWith("|0") AndAlso String.Compare(r, Date.Today.ToString("yyyy-MM")) > 0).Select(Function(r) r.Substring(0, 7)).ToList()
@@ -379,6 +383,10 @@ Public Class PersonnelTests
         Assert.AreEqual("Prognozė baigta.", Find(Of Label)(form, "lblMessage").Text)
         StringAssert.Contains(months.Last(), Graph(form, "btnGraph", "uzsakymu_prognozes.html"))
         CollectionAssert.IsEmpty(Dialogs)
+        ' Closed while the forecast runs, the window is left alone when the program ends.
+        Find(Of Button)(form, "btnPrognosis").PerformClick()
+        form.Close()
+        Pump(CInt(took.TotalMilliseconds * 2))
     End Sub
 
     <Test>
@@ -388,7 +396,9 @@ Public Class PersonnelTests
         Dim form = Open(Of FormEfficiency)("tsmiEfficiency")
         Dim grid = Find(Of DataGridView)(form, "DataGridView1")
         CollectionAssert.IsEmpty(Rows(grid, "Darbuotojas"))
+        Dim started = Now
         RunProgram(Find(Of Button)(form, "btnRunPython"))
+        Dim took = Now - started
         Dim columns = {"Darbuotojas", "Data", "Operacija", "Gaminys", "Pagamintas kiekis", "Sugadintas kiekis", "Išdirbta laiko(valandomis)", "Efektyvumas"}
         CollectionAssert.AreEquivalent({"Antanas K|2024-03|Suvirinimas|Valties korpusas|12|1|6,00|1,05", "Birutė L|2024-03|Suvirinimas|Valties korpusas|6|2|4,00|0,64"},
                                        Rows(grid, columns).Where(Function(r) r.Contains("Valties")))
@@ -400,5 +410,9 @@ Public Class PersonnelTests
         StringAssert.Contains("Antanas Kairys", Graph(form, "btnWorkerGraph", "efektyvumas_pagal_darbuotoja.html"))
         StringAssert.Contains("Suvirinimas", Graph(form, "btnOperationGraph", "efektyvumas_pagal_operacija.html"))
         CollectionAssert.IsEmpty(Dialogs)
+        ' Closed while the assessment runs, the window is left alone when the program ends.
+        Find(Of Button)(form, "btnRunPython").PerformClick()
+        form.Close()
+        Pump(CInt(took.TotalMilliseconds * 2))
     End Sub
 End Class

@@ -396,6 +396,14 @@ Public Class ProjectsTests
         CollectionAssert.IsEmpty(Dialogs)
         Find(Of DateTimePicker)(f, "DateTimePicker2").Value = #3/2/2024#
         Assert.AreEqual(0, grid.RowCount, "a period with no work")
+        Execute("INSERT INTO turuz_diena_darb (id, td_id, darid, d_val, n_val) VALUES (9005, 9002, 9099, '04:00', '00:00')")
+        Try
+            Find(Of CheckBox)(f, "CheckBox1").Checked = False
+            Find(Of DateTimePicker)(f, "DateTimePicker2").Value = #3/31/2024#
+            CollectionAssert.Contains(rows(), "|2024-03-06||4|0|||", "a worker missing from the list earns 0")
+        Finally
+            Execute("DELETE FROM turuz_diena_darb WHERE id = 9005")
+        End Try
         f.Close()
     End Sub
     <Test>

@@ -278,10 +278,19 @@ Public Class RentTests
             Dim fromBox = Find(Of ComboBox)(f, "FromBox"), toBox = Find(Of ComboBox)(f, "ToBox")
             fromBox.SelectedIndex = fromBox.FindStringExact("2019-03")
             toBox.SelectedIndex = toBox.FindStringExact("2019-03")
+            Find(Of TextBox)(f, "TextBox1").Text = "1102"
+            Dim fill = Environment.GetCommandLineArgs()(6) & "_FormCirculationReport_FillFormAfterChangingSettings"
+            JalbeRa.Core.VelroroRegistry.SetVelroroParameter(fill, "1")
+            Try
+                Find(Of Button)(f, "btnMarkAll").PerformClick()
+            Finally
+                JalbeRa.Core.VelroroRegistry.SetVelroroParameter(fill, "0")
+            End Try
+            Dim grid = Find(Of DataGridView)(f, "DataGridView1")
+            CollectionAssert.AreEqual({"11020", ""}, Column(grid, "Code"), "filled with the accounts just marked")
             Find(Of TextBox)(f, "TextBox1").Text = "110"
             Find(Of Button)(f, "btnMarkAll").PerformClick()
             Find(Of Button)(f, "btnPreview").PerformClick()
-            Dim grid = Find(Of DataGridView)(f, "DataGridView1")
             CollectionAssert.AreEqual({"11010", "11020", "11030", ""}, Column(grid, "Code"))
             CollectionAssert.AreEqual({"50,00", "290,00", "120,00", "220,00"},
                 {Cell(grid, 1, "Opening debit"), Cell(grid, 1, "Debit turnover"), Cell(grid, 1, "Credit turnover"), Cell(grid, 1, "Closing debit")})

@@ -39,7 +39,7 @@ Public Class WarehouseTests
         VelroroRegistry.SetVelroroParameter("frmIntrastatDispatches.cklbCatalogTypes", "")
         VelroroRegistry.SetVelroroParameter("frmIntrastatDispatches.ucTreeView", "")
         Execute("DELETE FROM acc_tbl_parameters WHERE code LIKE '%IntrastatXML%' OR code IN ('OurVATPayerCode', 'IntrastatSenderName')")
-        Execute("INSERT INTO acc_tbl_parameters (code, darid, computer, par_value) VALUES ('IntrastatSenderName', '', '', 'UAB Testas'), " &
+        Execute("INSERT INTO acc_tbl_parameters (code, darid, computer, par_value) VALUES ('IntrastatSenderName', '', '', 'UAB Testas & Ko'), " &
                 "('OurIntrastatXMLAddress', '', '', 'Vilniaus g. 1'), ('OurIntrastatXMLPhone', '', '', '+37052000000'), " &
                 "('ContactIntrastatXMLNameSurname', '', '', 'Jonas Jonaitis'), ('ContactIntrastatXMLPhone', '', '', '+37060000000')")
         Dim f = OpenFromMenu(Of frmIntrastatDispatches)("tsmiIntrastatDispatches")
@@ -71,10 +71,11 @@ Public Class WarehouseTests
                       Return True
                   End Function
         Find(Of RenraRel.ucMenuButton)(f, "btnMenuExport").Menu.Items(2).PerformClick()
-        Assert.AreEqual("UAB Testas;LT100000001;2024-03", shown, "header from the parameters and the company")
+        Assert.AreEqual("UAB Testas & Ko;LT100000001;2024-03", shown, "header from the parameters and the company")
         Assert.That(Dialogs(0), Does.Contain("Neįvestas voko ID!"))
         Assert.IsTrue(refusedWithoutFile, "no file while a required field is empty")
         Dim xml = XDocument.Load(file)
+        Assert.AreEqual("UAB Testas & Ko", xml.Descendants("partyName").First().Value)
         Assert.AreEqual("D", xml.Descendants("flowCode").Single().Value)
         Assert.AreEqual("206", xml.Descendants("totalInvoicedAmount").Single().Value, "105 + 81 + 20")
         CollectionAssert.AreEqual({"DE", "DE", "LV"}, xml.Descendants("MSConsDestCode").Select(Function(x) x.Value))
@@ -241,6 +242,9 @@ Public Class WarehouseTests
         IO.File.Delete(IO.Path.Combine(documents, "PrekiuVietos.xls"))
         IO.File.Delete(layoutFile)
         Dim f = OpenFromMenu(Of FrmProductLocation)("tsmiPrekiuVietos")
+        ' Double-clicked before a list is loaded, the window builds no layout.
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
+        Assert.IsFalse(Find(Of DataGridView)(f, "DataGridView3").Visible)
         Dim warehouse = Find(Of ComboBox)(f, "cbSandelys")
         warehouse.SelectedIndex = warehouse.FindStringExact("T6 sandėlis")
         Find(Of Button)(f, "btnPreview").PerformClick()

@@ -243,7 +243,7 @@ Public Class FormCirculationReport
     End Function
 
     Private Sub Settings_Changed(sender As Object, e As EventArgs) Handles ToPicker.LostFocus,
-        FromPicker.LostFocus, btnMarkAll.Click, BillListBox.LostFocus, btnClearAll.Click
+        FromPicker.LostFocus, BillListBox.LostFocus
         If JalbeRa.Core.VelroroRegistry.GetVelroroParameter($"{arguments(6)}_{Me.Name}_FillFormAfterChangingSettings", "0") = "1" Then GetDgvData()
     End Sub
 
@@ -255,6 +255,7 @@ Public Class FormCirculationReport
             Dim s As String = dr.Item(BillListBox.ValueMember).ToString
             If selectedItems.Contains(s) Then selectedItems.Remove(s)
         Next
+        Settings_Changed(sender, e)
     End Sub
 
     Private Sub btnMarkAll_Click(sender As Object, e As EventArgs) Handles btnMarkAll.Click
@@ -265,6 +266,7 @@ Public Class FormCirculationReport
             Dim s As String = dr.Item(BillListBox.ValueMember).ToString
             If Not selectedItems.Contains(s) Then selectedItems.Add(s)
         Next
+        Settings_Changed(sender, e)
     End Sub
 
     Private Sub BtnPreview_Click(sender As Object, e As EventArgs) Handles btnPreview.Click

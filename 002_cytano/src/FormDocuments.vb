@@ -260,11 +260,10 @@ Public Class FormDocuments
         Dim eilNr As Integer = 1
         ' prc_create_new_document returns the order number shown in the id column.
         eilNr = FormMechGraph.IsnullInt(mySqlCommand.ExecuteScalar)
-        prcSQLstring = "select max(uzid) from uz"
+        prcSQLstring = "select last_insert_id()"
         mySqlCommand.CommandText = prcSQLstring
         Dim uzid As Integer = 0
-        ' This takes the highest uzid in uz as the row the procedure just created. That holds only
-        ' while no other insert into uz lands in between.
+        ' This takes the uzid that the procedure's insert into uz was given on this connection.
         uzid = FormMechGraph.IsnullInt(mySqlCommand.ExecuteScalar)
         mySqlCommand.Dispose()
         If conn.State = ConnectionState.Open Then conn.Close()

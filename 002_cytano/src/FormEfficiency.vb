@@ -183,8 +183,10 @@ Public Class FormEfficiency
         AddHandler proc.Exited,
                     Sub(s, f)
                         ' Exited is raised off the UI thread, so the reload and control updates
-                        ' are marshalled back with Invoke. LoadData rebinds the grid to the full
-                        ' table, so any active filter stops showing until Filter runs again.
+                        ' are marshalled back with Invoke, unless the form was closed meanwhile.
+                        ' LoadData rebinds the grid to the full table, so any active filter stops
+                        ' showing until Filter runs again.
+                        If Me.IsDisposed Then Exit Sub
                         Me.Invoke(Sub() 'switches to UI thread 
                                       LoadData()
                                       btnRunPython.Enabled = True
@@ -196,7 +198,9 @@ Public Class FormEfficiency
                     End Sub
 
         proc.Start()
-
+        ' The output is read and dropped, so a full pipe cannot stop the program.
+        proc.BeginOutputReadLine()
+        proc.BeginErrorReadLine()
 
     End Sub
 

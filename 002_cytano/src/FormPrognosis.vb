@@ -122,7 +122,8 @@ Public Class FormPrognosis
         ' Subscribe to when the process exits
         AddHandler proc.Exited,
                 Sub(s As Object, eArgs As EventArgs)
-                    ' Reload the data on the UI thread.
+                    ' Reload the data on the UI thread, unless the form was closed meanwhile.
+                    If Me.IsDisposed Then Exit Sub
                     Me.Invoke(DirectCast(Sub()
                                              ' Exited runs off the UI thread, hence the Invoke.
                                              ' LoadData rebinds the grid to the full table, which
@@ -135,6 +136,9 @@ Public Class FormPrognosis
                 End Sub
 
         proc.Start()
+        ' The output is read and dropped, so a full pipe cannot stop the script.
+        proc.BeginOutputReadLine()
+        proc.BeginErrorReadLine()
 
     End Sub
 

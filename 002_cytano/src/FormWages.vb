@@ -302,9 +302,9 @@ Public Class FormWages
                 ' each list comma separated.
                 Dim str_potencialus As String = reader("darid//uzdarbis/laikas").ToString
                 Dim toliau_formatas As Boolean = False
-                ' Substring throws when the string has no "//", and the name lookup throws for an
-                ' id missing from dict_darid_index; either case sends parsing to the single-slash
-                ' layout.
+                ' Substring throws when the string has no "//", which sends parsing to the
+                ' single-slash layout. An id missing from dict_darid_index is not listed among the
+                ' workers to filter by.
                 Try
 
                     Dim str = (str_potencialus.Substring(0, str_potencialus.IndexOf("//"))).Split(",")
@@ -313,7 +313,7 @@ Public Class FormWages
                         Integer.TryParse(itm, darid_)
                         projektai.darid.Item(idx).Add(darid_)
                         'darbuotojai_dict
-                        If Not darbuotojai_dict.ContainsKey(darid_) Then
+                        If Not darbuotojai_dict.ContainsKey(darid_) AndAlso dict_darid_index.ContainsKey(darid_) Then
                             darbuotojai_dict.Add(darid_, darbuotojai.pavadinimas.Item(dict_darid_index(darid_)))
                         End If
                         ' One date per id, so diena(idx)(x) lines up with darid(idx)(x).
@@ -332,7 +332,7 @@ Public Class FormWages
                         Integer.TryParse(itm, darid_)
                         projektai.darid.Item(idx).Add(darid_)
                         'darbuotojai_dict
-                        If Not darbuotojai_dict.ContainsKey(darid_) Then
+                        If Not darbuotojai_dict.ContainsKey(darid_) AndAlso dict_darid_index.ContainsKey(darid_) Then
                             darbuotojai_dict.Add(darid_, darbuotojai.pavadinimas.Item(dict_darid_index(darid_)))
                         End If
                         projektai.diena(projektai.projektas.Count - 1).Add(CType(reader("diena"), Date))

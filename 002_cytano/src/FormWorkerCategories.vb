@@ -42,7 +42,7 @@ Public Class FormWorkerCategories
         Dim sql As String = "SELECT o.*, a.p_pav
                                 FROM atl_norm_gal o
                                 INNER JOIN ( 
-                                SELECT nid, MAX(data_nuo) AS d, ga_no
+                                SELECT nid, MAX(data_nuo) AS d
                                 FROM atl_norm_gal ag
                                 WHERE darid IS null
                                 GROUP BY nid
@@ -115,15 +115,15 @@ Public Class FormWorkerCategories
                 accumData.Value.amount = euroAmount
                 accumData.Value.modified = False
                 newRows.Remove(accumData.Key)
-                Dim s As String = "insert into atl_norm_gal (nid,data_nuo,ga_no) VALUES (@nid,now(),@amount)"
+                ' The category goes in first, so its rate takes the id the database gave it.
+                Dim s As String = "insert into atl_norm (p_pav,tip) VALUES (@name,'K')"
 
                 Dim cmd As MySqlCommand = New MySqlCommand(s, Me.conn)
-                cmd.Parameters.AddWithValue("@nid", accumData.Key)
-                cmd.Parameters.AddWithValue("@amount", euroAmount.ToString.Replace(",", "."))
+                cmd.Parameters.AddWithValue("@name", accumData.Value.name)
                 cmd.ExecuteNonQuery()
                 cmd.Parameters.Clear()
-                cmd.CommandText = "insert into atl_norm (p_pav,tip) VALUES (@name,'K')"
-                cmd.Parameters.AddWithValue("@name", accumData.Value.name)
+                cmd.CommandText = "insert into atl_norm_gal (nid,data_nuo,ga_no) VALUES (LAST_INSERT_ID(),now(),@amount)"
+                cmd.Parameters.AddWithValue("@amount", euroAmount.ToString.Replace(",", "."))
                 cmd.ExecuteNonQuery()
                 cmd.Dispose()
             End If

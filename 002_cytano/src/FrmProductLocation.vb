@@ -143,6 +143,7 @@ Public Class FrmProductLocation
         End If
         ' The connection comes from cnMain and is opened only for this query.
         conn.Open()
+        Try
         Dim cmd As New MySqlCommand(groupbyText, conn)
         ' Parameters are added only when their fragment is in the SQL. The warehouse uses
         ' SelectedValue, not the displayed text.
@@ -177,7 +178,9 @@ Public Class FrmProductLocation
         ' This must run after binding, because it writes into the rows of the bound view.
         Call CalculateVieta(1)
         DataGridView1.DefaultCellStyle.BackColor = Color.White
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
 
         If DataGridView1.RowCount > 0 Then
             btnSandelys.Text = "Išdėstymas"
@@ -314,7 +317,8 @@ Public Class FrmProductLocation
 
     End Sub
     Private Sub FrmProductLocation_DoubleClick(sender As Object, e As EventArgs) Handles Me.DoubleClick
-        Call DataGridView3Show()
+        ' The layout is built from the list, so, as with btnSandelys, only when it has rows.
+        If DataGridView1.RowCount > 0 Then Call DataGridView3Show()
     End Sub
 
 

@@ -75,6 +75,7 @@ Public Class frmDUTabelis
         Dim valandos As Decimal
         Dim despensa As Decimal
         Dim dtComm As New MySqlCommand(Sql, conn)
+        Try
         ' All four parameters are added whether or not the chosen filters use them.
         dtComm.Parameters.AddWithValue("@nuo", dtStart.Value.ToShortDateString)
         dtComm.Parameters.AddWithValue("@iki", dtEnd.Value.ToShortDateString)
@@ -129,7 +130,9 @@ Public Class frmDUTabelis
             DataGridView1.Columns(13).Width = 50
         End If
 
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
         ' The grid is resized to the form height minus 200 on every refresh.
         DataGridView1.Height = Size.Height - 200
         Dim bazin As Decimal
@@ -139,6 +142,7 @@ Public Class frmDUTabelis
         Dim ekstraTarifas As String
         If cbProjektas.Text.ToString <> "" Then
             conn.Open()
+            Try
             Sql = "select u.kategorija,k.bazinis,k.normatyvinis,k.ekstra from uz_proj u INNER JOIN kategoriju_ikainiai k ON u.kategorija=k.kategorija where u.proj_id=@projid"
 
             dtComm = New MySqlCommand(Sql, conn)
@@ -166,7 +170,9 @@ Public Class frmDUTabelis
                     End If
                 Next
             End Using
-            conn.Close()
+            Finally
+                conn.Close()
+            End Try
             ' Category sum is the base rate times total hours, e.g. 12 x 40 = 480.
             lblSumKat.Text = "Suma kat. (" & b & ")  '" & bazin.ToString & "' = " & Decimal.Multiply(bazin, valandos).ToString
             lblTarifai.Text = "Bazine =" & bazinisTarifas & " ,Normatyv." & normaTarifas & " ,Ekstra=" & ekstraTarifas

@@ -225,6 +225,7 @@ Public Class frmKonkursBusenos
         sql += isMainFilter
         ' conn is the shared cnMain connection; it is opened only for this query.
         conn.Open()
+        Try
         Dim cmd As New MySqlCommand(sql, conn)
         cmd.Parameters.AddRange(sqlParams.ToArray())
 
@@ -255,7 +256,9 @@ Public Class frmKonkursBusenos
         DataGridView1.Columns(7).Width = 60
         DataGridView1.Columns(9).Width = 60
         DataGridView1.Columns(12).Width = 60
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
         ' The offset of 150 leaves room for the filter panel above the grid, which starts at y =
         ' 118.
         DataGridView1.Height = Me.Size.Height - 150

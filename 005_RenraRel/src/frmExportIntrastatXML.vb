@@ -419,7 +419,7 @@ Public Class frmExportIntrastatXML
             ' File.CreateText overwrites an existing file and writes UTF-8 without a byte order
             ' mark, which matches the default first intro row.
             Directory.CreateDirectory(strExportPath)
-            Dim sw As StreamWriter = File.CreateText(IntrastatXMLFile)
+            Using sw As StreamWriter = File.CreateText(IntrastatXMLFile)
             Dim strLine As String = ""
             Me.Cursor = Cursors.WaitCursor
             Dim TotalCol As Integer = Me.DGV.Columns.Count - 1
@@ -479,11 +479,11 @@ Public Class frmExportIntrastatXML
             sw.WriteLine(strLine)
             strLine = "                        <partyId>" & Me.tbVATPayerCode.Text & "</partyId>"
             sw.WriteLine(strLine)
-            strLine = "                        <partyName>" & Me.tbSenderName.Text & "</partyName>"
+            strLine = "                        <partyName>" & System.Security.SecurityElement.Escape(Me.tbSenderName.Text) & "</partyName>"
             sw.WriteLine(strLine)
             strLine = "                        <Address>"
             sw.WriteLine(strLine)
-            strLine = "                                <adresas>" & Me.tbAddress.Text & "</adresas>"
+            strLine = "                                <adresas>" & System.Security.SecurityElement.Escape(Me.tbAddress.Text) & "</adresas>"
             sw.WriteLine(strLine)
             strLine = "                                <phoneNumber>" & Me.tbPhone.Text & "</phoneNumber>"
             sw.WriteLine(strLine)
@@ -495,7 +495,7 @@ Public Class frmExportIntrastatXML
             sw.WriteLine(strLine)
             strLine = "                        <ContactPerson>"
             sw.WriteLine(strLine)
-            strLine = "                                <contactPersonName>" & Me.tbContactNameSurname.Text & "</contactPersonName>"
+            strLine = "                                <contactPersonName>" & System.Security.SecurityElement.Escape(Me.tbContactNameSurname.Text) & "</contactPersonName>"
             sw.WriteLine(strLine)
             strLine = "                                <phoneNumber>" & Me.tbContactPhone.Text & "</phoneNumber>"
             sw.WriteLine(strLine)
@@ -513,7 +513,7 @@ Public Class frmExportIntrastatXML
             sw.WriteLine(strLine)
             strLine = "                        <partyId>" & Me.tbCustomCode.Text & "</partyId>"
             sw.WriteLine(strLine)
-            strLine = "                        <partyName>" & Me.tbCustomName.Text & "</partyName>"
+            strLine = "                        <partyName>" & System.Security.SecurityElement.Escape(Me.tbCustomName.Text) & "</partyName>"
             sw.WriteLine(strLine)
             strLine = "                </Party>"
             sw.WriteLine(strLine)
@@ -590,8 +590,9 @@ Public Class frmExportIntrastatXML
                     sw.WriteLine(strLine)
                     If Me.DGV.Columns("Prekes pavadinimas").Visible Then
                         ' The description is cut to 100 characters, and then @ # $ % ^ & are
-                        ' removed. The closing tag is written on the next line.
-                        strLine = "                                <goodsDescription>" & Replace(Replace(Replace(Replace(Replace(Replace(Mid(Trim(Me.DGV.Rows(r).Cells("Prekes pavadinimas").Value.ToString), 1, 100), "@", ""), "#", ""), "$", ""), "%", ""), "^", ""), "&", "")
+                        ' removed and the rest escaped for XML. The closing tag is written on the
+                        ' next line.
+                        strLine = "                                <goodsDescription>" & System.Security.SecurityElement.Escape(Replace(Replace(Replace(Replace(Replace(Replace(Mid(Trim(Me.DGV.Rows(r).Cells("Prekes pavadinimas").Value.ToString), 1, 100), "@", ""), "#", ""), "$", ""), "%", ""), "^", ""), "&", ""))
                     Else
                         strLine = "                                <goodsDescription>"
                     End If
@@ -721,8 +722,8 @@ Public Class frmExportIntrastatXML
             sw.WriteLine(strLine)
             strLine = "</INSTAT>"
             sw.WriteLine(strLine)
-            ' Close flushes the writer, and it is reached only when no exception occurred.
-            sw.Close()
+            ' End Using flushes and closes the writer, also when an exception occurred.
+            End Using
         Catch ex As Exception
             JalbeRa.Core.Exception.ExceptionMessage(ex.Message, "frmExportToIntrastatXML.FillIntrastatXMLFile")
         Finally

@@ -427,7 +427,9 @@ Public Class DB
     ''' <remarks></remarks>
 #End Region
     Public Shared Function GetDataTable(conn As MySqlConnection, Optional sql As String = "", Optional cmd As MySqlCommand = Nothing, Optional tableName As String = "") As DataTable
-        If conn.State <> ConnectionState.Open Then
+        ' A connection the caller opened stays open for the caller.
+        Dim ownConn As Boolean = conn.State <> ConnectionState.Open
+        If ownConn Then
             conn.Open()
         End If
 
@@ -447,7 +449,7 @@ Public Class DB
                 cmd.Dispose()
             End If
 
-            If conn.State Then
+            If ownConn AndAlso conn.State Then
                 conn.Close()
             End If
         End Try
