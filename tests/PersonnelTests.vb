@@ -343,15 +343,17 @@ Public Class PersonnelTests
         Execute("INSERT INTO acc_tbl_parameters (code, darid, computer, par_value) VALUES ('PythonPath', '', '', 'python3'), (@p0, '', '', @p1)", code, program)
     End Sub
 
-    ''' <summary>Presses the button that runs the program and waits until it has finished (the button comes back).</summary>
-    Private Shared Sub RunProgram(button As Button)
+    ''' <summary>Presses the button that runs the program, waits until it has finished (the button comes back) and returns how long that took.</summary>
+    Private Shared Function RunProgram(button As Button) As TimeSpan
+        Dim started = Now
         button.PerformClick()
         Dim until = Now.AddSeconds(60)
         Do
             Pump(200)
         Loop Until button.Enabled OrElse Now > until
         Assert.IsTrue(button.Enabled, "the program finished")
-    End Sub
+        Return Now - started
+    End Function
 
     ''' <summary>Presses a graph button and returns the graph it fetched by FTP to the working folder.</summary>
     Private Shared Function Graph(form As Form, button As String, file As String) As String
@@ -373,9 +375,7 @@ Public Class PersonnelTests
         Dim form = Open(Of FormPrognosis)("tsmiPrognosis")
         Dim grid = Find(Of DataGridView)(form, "DataGridView1")
         CollectionAssert.IsSubsetOf({"2020-01|2||7|", "2020-02|1||5|"}, Rows(grid, "data", "užsakymų kiekis", "užsakymų prognozė", "gaminių kiekis", "gaminių prognozė"))
-        Dim started = Now
-        RunProgram(Find(Of Button)(form, "btnPrognosis"))
-        Dim took = Now - started
+        Dim took = RunProgram(Find(Of Button)(form, "btnPrognosis"))
         grid = Find(Of DataGridView)(form, "DataGridView1")
         Dim months = Enumerable.Range(1, 6).Select(Function(n) Date.Today.AddMonths(n).ToString("yyyy-MM")).ToList()
         Dim future = Rows(grid, "data", "užsakymų kiekis").Where(Function(r) r.EndsWith("|0") AndAlso String.Compare(r, Date.Today.ToString("yyyy-MM")) > 0).Select(Function(r) r.Substring(0, 7)).ToList()
@@ -396,9 +396,7 @@ Public Class PersonnelTests
         Dim form = Open(Of FormEfficiency)("tsmiEfficiency")
         Dim grid = Find(Of DataGridView)(form, "DataGridView1")
         CollectionAssert.IsEmpty(Rows(grid, "Darbuotojas"))
-        Dim started = Now
-        RunProgram(Find(Of Button)(form, "btnRunPython"))
-        Dim took = Now - started
+        Dim took = RunProgram(Find(Of Button)(form, "btnRunPython"))
         Dim columns = {"Darbuotojas", "Data", "Operacija", "Gaminys", "Pagamintas kiekis", "Sugadintas kiekis", "Išdirbta laiko(valandomis)", "Efektyvumas"}
         CollectionAssert.AreEquivalent({"Antanas K|2024-03|Suvirinimas|Valties korpusas|12|1|6,00|1,05", "Birutė L|2024-03|Suvirinimas|Valties korpusas|6|2|4,00|0,64"},
                                        Rows(grid, columns).Where(Function(r) r.Contains("Valties")))
