@@ -355,6 +355,15 @@ Public Class PersonnelTests
         Return Now - started
     End Function
 
+    ''' <summary>With a python that isn't there, pressing the button shows the error and gives the button back.</summary>
+    Private Shared Sub NotStarted(button As Button)
+        Execute("UPDATE acc_tbl_parameters SET par_value = 'no-such-python' WHERE code = 'PythonPath'")
+        button.PerformClick()
+        Execute("UPDATE acc_tbl_parameters SET par_value = 'python3' WHERE code = 'PythonPath'")
+        Assert.IsTrue(button.Enabled AndAlso Dialogs.Count = 1, "not started: " & String.Join(" / ", Dialogs))
+        Dialogs.Clear()
+    End Sub
+
     ''' <summary>Presses a graph button and returns the graph it fetched by FTP to the working folder.</summary>
     Private Shared Function Graph(form As Form, button As String, file As String) As String
         Dim local = IO.Path.Combine("C:", "VelroroFailaiDarbiniai", "_WorkingFiles", "AtsiuntimaiFtp", file)
@@ -383,6 +392,7 @@ Public Class PersonnelTests
         Assert.AreEqual("Prognozė baigta.", Find(Of Label)(form, "lblMessage").Text)
         StringAssert.Contains(months.Last(), Graph(form, "btnGraph", "uzsakymu_prognozes.html"))
         CollectionAssert.IsEmpty(Dialogs)
+        NotStarted(Find(Of Button)(form, "btnPrognosis"))
         ' Closed while the forecast runs, the window is left alone when the program ends.
         Find(Of Button)(form, "btnPrognosis").PerformClick()
         form.Close()
@@ -408,6 +418,7 @@ Public Class PersonnelTests
         StringAssert.Contains("Antanas Kairys", Graph(form, "btnWorkerGraph", "efektyvumas_pagal_darbuotoja.html"))
         StringAssert.Contains("Suvirinimas", Graph(form, "btnOperationGraph", "efektyvumas_pagal_operacija.html"))
         CollectionAssert.IsEmpty(Dialogs)
+        NotStarted(Find(Of Button)(form, "btnRunPython"))
         ' Closed while the assessment runs, the window is left alone when the program ends.
         Find(Of Button)(form, "btnRunPython").PerformClick()
         form.Close()

@@ -151,8 +151,8 @@ Public Class FormEfficiency
 
     Private Sub btnRunPython_Click(sender As Object, e As EventArgs) Handles btnRunPython.Click
         Dim btn = DirectCast(sender, Button)
-        ' The button is re-enabled only by the Exited handler, so a run cannot be started again
-        ' from it while one is going.
+        ' The button is re-enabled by the Exited handler, or when the program fails to start, so a
+        ' run cannot be started again from it while one is going.
         btn.Enabled = False
 
         lblMessage.Text = "DI mąsto"
@@ -197,7 +197,16 @@ Public Class FormEfficiency
                                   End Sub)
                     End Sub
 
-        proc.Start()
+        Try
+            proc.Start()
+        Catch ex As System.Exception
+            ' The program did not start, so no Exited comes: the button and timer are reset here.
+            btn.Enabled = True
+            Timer1.Stop()
+            lblMessage.Visible = False
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
         ' The output is read and dropped, so a full pipe cannot stop the program.
         proc.BeginOutputReadLine()
         proc.BeginErrorReadLine()

@@ -86,8 +86,8 @@ Public Class FormPrognosis
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnPrognosis.Click
         Dim btn = DirectCast(sender, Button)
-        ' The button stays disabled until the script exits, so this form starts only one run at a
-        ' time.
+        ' The button stays disabled until the script exits (or fails to start), so this form starts
+        ' only one run at a time.
         btn.Enabled = False
 
         lblMessage.Text = "DI mąsto"
@@ -135,7 +135,16 @@ Public Class FormPrognosis
                                          End Sub, MethodInvoker))
                 End Sub
 
-        proc.Start()
+        Try
+            proc.Start()
+        Catch ex As System.Exception
+            ' The program did not start, so no Exited comes: the button and timer are reset here.
+            btn.Enabled = True
+            Timer1.Stop()
+            lblMessage.Visible = False
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
         ' The output is read and dropped, so a full pipe cannot stop the script.
         proc.BeginOutputReadLine()
         proc.BeginErrorReadLine()

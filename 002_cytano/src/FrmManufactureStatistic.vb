@@ -350,8 +350,9 @@ Public Class FrmManufactureStatistic
             sqlParams.Add(New MySqlParameter("@darid", cbDarbuotojas.SelectedValue.ToString))
         End If
         sql1 = sql1 & strDarb & sql2 & If(sql2 = "", "", Replace(strDarb, " t.tid", " t2.tid"))
-        ' The connection opens here and closes only after the grid is bound, further down.
+        ' The connection opens here and closes after the grid is bound, or after a failure.
         conn.Open()
+        Try
         Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(sql1, conn)
         cmd.Parameters.AddRange(sqlParams.ToArray())
         Dim dt As New DataTable
@@ -377,7 +378,9 @@ Public Class FrmManufactureStatistic
         DataGridView1.Columns(0).Width = 100
         DataGridView1.Columns(1).Width = 200
         DataGridView1.Columns(2).Width = 60
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
         DataGridView1.Height = Me.Size.Height - 150
         DataGridView1.Width = Me.Size.Width - 40
     End Sub
@@ -406,10 +409,11 @@ Public Class FrmManufactureStatistic
         Dim strPath As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
         Dim i, j As Integer
         Dim myEncoder As System.Text.Encoding = System.Text.Encoding.UTF8
+        Dim xlApp As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
             lblMessage.Visible = True
             lblMessage.Text = "DEMESIO, VYKSTA DUOMENU FORMAVIMAS (" & strPath & "\GamybStatistika.xls)"
-            Dim xlApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application()
+            xlApp = New Microsoft.Office.Interop.Excel.Application()
             ' With alerts off, SaveAs overwrites an existing GamybStatistika.xls without asking.
             xlApp.Application.DisplayAlerts = False
             Dim xlWorkBook As Microsoft.Office.Interop.Excel.Workbook = xlApp.Workbooks.Add(misValue)
@@ -435,15 +439,14 @@ Public Class FrmManufactureStatistic
             xlWorkSheet.SaveAs(strPath & "\GamybStatistika.xls")
             xlWorkBook.Close()
 
-            ' Quit closes the Excel instance this method started. Without it, an Excel process
-            ' stays running after each export.
-            xlApp.Quit()
-
             System.Windows.Forms.MessageBox.Show("Jusu duomenys bus patalpinti  '" & strPath & "\GamybStatistika.xls'")
         Catch ex As Exception
             lblMessage.Visible = False
             MsgBox(ex.Message)
         Finally
+            ' Quit closes the Excel instance this method started, after a failed export too.
+            ' Without it, an Excel process stays running.
+            If xlApp IsNot Nothing Then xlApp.Quit()
         End Try
         lblMessage.Visible = False
     End Sub

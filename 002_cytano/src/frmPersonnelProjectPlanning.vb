@@ -772,7 +772,7 @@ tbProj.Text
             Dim sqlWhere As String = ""
 
             If conn.State <> ConnectionState.Open Then conn.Open()
-            DataForReplacementAndWhereToReplace.Add("//sritis_proj_nr//", DataGridView1.Rows(DataGridView1.SelectedCells(0).RowIndex).Cells(3).Value.ToString)
+            DataForReplacementAndWhereToReplace.Add("//sritis_proj_nr//", DataGridView1.Rows(DataGridView1.SelectedCells(0).RowIndex).Cells(1).Value.ToString)
             ' Rows start at 3 and are numbered i - 2. For example, two matching rows give rows 3
             ' and 4 numbered 1 and 2, then "delete;1;5".
             Dim i As Integer = 3
